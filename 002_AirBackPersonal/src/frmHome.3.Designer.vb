@@ -1,0 +1,57 @@
+Partial Class frmHome
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblFolderKeep As System.Windows.Forms.Label
+    Friend WithEvents lblHit As System.Windows.Forms.Label
+    Friend WithEvents cmbSetHide As System.Windows.Forms.ComboBox
+    Friend WithEvents ListViewPanel9 As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader92 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader93 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ImageListForLog As System.Windows.Forms.ImageList
+    Friend WithEvents PanelSupport As System.Windows.Forms.Panel
+    Friend WithEvents tmrWatch As System.Windows.Forms.Timer
+    Friend WithEvents TabBackupTo As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents grpBoxPanel9Part2 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnPanel6OK As System.Windows.Forms.Button
+    Friend WithEvents btnPanel6Apply As System.Windows.Forms.Button
+    Friend WithEvents btnPanel6Cancel As System.Windows.Forms.Button
+    Friend WithEvents ListViewIcon As System.Windows.Forms.ListView
+    Friend WithEvents lblPanel9Fix4 As System.Windows.Forms.Label
+    Friend WithEvents lblPanel9Fix5 As System.Windows.Forms.Label
+    Friend WithEvents picCurrentIcon As System.Windows.Forms.PictureBox
+    Friend WithEvents btnReleaseKey As System.Windows.Forms.Button
+    Friend WithEvents picIcon As System.Windows.Forms.PictureBox
+    Friend WithEvents PanelButton6 As System.Windows.Forms.Panel
+    Friend WithEvents PanelButton5 As System.Windows.Forms.Panel
+    Friend WithEvents PanelButton4 As System.Windows.Forms.Panel
+    Friend WithEvents PanelButton3 As System.Windows.Forms.Panel
+    Friend WithEvents PanelButton2 As System.Windows.Forms.Panel
+    Friend WithEvents PanelButton1 As System.Windows.Forms.Panel
+    Friend WithEvents btnPanel9Next As System.Windows.Forms.Button
+    Friend WithEvents btnPanel9Prev As System.Windows.Forms.Button
+    Friend WithEvents cmbPanel9SelectDay As System.Windows.Forms.ComboBox
+    Friend WithEvents TabControlLogBk As System.Windows.Forms.TabControl
+    Friend WithEvents txtRestoreFolderPath As System.Windows.Forms.TextBox
+    Friend WithEvents TabControlLogRt As System.Windows.Forms.TabControl
+    Friend WithEvents btnPanel8Next As System.Windows.Forms.Button
+    Friend WithEvents btnPanel8Prev As System.Windows.Forms.Button
+    Friend WithEvents cmbPanel8SelectDay As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPanel8Msg As System.Windows.Forms.Label
+    Friend WithEvents ColumnHeader91 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lblFixVer As System.Windows.Forms.Label
+    Friend WithEvents lblVersion As System.Windows.Forms.Label
+    Friend WithEvents ImageSelectIcon As System.Windows.Forms.ImageList
+    Friend WithEvents ImageListForSelect As System.Windows.Forms.ImageList
+    Friend WithEvents SplitContainerCommonSub As System.Windows.Forms.SplitContainer
+    Friend WithEvents btnSetCommon2 As System.Windows.Forms.Button
+    Friend WithEvents btnSetCommon3 As System.Windows.Forms.Button
+    Friend WithEvents SplitContainerRestore As System.Windows.Forms.SplitContainer
+    Friend WithEvents btnRestoreAndDel As System.Windows.Forms.Button
+    Friend WithEvents ManagedPanel7 As PanelController.Controls.ManagedPanel
+    Friend WithEvents PanelOption1 As System.Windows.Forms.Panel
+    Friend WithEvents grpBoxPanel8Part7 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnOpenFolderForMailerTemp As System.Windows.Forms.Button
+    Friend WithEvents lblPanel8Fix4 As System.Windows.Forms.Label
+    Friend WithEvents txtMailTmpPath As System.Windows.Forms.TextBox
+End Class
