@@ -100,10 +100,10 @@ Public Class AccessLog
                       ByVal MessageLevel As enmMessageLevel, _
                       ByVal SourceProg As String, _
                       ByVal GeneratedPart As String, _
-                      ByVal ErrorCode As Integer, _
-                      ByVal CorrespondCode As Integer, _
-                      ByVal RunTimeErrCode As Integer, _
-                      ByVal BackupSet As String, _
+                      Optional ByVal ErrorCode As Integer = 0, _
+                      Optional ByVal CorrespondCode As Integer = 0, _
+                      Optional ByVal RunTimeErrCode As Integer = 0, _
+                      Optional ByVal BackupSet As String = "", _
                       Optional ByVal OtherSrc As String = "", _
                       Optional ByVal OtherDst As String = "", _
                       Optional ByVal BackupKind As String = "")
@@ -161,7 +161,8 @@ Public Class AccessLog
           Throw New ApplicationException(ex.Message)
         End Try
       Loop
-      sw.WriteLine(impl)
+      ' Lines end in CRLF on every platform: ReadLogVarReverse looks for CR LF pairs.
+      sw.Write(impl & vbCrLf)
     Catch ex As Exception
       Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod().Name)
     Finally
@@ -566,8 +567,8 @@ Public Class AccessLog
           Return Path.Combine(LogFolderPath, LOG_BK & StrExtract & "_" & ReadDate & LOG_EXT)
         Case enmLogKind.RESTORE
           '******  MOD  2007.03.01
-          If StrExtract = enmRX77SourceType.LOCAL.ToString() Or _
-            StrExtract = enmRX77SourceType.NET.ToString() Then
+          If StrExtract = enmRX77SourceType.LD.ToString() Or _
+            StrExtract = enmRX77SourceType.NP.ToString() Then
             StrExtract = "LN"
           Else
             StrExtract = StrExtract.Replace("ST_", "")

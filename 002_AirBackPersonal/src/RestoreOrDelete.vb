@@ -386,7 +386,7 @@ Public Class RestoreOrDelete
                 If lstTmp <> "" AndAlso lstTmp <> split(0) Then
                     Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Restore, _
                                              DateAndTime.Now, _
-                                             AccessLog.AccessLog.enmMessageLevel.Info, _
+                                             AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
                                              "RestoreOrDelete", _
                                              System.Reflection.MethodBase.GetCurrentMethod.Name, , , , _
                                              FolderBackupTo, _
@@ -416,7 +416,7 @@ Public Class RestoreOrDelete
                         If Directory.Exists(AddFolderSlash(split(3))) Then
                             Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Restore, _
                                                      DateAndTime.Now, _
-                                                     AccessLog.AccessLog.enmMessageLevel.Info, _
+                                                     AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
                                                      "RestoreOrDelete", _
                                                      System.Reflection.MethodBase.GetCurrentMethod.Name, 1, , , _
                                                      FolderBackupTo, split(2), split(3), split(0))
@@ -426,7 +426,7 @@ Public Class RestoreOrDelete
                                 Directory.CreateDirectory(AddFolderSlash(split(3)))
                                 Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Restore, _
                                                          DateAndTime.Now, _
-                                                         AccessLog.AccessLog.enmMessageLevel.Info, _
+                                                         AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
                                                          "RestoreOrDelete", _
                                                          System.Reflection.MethodBase.GetCurrentMethod.Name, 1, , , _
                                                          FolderBackupTo, split(2), split(3), split(0))
@@ -480,7 +480,7 @@ Public Class RestoreOrDelete
                                     If IsSuccess Then
                                         Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Restore, _
                                                                  DateAndTime.Now, _
-                                                                 AccessLog.AccessLog.enmMessageLevel.Info, _
+                                                                 AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
                                                                  "RestoreOrDelete", _
                                                                  System.Reflection.MethodBase.GetCurrentMethod.Name, 1, , , _
                                                                  FolderBackupTo, split(2), split(3), split(0))
@@ -523,7 +523,7 @@ Public Class RestoreOrDelete
                                     If IsSuccess Then
                                         Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Restore, _
                                                                  DateAndTime.Now, _
-                                                                 AccessLog.AccessLog.enmMessageLevel.Info, _
+                                                                 AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
                                                                  "RestoreOrDelete", _
                                                                  System.Reflection.MethodBase.GetCurrentMethod.Name, 1, , , _
                                                                  FolderBackupTo, split(2), split(3), split(0))
@@ -568,7 +568,7 @@ Public Class RestoreOrDelete
                             If nRet = 0 Then
                                 Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Restore, _
                                                              DateAndTime.Now, _
-                                                             AccessLog.AccessLog.enmMessageLevel.Info, _
+                                                             AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
                                                              "RestoreOrDelete", _
                                                              System.Reflection.MethodBase.GetCurrentMethod.Name, 1, , , _
                                                              FolderBackupTo, split(2), split(3), split(0))
@@ -607,7 +607,7 @@ Public Class RestoreOrDelete
             ' list, lstTmp is "" and every count is 0.
             Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Restore, _
                                      DateAndTime.Now, _
-                                     AccessLog.AccessLog.enmMessageLevel.Info, _
+                                     AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
                                      "RestoreOrDelete", _
                                      System.Reflection.MethodBase.GetCurrentMethod.Name, , , , _
                                      FolderBackupTo, _
@@ -660,7 +660,7 @@ Public Class RestoreOrDelete
                 Dim spByTab() As String = strIn.Split(vbTab.ToCharArray)
                 Call AccessLog.WriteLog(Global.AccessLog.AccessLog.enmLogKind.Restore, _
                                            DateAndTime.Now, _
-                                           Global.AccessLog.AccessLog.enmMessageLevel.Info, _
+                                           Global.AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
                                            "RestoreOrDelete", _
                                            System.Reflection.MethodBase.GetCurrentMethod.Name, , , CInt(spByTab(4)), _
                                            FolderBackupTo, spByTab(1), _
@@ -962,9 +962,9 @@ Public Class RestoreOrDelete
                                             End If
                                         Catch ex As Exception
                                             If ii >= 10 Then
-                                                Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Trouble, _
+                                                Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                                                          DateAndTime.Now, _
-                                                                         AccessLog.AccessLog.enmMessageLevel.Warn, _
+                                                                         AccessLog.AccessLog.enmMessageLevel.WARNNING, _
                                                                          "RestoreOrDelete", _
                                                                          System.Reflection.MethodBase.GetCurrentMethod.Name & "(file)", _
                                                                          , , _
@@ -992,9 +992,9 @@ Public Class RestoreOrDelete
                                     End If
                                 Catch ex As Exception
                                     If ii >= 10 Then
-                                        Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Trouble, _
+                                        Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                                                  DateAndTime.Now, _
-                                                                 AccessLog.AccessLog.enmMessageLevel.Warn, _
+                                                                 AccessLog.AccessLog.enmMessageLevel.WARNNING, _
                                                                  "RestoreOrDelete", _
                                                                  System.Reflection.MethodBase.GetCurrentMethod.Name & "(file)", _
                                                                  , , _
@@ -1011,9 +1011,9 @@ Public Class RestoreOrDelete
                                 Continue For
                             End If
                         Catch ex As Exception
-                            Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Trouble, _
+                            Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                                      DateAndTime.Now, _
-                                                     AccessLog.AccessLog.enmMessageLevel.Warn, _
+                                                     AccessLog.AccessLog.enmMessageLevel.WARNNING, _
                                                      "RestoreOrDelete", _
                                                      System.Reflection.MethodBase.GetCurrentMethod.Name & "(File)", _
                                                      , , _
@@ -1048,9 +1048,9 @@ Public Class RestoreOrDelete
                                             End If
                                         Catch ex As Exception
                                             If ii >= 10 Then
-                                                Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Trouble, _
+                                                Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                                                          DateAndTime.Now, _
-                                                                         AccessLog.AccessLog.enmMessageLevel.Warn, _
+                                                                         AccessLog.AccessLog.enmMessageLevel.WARNNING, _
                                                                          "RestoreOrDelete", _
                                                                          System.Reflection.MethodBase.GetCurrentMethod.Name & "(folder)", _
                                                                          , , _
@@ -1083,9 +1083,9 @@ Public Class RestoreOrDelete
                                     End If
                                 Catch ex As Exception
                                     If ii >= 10 Then
-                                        Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Trouble, _
+                                        Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                                                  DateAndTime.Now, _
-                                                                 AccessLog.AccessLog.enmMessageLevel.Warn, _
+                                                                 AccessLog.AccessLog.enmMessageLevel.WARNNING, _
                                                                  "RestoreOrDelete", _
                                                                  System.Reflection.MethodBase.GetCurrentMethod.Name & "(folder)", _
                                                                  , , _
@@ -1101,9 +1101,9 @@ Public Class RestoreOrDelete
                                 Continue For
                             End If
                         Catch ex As Exception
-                            Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Trouble, _
+                            Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                                      DateAndTime.Now, _
-                                                     AccessLog.AccessLog.enmMessageLevel.Warn, _
+                                                     AccessLog.AccessLog.enmMessageLevel.WARNNING, _
                                                      "RestoreOrDelete", _
                                                      System.Reflection.MethodBase.GetCurrentMethod.Name & "(Folder)", _
                                                      , , _

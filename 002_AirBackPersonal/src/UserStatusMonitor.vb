@@ -50,12 +50,12 @@ Public Class UserStatusMonitor
         ' この呼び出しは、Windows フォーム デザイナで必要です。
         InitializeComponent()
         _eLogMode = eLogMode
-        If (_eLogMode = enmLogMode.RealTime) Then
+        If (_eLogMode = enmLogMode.Restore) Then
             ' The real-time mode does not show a next-run column.
             dgvStatusBackup.Columns(1).Visible = False      '次回予定非表示
         End If
         Select Case GetOsVersion()
-            Case enmOsKind.XP, enmOsKind.XP64
+            Case enmOsKind.WindowsXpOrOther, enmOsKind.XP64
                 ' Changes this instance's names so XP labels get the "マイ " prefix. Indexes 1-3
                 ' must stay the three user folders.
                 _Name(1) = "マイ " + _Name(1)       'ドキュメント
@@ -133,7 +133,7 @@ Public Class UserStatusMonitor
                     ' The file name is the mode prefix plus dtDisp as yyyyMMdd, one status file
                     ' per day.
                     LogName = Path.Combine(_LogPath, "bk_" + nowdate + ".status")
-                Case enmLogMode.RealTime
+                Case enmLogMode.Restore
                     LogName = Path.Combine(_LogPath, "rt_" + nowdate + ".status")
             End Select
 

@@ -81,8 +81,8 @@ Public Class dlgCheckList
 
                         'ﾊﾞｯｸｱｯﾌﾟ対象について
                         Select Case (.BackupKind)
-                            Case CommonVB.CommonFunc.enmBackupKind.enmMailer, _
-                                CommonVB.CommonFunc.enmBackupKind.enmBrowser
+                            Case CommonVB.CommonFunc.enmBackupKind.Mailer, _
+                                CommonVB.CommonFunc.enmBackupKind.Browser
                                 DataGridViewList.Item(1, row).Value = _
                                 CommonVB.CommonFunc.GetMailerBrowerName(.BackupObject.Item(obj), 0)
                             Case Else
@@ -91,10 +91,10 @@ Public Class dlgCheckList
 
                         'ﾊﾞｯｸｱｯﾌﾟ方式
                         Select Case (.BackupKind)
-                            Case CommonVB.CommonFunc.enmBackupKind.enmMailer
+                            Case CommonVB.CommonFunc.enmBackupKind.Mailer
                                 DataGridViewList.Item(3, row).Value = _
                                 CommonVB.CommonFunc.MethodBackupMailer(CInt(.BackupKindMailer))
-                            Case CommonVB.CommonFunc.enmBackupKind.enmBrowser
+                            Case CommonVB.CommonFunc.enmBackupKind.Browser
                                 DataGridViewList.Item(3, row).Value = _
                                 CommonVB.CommonFunc.MethodBackupInternet(CInt(.BackupKindBrowser))
                             Case Else
@@ -103,11 +103,11 @@ Public Class dlgCheckList
                                 ' two reject folders and no reject files, the cell stays blank.
                                 ' Mailer and browser rows never fill this column.
                                 Dim ReMarkKind As Integer = 0
-                                If .BackupKind = CommonVB.CommonFunc.enmBackupKind.enmFolder Then
+                                If .BackupKind = CommonVB.CommonFunc.enmBackupKind.FolderAtc Then
                                     Select Case CommonVB.CommonFunc.GetOsVersion()
                                         Case CommonVB.CommonFunc.enmOsKind.enmWindows2000
                                             ReMarkKind = 1
-                                        Case CommonVB.CommonFunc.enmOsKind.enmWindowsXP
+                                        Case CommonVB.CommonFunc.enmOsKind.WindowsXpOrOther
                                             ReMarkKind = 2
                                     End Select
                                 End If
@@ -152,8 +152,8 @@ Public Class dlgCheckList
 
                         Select Case (.BackupKind)
                             'メーラの場合フォントは変換なし
-                            Case CommonVB.CommonFunc.enmBackupKind.enmMailer, _
-                                CommonVB.CommonFunc.enmBackupKind.enmBrowser
+                            Case CommonVB.CommonFunc.enmBackupKind.Mailer, _
+                                CommonVB.CommonFunc.enmBackupKind.Browser
                                 ' Mailer and browser rows always leave the conversion cell blank.
                                 Dim fontmode As String = ""
                                 DataGridViewList.Item(6, row).Value = fontmode

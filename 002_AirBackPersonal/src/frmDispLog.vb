@@ -154,7 +154,7 @@ Public Class frmDispLog
                 ' Column 1 holds the event date and time; all other columns are compared as
                 ' numbers.
                 Case 1
-                    enmSortItem = enmSortItem.GGFSDateTime
+                    enmSortItem = enmSortItem.FullDate
                 Case Else
                     enmSortItem = enmSortItem.GGFSNumeric
             End Select
@@ -195,9 +195,9 @@ Public Class frmDispLog
                 Dim eLogKind As enmLogKind
                 Select Case _eMode
                     Case enmLogMode.Backup
-                        eLogKind = enmLogKind.BackupAccessLog
+                        eLogKind = enmLogKind.BACKUP
                     Case enmLogMode.Restore
-                        eLogKind = enmLogKind.RestoreAccessLog
+                        eLogKind = enmLogKind.RESTORE
                 End Select
 
                 If Not _AccessLog.ReadLogVarReverse(

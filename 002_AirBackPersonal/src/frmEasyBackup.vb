@@ -28,7 +28,7 @@ Public Class frmEasyBackup
             If _eModeAct = enmModeAct.LITE Then Text = ChgFormCaption(Text)
 
             'ログ書込
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Info, Me.Name, "frmEasyBackup_Load", 0, 0, 0, "", "かんたんバックアップ画面表示", "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.INFORMATION, Me.Name, "frmEasyBackup_Load", 0, 0, 0, "", "かんたんバックアップ画面表示", "", "")
 
             'リサイズイベント　サイズ設定ファイル有り時のサイズ設定
             AddHandler My.Settings.SettingChanging, AddressOf Settings_SettingChanging
@@ -94,7 +94,7 @@ Public Class frmEasyBackup
                 cmbSelectSet.SelectedIndex = CInt(0)
             End If
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message + vbCrLf + MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
@@ -111,7 +111,7 @@ Public Class frmEasyBackup
                 _frmEasyMenu.Show()
             End If
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message + vbCrLf + MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
@@ -131,7 +131,7 @@ Public Class frmEasyBackup
                 End If
             End If
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message + vbCrLf + MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
@@ -154,7 +154,7 @@ Public Class frmEasyBackup
             TreeViewSelect.ExpandAll()
             TreeViewSelect.TopNode = TreeViewSelect.Nodes.Item(0)
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message + vbCrLf + MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
@@ -173,7 +173,7 @@ Public Class frmEasyBackup
             TreeViewSelect.Nodes.Item(0).Checked = bChecked
             CheckNodes(TreeViewSelect.Nodes.Item(0), bChecked)
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1001]", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
@@ -234,7 +234,7 @@ Public Class frmEasyBackup
                 btnAddFolder_Click(sender, e)
             End With
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1002]", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
@@ -244,7 +244,7 @@ Public Class frmEasyBackup
         Try
             btnAddFolder.Enabled = CBool(IIf(txtFolderPath.Text = "", False, True))
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message + vbCrLf + MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
@@ -259,7 +259,7 @@ Public Class frmEasyBackup
             AddFolderNode(TreeViewSelect, txtFolderPath.Text, True)
 
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1003]", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
 
@@ -277,7 +277,7 @@ Public Class frmEasyBackup
             'ヒットあるもの全て削除
             Dim stFolderPath As String = TreeViewSelect.SelectedNode.Text
             TreeViewSelect.Nodes.Remove(TreeViewSelect.SelectedNode)
-            Dim tn() As TreeNode = TreeViewSelect.Nodes.Item(0).Nodes.Find(enmBackupKind.BKUPFolder.ToString, True)
+            Dim tn() As TreeNode = TreeViewSelect.Nodes.Item(0).Nodes.Find(enmBackupKind.FolderAtc.ToString, True)
             If tn.Length = 0 Then Exit Sub
             ' When the last folder is removed, the folder group is unchecked.
             If tn(0).Nodes.Count = 0 Then
@@ -286,7 +286,7 @@ Public Class frmEasyBackup
             End If
             ' The search starts at the index equal to BKUPFolder's enum value. Only the first
             ' entry that matches is removed.
-            For i As Integer = (CInt(enmBackupKind.BKUPFolder)) To _SettingS(cmbSelectSet.SelectedIndex).tSetting.Count - 1
+            For i As Integer = (CInt(enmBackupKind.FolderAtc)) To _SettingS(cmbSelectSet.SelectedIndex).tSetting.Count - 1
                 If _SettingS(cmbSelectSet.SelectedIndex).tSetting(i).BackupObject(0) = stFolderPath Then
                     _SettingS(cmbSelectSet.SelectedIndex).tSetting.RemoveAt(i)
                     Exit Sub
@@ -294,7 +294,7 @@ Public Class frmEasyBackup
             Next i
 
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1004]", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
@@ -304,7 +304,7 @@ Public Class frmEasyBackup
         Try
 
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message + vbCrLf + MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
@@ -362,7 +362,7 @@ Public Class frmEasyBackup
                     If _RdWrSettingFiles.WriteMediaSettings _
                         (_IndexSelect, _SettingMain, _SettingsSeparate, "RI", System.Environment.UserName, False, stMessageTmp) = False _
                     Then
-                        _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", stMessageTmp, "", "")
+                        _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", stMessageTmp, "", "")
                         Exit Sub
                     End If
 
@@ -376,7 +376,7 @@ Public Class frmEasyBackup
                     '0012　バックアップメニューに戻る時にも行う
                     btnCommon_Click(btnGoMenu, e)
 
-                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Info, Me.Name, "btnApply_Click", 0, 0, 0, _SettingsSeparate(_IndexSelect).FileName, "かんたんバックアップ設定完了", "", "")
+                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.INFORMATION, Me.Name, "btnApply_Click", 0, 0, 0, _SettingsSeparate(_IndexSelect).FileName, "かんたんバックアップ設定完了", "", "")
 
                     Me.Cursor = Cursors.Default
                     Exit Sub
@@ -387,7 +387,7 @@ Public Class frmEasyBackup
                     Me.Close()
             End Select
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1005]", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
@@ -410,33 +410,33 @@ Public Class frmEasyBackup
 
             Exit Sub
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message + vbCrLf + MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
 
     Private Sub TreeViewSelect_AfterCollapse(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeViewSelect.AfterCollapse
         Try
-            If e.Node.Text = BackupKind(DumpBackupKind(enmBackupKind.BKUPFolder)) Then
+            If e.Node.Text = BackupKind(DumpBackupKind(enmBackupKind.FolderAtc)) Then
                 ' Index 8 is CloseFolder.ico in ImageListForTreeView.
                 e.Node.ImageIndex = 8
                 e.Node.SelectedImageIndex = 8
             End If
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message + vbCrLf + MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
 
     Private Sub TreeViewSelect_AfterExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeViewSelect.AfterExpand
         Try
-            If e.Node.Text = BackupKind(DumpBackupKind(enmBackupKind.BKUPFolder)) Then
+            If e.Node.Text = BackupKind(DumpBackupKind(enmBackupKind.FolderAtc)) Then
                 ' Index 7 is OpenFolder.ico in ImageListForTreeView.
                 e.Node.ImageIndex = 7
                 e.Node.SelectedImageIndex = 7
             End If
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message + vbCrLf + MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
@@ -455,12 +455,12 @@ Public Class frmEasyBackup
             'ディレクトリの存在をチェック・無ければそのノードは追加されない
             If Not Directory.Exists(txtFolderPath) Then Exit Sub
 
-            Dim tnFound() As TreeNode = TreeViewTmp.Nodes(0).Nodes.Find(enmBackupKind.BKUPFolder.ToString, False)
+            Dim tnFound() As TreeNode = TreeViewTmp.Nodes(0).Nodes.Find(enmBackupKind.FolderAtc.ToString, False)
 
             If tnFound.Length = 0 Then
                 'フォルダノードを挿入する
                 With TreeViewTmp.Nodes(0)
-                    .Nodes.Add(enmBackupKind.BKUPFolder.ToString, BackupKind(DumpBackupKind(enmBackupKind.BKUPFolder)))
+                    .Nodes.Add(enmBackupKind.FolderAtc.ToString, BackupKind(DumpBackupKind(enmBackupKind.FolderAtc)))
                     .Nodes.Item(.Nodes.Count - 1).Checked = IsChecked
                     .Nodes.Item(.Nodes.Count - 1).ImageIndex = 7
                     .Nodes.Item(.Nodes.Count - 1).SelectedImageIndex = 7
@@ -482,7 +482,7 @@ Public Class frmEasyBackup
             TreeViewTmp.Nodes(0).Nodes(TreeViewTmp.Nodes(0).Nodes.Count - 1).Expand()
 
         Catch ex As System.Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operate, Now(), AccessLog.AccessLog.enmMessageLevel.Errs, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message + vbCrLf + MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub

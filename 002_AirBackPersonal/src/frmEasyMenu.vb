@@ -25,7 +25,7 @@ Public Class frmEasyMenu
 
         Try
             ' Showing this menu records simple mode as the active mode.
-            My.Settings.ActMode = enmActMode.EASY
+            My.Settings.ActMode = enmActFrm.EasyForm
 
             'LITE対応 20111107
             If _eModeAct = enmModeAct.LITE Then
@@ -54,10 +54,10 @@ Public Class frmEasyMenu
                                                     CInt(Screen.PrimaryScreen.Bounds.Height / 2 - Me.Height / 2))
             End If
 
-            _AccessLog.WriteLog(enmLogKind.处理, Now, enmMessageLevel.信息, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", "かんたんメニュー表示", "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.INFORMATION, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", "かんたんメニュー表示", "", "")
 
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.处理, Now, enmMessageLevel.错误, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1101]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -78,7 +78,7 @@ Public Class frmEasyMenu
                 End Select
             End If
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.处理, Now, enmMessageLevel.错误, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1102]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -123,7 +123,7 @@ Public Class frmEasyMenu
                         Exit Sub
                     End If
                     ' The mode is saved right away so it persists even if the switch fails later.
-                    My.Settings.ActMode = enmActMode.PERSONAL
+                    My.Settings.ActMode = enmActFrm.HomeForm
                     My.Settings.Save()
                     Me.Hide()
 
@@ -150,7 +150,7 @@ Public Class frmEasyMenu
             End Select
 
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.处理, Now, enmMessageLevel.错误, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1103]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -179,7 +179,7 @@ Public Class frmEasyMenu
             End Select
 
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.处理, Now, enmMessageLevel.错误, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1104]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -212,7 +212,7 @@ Public Class frmEasyMenu
             End Select
 
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.处理, Now, enmMessageLevel.错误, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1105]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

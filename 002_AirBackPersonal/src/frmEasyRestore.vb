@@ -23,7 +23,7 @@ Public Class frmEasyRestore
 
         Try
             If _eModeAct = enmModeAct.LITE Then Me.Text = ChgFormCaption(Me.Text)
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION_LOG, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Me.Name, "frmEasyRestore_Load", 0, 0, 0, "", "かんたんリストア画面表示", "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Me.Name, "frmEasyRestore_Load", 0, 0, 0, "", "かんたんリストア画面表示", "", "")
 
             '画面サイズ変更
             AddHandler My.Settings.SettingChanging, AddressOf Settings_SettingChanging
@@ -96,7 +96,7 @@ Public Class frmEasyRestore
             TreeViewSelect.TopNode = TreeViewSelect.Nodes(0)
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION_LOG, Now, AccessLog.AccessLog.enmMessageLevel.ERR_, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1201]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -111,7 +111,7 @@ Public Class frmEasyRestore
                 frmEasyMenu.Show()
             End If
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION_LOG, Now, AccessLog.AccessLog.enmMessageLevel.ERR_, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1202]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -126,7 +126,7 @@ Public Class frmEasyRestore
             If Me.WindowState = FormWindowState.Normal Then Exit Sub
             If e.SettingName = "LocationFrmEasyRestore" Then e.Cancel = True
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION_LOG, Now, AccessLog.AccessLog.enmMessageLevel.ERR_, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             ' Errors are rethrown with the method name, because this runs inside a settings event
             ' and has no form context to report to.
             Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -148,7 +148,7 @@ Public Class frmEasyRestore
             ' Remembers the last selection that loaded without error.
             _IndexSelect = Me.cmbSelectSet.SelectedIndex        '元に戻す用
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION_LOG, Now, AccessLog.AccessLog.enmMessageLevel.ERR_, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1203]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -170,7 +170,7 @@ Public Class frmEasyRestore
             TreeViewSelect.Nodes(0).Checked = NewStatus
             CheckNodes(TreeViewSelect.Nodes(0), NewStatus)
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION_LOG, Now, AccessLog.AccessLog.enmMessageLevel.ERR_, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1204]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -190,7 +190,7 @@ Public Class frmEasyRestore
                     End If
             End Select
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION_LOG, Now, AccessLog.AccessLog.enmMessageLevel.ERR_, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1205]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -208,7 +208,7 @@ Public Class frmEasyRestore
                 If .SelectedPath <> "" Then txtFolderPath.Text = System.IO.Path.Combine(.SelectedPath, "AirBackリストア\" & Now.ToString("yyyyMMdd"))
             End With
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION_LOG, Now, AccessLog.AccessLog.enmMessageLevel.ERR_, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1206]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -250,12 +250,12 @@ Public Class frmEasyRestore
                     '------------------------------------------------
                     '実行
                     '------------------------------------------------
-                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION_LOG, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Me.Name, "btnAction_Click", 0, 0, 0, "", "かんたんリストア実行", "", "")
+                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Me.Name, "btnAction_Click", 0, 0, 0, "", "かんたんリストア実行", "", "")
 
                     ' SetRstReady and SetRstResult forward to this instance. They check it for
                     ' Nothing because they can be called when no restore is running.
                     _RestoreOrDelete = New RestoreOrDelete
-                    Call _RestoreOrDelete.DoAction(RestoreOrDelete.enmActModeUI.FULL, _
+                    Call _RestoreOrDelete.DoAction(RestoreOrDelete.enmActModeUI.Restore, _
                                                    clsList.list, _
                                                    Me, _
                                                    _SettingM.tSeparateFile(_lstBackupSet(cmbSelectSet.SelectedIndex).Index), _
@@ -276,13 +276,13 @@ Public Class frmEasyRestore
                 Case sender Is btnGoback
                     ' Saves SELECT_MODE to settings before closing. The closing handler then shows
                     ' the menu.
-                    My.Settings.ActMode = enmActMode.SELECT_MODE
+                    My.Settings.ActMode = enmActFrm.EasyForm
                     Me.Close()
 
             End Select
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION_LOG, Now, AccessLog.AccessLog.enmMessageLevel.ERR_, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1207]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.Enabled = True
@@ -302,7 +302,7 @@ Public Class frmEasyRestore
 
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION_LOG, Now, AccessLog.AccessLog.enmMessageLevel.ERR_, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1208]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -331,7 +331,7 @@ Public Class frmEasyRestore
                 If Pd.Canceled = True Then lstMake.Clear() : Return enmRetMakeList.CANCEL
 
                 Select Case root.Name
-                    Case CommonFunc.enmBackupKind.Network.ToString
+                    Case CommonFunc.enmBackupKind.FolderAtc.ToString
                         Dim cntDrives As Integer = 0
                         '実体をチェック
                         For Each leaf As TreeNode In root.Nodes
@@ -355,7 +355,7 @@ Public Class frmEasyRestore
                             ' leaves stays aligned.
                             cntDrives += 1
                         Next
-                    Case CommonFunc.enmBackupKind.Mail.ToString, CommonFunc.enmBackupKind.RX77Place.ToString
+                    Case CommonFunc.enmBackupKind.Mailer.ToString, CommonFunc.enmBackupKind.Browser.ToString
                         '実体をチェック
                         For Each leaf As TreeNode In root.Nodes
                             If leaf.Checked Then
@@ -371,12 +371,12 @@ Public Class frmEasyRestore
                         If Not root.Checked Then Continue For
                         ' NETWORK is used when the root name matches none of the four known
                         ' folders.
-                        Dim driveKind As CommonFunc.enmRX77SourceType = CommonFunc.enmRX77SourceType.NETWORK
+                        Dim driveKind As CommonFunc.enmRX77SourceType = CommonFunc.enmRX77SourceType.NP
                         Select Case root.Name
-                            Case CommonFunc.enmBackupKind.Desktop.ToString : driveKind = CommonFunc.enmRX77SourceType.DESKTOP
-                            Case CommonFunc.enmBackupKind.MyDocuments.ToString : driveKind = CommonFunc.enmRX77SourceType.MY_DOCUMENTS
-                            Case CommonFunc.enmBackupKind.Music.ToString : driveKind = CommonFunc.enmRX77SourceType.MUSIC
-                            Case CommonFunc.enmBackupKind.MyPicture.ToString : driveKind = CommonFunc.enmRX77SourceType.PICTURE
+                            Case CommonFunc.enmBackupKind.Desktop.ToString : driveKind = CommonFunc.enmRX77SourceType.DT
+                            Case CommonFunc.enmBackupKind.MyDocuments.ToString : driveKind = CommonFunc.enmRX77SourceType.MD
+                            Case CommonFunc.enmBackupKind.MyMusic.ToString : driveKind = CommonFunc.enmRX77SourceType.MM
+                            Case CommonFunc.enmBackupKind.MyPictures.ToString : driveKind = CommonFunc.enmRX77SourceType.MP
                         End Select
                         ' The destination subfolder is named by the root's display text.
                         Top_org = txtFolderPath.Text & "\" & root.Text
@@ -388,7 +388,7 @@ Public Class frmEasyRestore
             Return enmRetMakeList.OK
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION_LOG, Now, AccessLog.AccessLog.enmMessageLevel.ERR_, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             Return enmRetMakeList.NG
         Finally
             If Pd IsNot Nothing Then Pd.Close()

@@ -67,8 +67,8 @@ Public Class frmEasySupport
             End If
 
             ' ログ出力
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.DEFAULT, Now, _
-                                      AccessLog.AccessLog.enmMessageLevel.INFO, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, _
+                                      AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
                                       Name, "frmEasySupport_Load", 0, 0, 0, _
                                       "", "かんたんサポート画面表示", "", "")
 
@@ -138,8 +138,8 @@ Public Class frmEasySupport
 
         Catch ex As Exception
 
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.DEFAULT, Now, _
-                                    AccessLog.AccessLog.enmMessageLevel.FATAL, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, _
+                                    AccessLog.AccessLog.enmMessageLevel.ERR, _
                                     Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, _
                                     "", "")
             ' Logged as FATAL, then rethrown with the method name appended to the message.
@@ -189,8 +189,8 @@ Public Class frmEasySupport
 
         Catch ex As Exception
 
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.DEFAULT, Now, _
-                                AccessLog.AccessLog.enmMessageLevel.FATAL, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, _
+                                AccessLog.AccessLog.enmMessageLevel.ERR, _
                                 Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, _
                                 "", "")
             Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -217,8 +217,8 @@ Public Class frmEasySupport
 
         Catch ex As Exception
 
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.DEFAULT, Now, _
-                                   AccessLog.AccessLog.enmMessageLevel.FATAL, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, _
+                                   AccessLog.AccessLog.enmMessageLevel.ERR, _
                                    Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, _
                                    "", "")
             Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -297,8 +297,8 @@ Public Class frmEasySupport
                                                         "RI", System.Environment.UserName, False, errMessage) = False Then
 
                     ' ログ出力
-                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.DEFAULT, Now, _
-                                        AccessLog.AccessLog.enmMessageLevel.FATAL, _
+                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, _
+                                        AccessLog.AccessLog.enmMessageLevel.ERR, _
                                         Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", errMessage, "", "")
 
                     Exit Sub

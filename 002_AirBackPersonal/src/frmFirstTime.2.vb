@@ -51,7 +51,7 @@ Partial Public Class frmFirstTime
                 Me.btnAccessVector.Visible = False
                 Me.btnAccessVector.Enabled = False
             End If
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Normal, Now, AccessLog.AccessLog.enmMessageLevel.Information, Me.Name, MethodInfo.GetCurrentMethod.Name, Nothing, Nothing, Nothing, "", "初回設定ウィザード開始", "", "")    'ログに出力
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.Information, Me.Name, MethodInfo.GetCurrentMethod.Name, Nothing, Nothing, Nothing, "", "初回設定ウィザード開始", "", "")    'ログに出力
 
             Dim strVersion, strFileVersion As String
             strVersion = ""
@@ -142,7 +142,7 @@ Partial Public Class frmFirstTime
         Catch ex As Exception
             ' Any failure above is logged and shown, but the form still opens with whatever was
             ' initialised before the error.
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Normal, Now, AccessLog.AccessLog.enmMessageLevel.Trouble, Me.Name, MethodInfo.GetCurrentMethod.Name, Nothing, Nothing, Nothing, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodInfo.GetCurrentMethod.Name, Nothing, Nothing, Nothing, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1401]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -200,7 +200,7 @@ Partial Public Class frmFirstTime
 
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Normal, Now, AccessLog.AccessLog.enmMessageLevel.Trouble, Me.Name, MethodInfo.GetCurrentMethod.Name, Nothing, Nothing, Nothing, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodInfo.GetCurrentMethod.Name, Nothing, Nothing, Nothing, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1402]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -211,7 +211,7 @@ Partial Public Class frmFirstTime
     End Sub
 
     Private Sub btnEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnd.Click
-        _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Normal, Now, AccessLog.AccessLog.enmMessageLevel.Information, Me.Name, MethodInfo.GetCurrentMethod.Name, Nothing, Nothing, Nothing, "", "初回設定ウィザード中断", "", "")    'ログに出力
+        _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.Information, Me.Name, MethodInfo.GetCurrentMethod.Name, Nothing, Nothing, Nothing, "", "初回設定ウィザード中断", "", "")    'ログに出力
         ' Settings are saved here as well as in FormClosing, which still runs on Close.
         My.Settings.Save()
         Me.Close()

@@ -56,7 +56,7 @@ Partial Public Class frmFirstTime
 ' and there is no retry limit. OK jumps back here to delete again.
 lblRetry:
                         If System.IO.Directory.Exists(AddFolderSlash(WorkPath)) Then
-                            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.BackupSystem, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Recovery, _
+                            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
                                                 System.Reflection.MethodBase.GetCurrentMethod.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", _
                                                 "初回ウィザード既存バックアップ削除実行", "", "")
                             'バックアップデータ削除
@@ -78,7 +78,7 @@ lblRetry:
                             Exit Sub
                         End If
 
-                        _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.BackupSystem, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Recovery, _
+                        _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
                                           Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", _
                                           "初回設定ウィザード完了", "", "")
                         ' Set before Me.Close(), because Close raises the closing events at once.
@@ -133,7 +133,7 @@ lblRetry:
             ' visible page stays the same.
             ChangePanel(_ePage)
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.BackupSystem, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
                                 Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", _
                                 ex.Message, "", "")
 
@@ -177,7 +177,7 @@ lblRetry:
 
             DialogCont.Dispose()
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.BackupSystem, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
                                 Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", _
                                 ex.Message, "", "")
 
@@ -201,7 +201,7 @@ lblRetry:
 
             CheckNodes(TreeViewSelect.Nodes(0), bChecked2)
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.BackupSystem, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
                                 Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", _
                                 ex.Message, "", "")
 
@@ -234,7 +234,7 @@ lblRetry:
             End Select
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.BackupSystem, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
                                 Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", _
                                 ex.Message, "", "")
 
@@ -251,7 +251,7 @@ lblRetry:
             ChgNodesChecked(e.Node)
             ChgParentNodeChecked(e.Node)
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.BackupSystem, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
                                 Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", _
                                 ex.Message, "", "")
 
@@ -263,12 +263,12 @@ lblRetry:
         Try
             ' The OS file list node is found by its display text. Image 8 is shown when it is
             ' collapsed and 7 when it is expanded.
-            If e.Node.Text = BackupKind(DumpBackupKind(enmBackupKind.OSFileList)) Then
+            If e.Node.Text = BackupKind(DumpBackupKind(enmBackupKind.FolderAtc)) Then
                 e.Node.ImageIndex = 8
                 e.Node.SelectedImageIndex = 8
             End If
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.BackupSystem, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
                                 Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", _
                                 ex.Message, "", "")
 
@@ -278,12 +278,12 @@ lblRetry:
 
     Private Sub TreeViewSelect_AfterExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeViewSelect.AfterExpand
         Try
-            If e.Node.Text = BackupKind(DumpBackupKind(enmBackupKind.OSFileList)) Then
+            If e.Node.Text = BackupKind(DumpBackupKind(enmBackupKind.FolderAtc)) Then
                 e.Node.ImageIndex = 7
                 e.Node.SelectedImageIndex = 7
             End If
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.BackupSystem, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
                                 Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", _
                                 ex.Message, "", "")
 
@@ -311,7 +311,7 @@ lblRetry:
                     txtNewPasswordR.Enabled = True
             End Select
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.BackupSystem, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
                                 Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", _
                                 ex.Message, "", "")
 
@@ -400,10 +400,10 @@ lblRetry:
                             'ネットワークドライブ（ex:"Z:\"）をUNCパス（ex:"\\server_name\sharename\"）に変換
                             Dim stdUNC As enmUNCPathConnected = GetUNCPath(strDriveName, strUNC)
                             Select Case stdUNC
-                                Case enmUNCPathConnected.Scceeded
+                                Case enmUNCPathConnected.CONNECT
                                     'strUNCの値は\\server_name\optional_folder
                                     txtFolderPath.Text = strUNC & .SelectedPath.Replace(strDriveName, "")
-                                Case enmUNCPathConnected.Invalid
+                                Case enmUNCPathConnected.ERR
                                     MessageBox.Show(Me, "ドライブへ接続できません。", "AirBack 警告", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     txtFolderPath.Text = ""
                                     Exit Sub
@@ -421,7 +421,7 @@ lblRetry:
             End With
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.BackupSystem, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
                                 Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", _
                                 ex.Message, "", "")
 
@@ -440,7 +440,7 @@ lblRetry:
             Me.AddFolderNode(Me.TreeViewSelect, txtFolderPath.Text, True)
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.BackupSystem, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
                                 Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", _
                                 ex.Message, "", "")
 

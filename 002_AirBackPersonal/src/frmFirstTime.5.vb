@@ -120,7 +120,7 @@ Partial Public Class frmFirstTime
             '設定ファイル書き込み
             Dim ErrMessage As String = ""
             If Not _RdWrSettingFiles.WriteMediaSettings(0, _SettingMain, _SettingsSeparate, "RI", System.Environment.UserName, False, ErrMessage) Then
-                _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Err, Now, AccessLog.AccessLog.enmMessageLevel.Fault, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ErrMessage, "", "")
+                _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ErrMessage, "", "")
                 Return False
             End If
             CopyAirBackRestore(System.IO.Path.Combine(_SettingMain.tSeparateFile(0).BackupToFolder, "RI"))
@@ -169,10 +169,10 @@ Partial Public Class frmFirstTime
             If Not System.IO.Directory.Exists(txtFolderPath) Then Exit Sub
 
             'ノードの追加
-            pNodes = TreeViewTmp.Nodes(0).Nodes.Find(enmBackupKind.User.ToString, False)
+            pNodes = TreeViewTmp.Nodes(0).Nodes.Find(enmBackupKind.FolderAtc.ToString, False)
             If pNodes.Length = 0 Then
                 With TreeViewTmp.Nodes(0)
-                    .Nodes.Add(enmBackupKind.User.ToString, BackupKind(DumpBackupKind(enmBackupKind.User)))
+                    .Nodes.Add(enmBackupKind.FolderAtc.ToString, BackupKind(DumpBackupKind(enmBackupKind.FolderAtc)))
                     .Nodes(.Nodes.Count - 1).Checked = IsChecked
                     .Nodes(.Nodes.Count - 1).ImageIndex = 7
                     .Nodes(.Nodes.Count - 1).SelectedImageIndex = 7
@@ -189,7 +189,7 @@ Partial Public Class frmFirstTime
             End If
             TreeViewTmp.Nodes(0).Nodes(TreeViewTmp.Nodes(0).Nodes.Count - 1).Expand()
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Err, Now, AccessLog.AccessLog.enmMessageLevel.Fault, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub

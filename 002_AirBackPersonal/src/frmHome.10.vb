@@ -170,7 +170,7 @@ Partial Public Class frmHome
         Catch ex As Exception
             ' The exception is logged, then rethrown as an ApplicationException whose message
             ' carries the original text followed by this method's name.
-            _AccessLog.WriteLog(enmLogKind.Err, Now, enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
@@ -218,7 +218,7 @@ Partial Public Class frmHome
             Next
             Application.DoEvents()
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Err, Now, enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod.Name)
         End Try
 
@@ -229,7 +229,7 @@ Partial Public Class frmHome
             ControlTmp.Enabled = IsTrue
             ControlTmp.Visible = IsTrue
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Err, Now, enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
@@ -260,7 +260,7 @@ Partial Public Class frmHome
             btnComm23.Enabled = IIf(btnComm23.Text = "", False, True)
             btnComm23.Visible = IIf(btnComm23.Text = "", False, True)
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Err, Now, enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
@@ -286,7 +286,7 @@ Partial Public Class frmHome
             btnComm33.Enabled = IIf(btnComm33.Text = "", False, True)
             btnComm33.Visible = IIf(btnComm33.Text = "", False, True)
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Err, Now, enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
@@ -325,22 +325,22 @@ Partial Public Class frmHome
 
             Select Case SelectedName
                 Case CommonVB.CommonFunc.enmBackupKind.Desktop.ToString
-                    eSourceType = CommonVB.CommonFunc.enmRX77SourceType.Desktop
+                    eSourceType = CommonVB.CommonFunc.enmRX77SourceType.DT
                     strOriginalFolder = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
                     strKindName = Path.GetFileName(strOriginalFolder)
                 Case CommonVB.CommonFunc.enmBackupKind.MyDocuments.ToString
-                    eSourceType = CommonVB.CommonFunc.enmRX77SourceType.MyDocuments
+                    eSourceType = CommonVB.CommonFunc.enmRX77SourceType.MD
                     strOriginalFolder = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
                     strKindName = CommonVB.CommonFunc.BackupKind(1)
                 Case CommonVB.CommonFunc.enmBackupKind.MyMusic.ToString
-                    eSourceType = CommonVB.CommonFunc.enmRX77SourceType.MyMusic
+                    eSourceType = CommonVB.CommonFunc.enmRX77SourceType.MM
                     strOriginalFolder = Environment.GetFolderPath(Environment.SpecialFolder.MyMusic)
                     strKindName = CommonVB.CommonFunc.BackupKind(2)
                 Case CommonVB.CommonFunc.enmBackupKind.MyPictures.ToString
-                    eSourceType = CommonVB.CommonFunc.enmRX77SourceType.MyPictures
+                    eSourceType = CommonVB.CommonFunc.enmRX77SourceType.MP
                     strOriginalFolder = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
                     strKindName = CommonVB.CommonFunc.BackupKind(3)
-                Case CommonVB.CommonFunc.enmBackupKind.Folder.ToString
+                Case CommonVB.CommonFunc.enmBackupKind.FolderAtc.ToString
                     If eRX77SourceTypeFoler = CommonVB.CommonFunc.enmRX77SourceType.None Then
                         Select Case True
                             ' cmbSetHide is read at the visible combo's SelectedIndex to get
@@ -348,15 +348,15 @@ Partial Public Class frmHome
                             ' the sets in the same order, and a set must be selected. For a
                             ' Folder backup, the source type is taken from whichever target
                             ' base, Drive or Network, appears inside FolderFrom.
-                            Case InStr(FolderFrom, modCommon.GetTargetBase(CommonVB.CommonFunc.enmRX77SourceType.Drive, _SettingMain.tSeparateFile(CInt(cmbSetHide.Items(cmbSelBackupSet.SelectedIndex))).BackupToFolder) & GetGenerationString()) > 0
-                                eSourceType = CommonVB.CommonFunc.enmRX77SourceType.Drive
-                            Case InStr(FolderFrom, modCommon.GetTargetBase(CommonVB.CommonFunc.enmRX77SourceType.Network, _SettingMain.tSeparateFile(CInt(cmbSetHide.Items(cmbSelBackupSet.SelectedIndex))).BackupToFolder) & GetGenerationString()) > 0
-                                eSourceType = CommonVB.CommonFunc.enmRX77SourceType.Network
+                            Case InStr(FolderFrom, modCommon.GetTargetBase(CommonVB.CommonFunc.enmRX77SourceType.LD, _SettingMain.tSeparateFile(CInt(cmbSetHide.Items(cmbSelBackupSet.SelectedIndex))).BackupToFolder) & GetGenerationString()) > 0
+                                eSourceType = CommonVB.CommonFunc.enmRX77SourceType.LD
+                            Case InStr(FolderFrom, modCommon.GetTargetBase(CommonVB.CommonFunc.enmRX77SourceType.NP, _SettingMain.tSeparateFile(CInt(cmbSetHide.Items(cmbSelBackupSet.SelectedIndex))).BackupToFolder) & GetGenerationString()) > 0
+                                eSourceType = CommonVB.CommonFunc.enmRX77SourceType.NP
                         End Select
                     Else
                         eSourceType = eRX77SourceTypeFoler
                     End If
-                Case CommonVB.CommonFunc.enmBackupKind.Mail.ToString, CommonVB.CommonFunc.enmBackupKind.Favorites.ToString
+                Case CommonVB.CommonFunc.enmBackupKind.Mailer.ToString, CommonVB.CommonFunc.enmBackupKind.Browser.ToString
                     MsgBox("ありえない")
                     Return eRet
                 Case Else
@@ -403,7 +403,7 @@ Partial Public Class frmHome
                                 strSearchFolder = Path.GetDirectoryName(strPathFrom)
                             Else
                                 Select Case eSourceType
-                                    Case CommonVB.CommonFunc.enmRX77SourceType.Network
+                                    Case CommonVB.CommonFunc.enmRX77SourceType.NP
                                         ' Prefixing "\" to the part after strTargetBase turns
                                         ' a stored "\srv\data" into the UNC path "\\srv\data".
                                         ' The search folder collapses the doubled backslash
@@ -411,7 +411,7 @@ Partial Public Class frmHome
                                         ' where the copy sits in the backup.
                                         strFolderTo = "\" & FolderFrom.Replace(strTargetBase, "")
                                         strSearchFolder = strTargetBase & strFolderTo.Replace("\\", "\")
-                                    Case CommonVB.CommonFunc.enmRX77SourceType.Drive
+                                    Case CommonVB.CommonFunc.enmRX77SourceType.LD
                                         strFolderTo = FolderLblHit
                                         ' The drive's colon is dropped to match the backup
                                         ' layout, so "C:\data" is searched as
@@ -446,9 +446,9 @@ Partial Public Class frmHome
                                 strPathTo = FolderTo
                             Else
                                 Select Case eSourceType
-                                    Case CommonVB.CommonFunc.enmRX77SourceType.Network
+                                    Case CommonVB.CommonFunc.enmRX77SourceType.NP
                                         strPathTo = "\" & FolderFrom.Replace(strTargetBase, "")
-                                    Case CommonVB.CommonFunc.enmRX77SourceType.Drive
+                                    Case CommonVB.CommonFunc.enmRX77SourceType.LD
                                         strPathTo = FolderLblHit
                                         ' For the Drive type the destination is rebuilt from
                                         ' the part of FolderFrom after strTargetBase. The
@@ -514,7 +514,7 @@ Partial Public Class frmHome
 
             eRet = modCommon.enmRetMakeList.OK
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Err, Now, enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             eRet = modCommon.enmRetMakeList.NG
         Finally
             ' The Finally block runs on every return path, so the progress dialog is closed

@@ -67,7 +67,7 @@ Partial Public Class frmHome
                         ' returns NG with an empty list.
                         Return modCommon.enmRetMakeList.NG
 
-                    Case enmBackupKind.Favorite.ToString, enmBackupKind.MailerBroer.ToString
+                    Case enmBackupKind.Browser.ToString, enmBackupKind.Mailer.ToString
 
 
                         srcType = modCommon.ChgRx77SourceType(Lvi.Tag.ToString)
@@ -75,7 +75,7 @@ Partial Public Class frmHome
                         MailCompress = IO.Path.Combine(FolderTo, CommonVB.CommonFunc.GetMailerBrowerName(Lvi.Tag.ToString, 0))
 
                         Select Case srcType
-                            Case enmRX77SourceType.MailerBrowerOther
+                            Case enmRX77SourceType.IE
 
                                 If IsTemporaryFolder = False Then
                                     ' When restoring in place, the target is the parent of the
@@ -116,7 +116,7 @@ Partial Public Class frmHome
                                 End If
                         End Select
 
-                    Case enmBackupKind.Drive.ToString
+                    Case enmBackupKind.FolderAtc.ToString
 
                         driveLetter = modCommon.GetDriveKind(Lvi.Text)
                         dirToCompress = modCommon.GetTargetBase(driveLetter, _SettingMain.tSeparateFile(IndexSettingMain).BackupToFolder) & GetGenerationString()
@@ -129,7 +129,7 @@ Partial Public Class frmHome
                         objectname = Lvi.Text
 
                         Select Case driveLetter
-                            Case enmRX77SourceType.DriveLocal
+                            Case enmRX77SourceType.LD
                                 ' A local drive "D:" becomes "\D" and is appended to the
                                 ' generation folder. Substring needs at least two characters,
                                 ' otherwise the exception ends in NG.
@@ -137,7 +137,7 @@ Partial Public Class frmHome
                                     objectname = objectname.Replace(":", "")
                                 End If
                                 objectname = "\" & objectname
-                            Case enmRX77SourceType.DriveNetwork
+                            Case enmRX77SourceType.NP
                                 ' "\\server\share" becomes "\server\share"; Replace acts on every
                                 ' "\\" in the text, not just the leading one.
                                 If objectname.Substring(0, 2) = "\\" Then
@@ -154,7 +154,7 @@ Partial Public Class frmHome
         Catch ex As Exception
             ' Any exception is logged and turned into NG; the Finally block closes the progress
             ' dialog on every return path, including cancel.
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Err, Now, AccessLog.AccessLog.enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Return modCommon.enmRetMakeList.NG
         Finally
             If Prog IsNot Nothing Then
@@ -201,14 +201,14 @@ Partial Public Class frmHome
                     Case CommonVB.CommonFunc.enmBackupKind.System.ToString
                         Sourcekind = enmRX77SourceType.SYSTEM1
                     Case CommonVB.CommonFunc.enmBackupKind.Mailer.ToString
-                        Sourcekind = enmRX77SourceType.OUTLOOK
+                        Sourcekind = enmRX77SourceType.OL
                     Case CommonVB.CommonFunc.enmBackupKind.Browser.ToString
-                        Sourcekind = enmRX77SourceType.INTER_EXPLORER
-                    Case CommonVB.CommonFunc.enmBackupKind.Drive.ToString
+                        Sourcekind = enmRX77SourceType.IE
+                    Case CommonVB.CommonFunc.enmBackupKind.FolderAtc.ToString
                         ' For a drive node, the kind comes from lblHit, not from the item, so
                         ' every checked item gets the same kind.
                         Sourcekind = modCommon.GetDriveKind(Me.lblHit.Text)
-                    Case CommonVB.CommonFunc.enmBackupKind.Favorite.ToString, CommonVB.CommonFunc.enmBackupKind.MailerBroer.ToString
+                    Case CommonVB.CommonFunc.enmBackupKind.Browser.ToString, CommonVB.CommonFunc.enmBackupKind.Mailer.ToString
                         'ありえない
                         MsgBox("ありえない")
                 End Select
@@ -226,9 +226,9 @@ Partial Public Class frmHome
                         If FolderName.Substring(0, 1) = "\" Then
                             FolderName = FolderName.Substring(1, FolderName.Length - 1)
                         End If
-                    Case CommonVB.CommonFunc.enmBackupKind.Drive.ToString
+                    Case CommonVB.CommonFunc.enmBackupKind.FolderAtc.ToString
                         'ドライブの場合
-                        If Sourcekind = enmRX77SourceType.DriveNetwork Then
+                        If Sourcekind = enmRX77SourceType.NP Then
                             FolderName = "\" & System.IO.Path.Combine(Me.lblFolderKeep.Text.Replace(FolderName, ""), Lvi.Text) & "\"
                         Else
                             FolderName = System.IO.Path.Combine(Me.lblFolderKeep.Text.Replace(FolderName, ""), Lvi.Text)
@@ -245,7 +245,7 @@ Partial Public Class frmHome
                             BackupObject = aBS.BackupObject(0).ToString
                         End If
 
-                    Case CommonVB.CommonFunc.enmBackupKind.Favorite.ToString, CommonVB.CommonFunc.enmBackupKind.MailerBroer.ToString
+                    Case CommonVB.CommonFunc.enmBackupKind.Browser.ToString, CommonVB.CommonFunc.enmBackupKind.Mailer.ToString
                         'ありえない
                         MsgBox("ありえない")
                 End Select
@@ -281,7 +281,7 @@ Partial Public Class frmHome
 
             Return modCommon.enmRetMakeList.OK
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Err, Now, AccessLog.AccessLog.enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Return modCommon.enmRetMakeList.NG
         Finally
             If Prog IsNot Nothing Then
@@ -323,10 +323,10 @@ Partial Public Class frmHome
                         ' Login and System sets return OK at the first checked item and add
                         ' nothing.
                         Return modCommon.enmRetMakeList.OK
-                    Case CommonVB.CommonFunc.enmBackupKind.Favorite.ToString, CommonVB.CommonFunc.enmBackupKind.MailerBroer.ToString
+                    Case CommonVB.CommonFunc.enmBackupKind.Browser.ToString, CommonVB.CommonFunc.enmBackupKind.Mailer.ToString
                         srcType = modCommon.ChgRx77SourceType(Lvi.Tag.ToString)
                         FolderNames = modCommon.GetTargetBase(srcType, _SettingMain.tSeparateFile(CInt(Me.cmbSetHide.Items.Item(Me.cmbSelBackupSet.SelectedIndex))).BackupToFolder) & GetGenerationString()
-                    Case CommonVB.CommonFunc.enmBackupKind.Drive.ToString
+                    Case CommonVB.CommonFunc.enmBackupKind.FolderAtc.ToString
                         srcType = modCommon.GetDriveKind(Lvi.Text)
                         ' For drives, Tag holds the folder path to delete.
                         FolderNames = Lvi.Tag.ToString
@@ -351,7 +351,7 @@ Partial Public Class frmHome
 
             Return modCommon.enmRetMakeList.OK
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Err, Now, AccessLog.AccessLog.enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Return modCommon.enmRetMakeList.NG
         Finally
             If Prog IsNot Nothing Then
@@ -403,7 +403,7 @@ EndProcess:
 
             'XPの場合フラットスタイルにする
             Select Case GetOsVersion()
-                Case enmOsKind.WinXp
+                Case enmOsKind.WindowsXpOrOther
                     ' Failures while styling the buttons are ignored so the icon panel still
                     ' opens.
                     Try
@@ -427,7 +427,7 @@ EndProcess:
             End Select
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Err, Now, AccessLog.AccessLog.enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message & ControlChars.CrLf & System.Reflection.MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub
@@ -496,7 +496,7 @@ EndProcess:
             Next
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Err, Now, AccessLog.AccessLog.enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message & ControlChars.CrLf & System.Reflection.MethodBase.GetCurrentMethod.Name)
         Finally
             cfiname = Nothing
@@ -571,7 +571,7 @@ EndProcess:
             End If
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Err, Now, AccessLog.AccessLog.enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message & ControlChars.CrLf & System.Reflection.MethodBase.GetCurrentMethod.Name)
         End Try
     End Sub

@@ -77,7 +77,7 @@ Partial Public Class frmHome
             Me.ResumeLayout()
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.Operation, Now, enmMessageLevel.ErrorHigh, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            modAirBack._AccessLog.WriteLog(enmLogKind.Operation, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             ' The error is logged, then rethrown with the method name appended; callers must
             ' handle ApplicationException.
             Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodInfo.GetCurrentMethod().Name)
@@ -196,7 +196,7 @@ Partial Public Class frmHome
             ' Slots 0–5 are the fixed kinds. Mail kinds are never queued. Inactive slots and slots
             ' whose SecurityMode didn't change are skipped.
             For ii As Integer = 0 To 5
-                If tSetAfter.tSetting(ii).BackupKind = enmBackupKind.ReceiveMail Or tSetAfter.tSetting(ii).BackupKind = enmBackupKind.SendMail Then
+                If tSetAfter.tSetting(ii).BackupKind = enmBackupKind.Mailer Or tSetAfter.tSetting(ii).BackupKind = enmBackupKind.Mailer Then
                     Continue For
                 End If
                 If tSetAfter.tSetting(ii).IsDoAct = False Then
@@ -210,11 +210,11 @@ Partial Public Class frmHome
                     Case enmBackupKind.Alladdin
                         listDelete.Add(enmRX77SourceType.StartUpFolder.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.StartUpFolder, PathBackup))
                     Case enmBackupKind.Bookmark
-                        listDelete.Add(enmRX77SourceType.FireFoxFolder.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.FireFoxFolder, PathBackup))
+                        listDelete.Add(enmRX77SourceType.FF.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.FF, PathBackup))
                     Case enmBackupKind.Addressbook
                         listDelete.Add(enmRX77SourceType.AlaadinFolder.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.AlaadinFolder, PathBackup))
                     Case enmBackupKind.Thunderbird
-                        listDelete.Add(enmRX77SourceType.ThunderBirdFolder.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.ThunderBirdFolder, PathBackup))
+                        listDelete.Add(enmRX77SourceType.TB.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.TB, PathBackup))
                 End Select
             Next ii
 
@@ -231,9 +231,9 @@ Partial Public Class frmHome
                     ' any other path the DeskTopFolder base. A first path shorter than two
                     ' characters makes Substring throw, which goes to the Catch.
                     If tSetAfter.tSetting(jj).BackupObject(0).Substring(0, 2) = "\\" Then
-                        listDelete.Add(enmRX77SourceType.MyDocumentsFolder.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.MyDocumentsFolder, PathBackup))
+                        listDelete.Add(enmRX77SourceType.NP.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.NP, PathBackup))
                     Else
-                        listDelete.Add(enmRX77SourceType.DeskTopFolder.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.DeskTopFolder, PathBackup))
+                        listDelete.Add(enmRX77SourceType.LD.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.LD, PathBackup))
                     End If
                 Next jj
             Next ii
@@ -244,7 +244,7 @@ Partial Public Class frmHome
             Return False
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.Operation, Now, enmMessageLevel.ErrorHigh, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            modAirBack._AccessLog.WriteLog(enmLogKind.Operation, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodInfo.GetCurrentMethod().Name)
         End Try
 
@@ -255,7 +255,7 @@ Partial Public Class frmHome
         Dim TotalSize As Long
 
         Try
-            modAirBack._AccessLog.WriteLog(enmLogKind.Operation, Now, enmMessageLevel.MakeSure, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, 0, 0, 0, "", "設定変更によるバックアップ先削除実行", "", "")
+            modAirBack._AccessLog.WriteLog(enmLogKind.Operation, Now, enmMessageLevel.INFORMATION, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, 0, 0, 0, "", "設定変更によるバックアップ先削除実行", "", "")
             ' DoEvents runs waiting window messages before the form is disabled for the whole
             ' delete.
             System.Windows.Forms.Application.DoEvents()
@@ -265,7 +265,7 @@ Partial Public Class frmHome
             TotalCount = 0
             modAirBack._RestoreOrDelete = New RestoreOrDelete
             ' listDelete uses the format built by CheckSecurityOptionChanged.
-            modAirBack._RestoreOrDelete.DoAction(RestoreOrDelete.enmActModeUI.ModeDelete, listDelete, Me, tSepFile, False, True, TotalSize, TotalCount, True, True, False, True)
+            modAirBack._RestoreOrDelete.DoAction(RestoreOrDelete.enmActModeUI.Delete, listDelete, Me, tSepFile, False, True, TotalSize, TotalCount, True, True, False, True)
             If modAirBack._RestoreOrDelete Is Nothing = False Then
                 modAirBack._RestoreOrDelete.Dispose()
             End If
@@ -274,7 +274,7 @@ Partial Public Class frmHome
             Me.Enabled = True
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.Operation, Now, enmMessageLevel.ErrorHigh, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            modAirBack._AccessLog.WriteLog(enmLogKind.Operation, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodInfo.GetCurrentMethod().Name)
         End Try
     End Sub
@@ -318,14 +318,14 @@ Partial Public Class frmHome
             Dim nKindWork As CommonVB.CommonFunc.enmRX77SourceType
 
             Select Case selectedKind
-                Case CInt(enmBackupKind.SendMail), CInt(enmBackupKind.ReceiveMail)
+                Case CInt(enmBackupKind.Mailer), CInt(enmBackupKind.Mailer)
                     '受信、送信メールの項目選択された場合、世代は
                     '最上位のフォルダの世代を調べればOKとする
                     nYearMin = -1 : nYearMax = -1
                     ' cmbSetHide holds the settings index for each entry of cmbSelBackupSet, so
                     ' both lists must stay aligned.
                     For jj As Integer = 0 To _SettingsSeparate(CInt(cmbSetHide.Items(cmbSelBackupSet.SelectedIndex))).tSetting(selectedKind).BackupObject.Count - 1
-                        nKindWork = enmRX77SourceType.NoDefine
+                        nKindWork = enmRX77SourceType.None
                         nKindWork = CommonVB.CommonFunc.GetRx77SourceTypeMailorBrowser(_SettingsSeparate(CInt(cmbSetHide.Items(cmbSelBackupSet.SelectedIndex))).tSetting(selectedKind).BackupObject.Item(jj))
 
                         ' The backupBase parameter is replaced for each object. The result is the
@@ -367,12 +367,12 @@ Partial Public Class frmHome
                     ' generation wins.
                     For jj As Integer = 0 To 1
                         '「マイドキュメント」または「デスクトップ」フォルダを選択
-                        nKindWork = enmRX77SourceType.NoDefine
+                        nKindWork = enmRX77SourceType.None
                         Select Case jj
                             Case 0
-                                nKindWork = enmRX77SourceType.DeskTopFolder
+                                nKindWork = enmRX77SourceType.LD
                             Case 1
-                                nKindWork = enmRX77SourceType.MyDocumentsFolder
+                                nKindWork = enmRX77SourceType.NP
                         End Select
 
                         backupBase = GetTargetBase(nKindWork, _SettingMain.tSeparateFile(CInt(cmbSetHide.Items(cmbSelBackupSet.SelectedIndex))).BackupToFolder)
@@ -429,7 +429,7 @@ Partial Public Class frmHome
 
             Exit Function
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.Operation, Now, enmMessageLevel.ErrorHigh, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            modAirBack._AccessLog.WriteLog(enmLogKind.Operation, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1543]", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Function
         End Try
@@ -473,7 +473,7 @@ Partial Public Class frmHome
             For ii = 0 To _SettingMain.tSeparateFile.Count - 1
                 _RdWrSettingFiles.LicenceKey = _LicenceKey
                 If _RdWrSettingFiles.WriteMediaSettings(ii, _SettingMain, _SettingsSeparate, "RI", Environment.UserName, False, ErrMsg) = False Then
-                    _AccessLog.WriteLog(enmLogKind.Operation, Now, enmMessageLevel.ErrorHigh, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, 0, 0, 0, "", ErrMsg, "", "")
+                    _AccessLog.WriteLog(enmLogKind.Operation, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, 0, 0, 0, "", ErrMsg, "", "")
                     Exit Sub
                 End If
             Next ii

@@ -56,9 +56,9 @@ Partial Public Class frmHome
                 e.Cancel = True
             End If
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.ApplicationErr, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                 Now, _
-                                AccessLog.AccessLog.enmMessageLevel.CriticalError, _
+                                AccessLog.AccessLog.enmMessageLevel.ERR, _
                                 Me.Name, _
                                 System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", _
                                 ex.Message, "", "")

@@ -50,7 +50,7 @@ Partial Public Class frmHome
                 Me.btnAccessVector.Visible = False
             End If
 
-            _AccessLog.WriteLog(enmLogKind.UPD, Now, enmMessageLevel.INFO, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", "ノーマル画面表示", "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.INFORMATION, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", "ノーマル画面表示", "", "")
 
             ' Registered once here in Load, so the handler is not attached twice.
             AddHandler My.Settings.SettingChanging, AddressOf Settings_SettingChanging
@@ -96,7 +96,7 @@ Partial Public Class frmHome
             Me.ResumeLayout()
 
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.UPD, Now, enmMessageLevel.fERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1501]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -180,7 +180,7 @@ DETECT_CHANGED:
             ' and hide a change.
             _lstDrive = CType(_lstChgDrives.Clone, String())    'エージェントからの情報に更新
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.UPD, Now, enmMessageLevel.fERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             ' Rethrown with the method name appended, after logging, so the caller handles the
             ' error.
             Throw New ApplicationException(ex.Message & vbNewLine & System.Reflection.MethodBase.GetCurrentMethod().Name)    '呼び出し元でエラー処理をする
@@ -214,14 +214,14 @@ DETECT_CHANGED:
                 Case 1      '日付
                     sysDate = ListViewItemComparer.enmSortItem.FullDate
                 Case Else
-                    sysDate = ListViewItemComparer.enmSortItem.Other    'その他の項目
+                    sysDate = ListViewItemComparer.enmSortItem.strText    'その他の項目
             End Select
             ' Assigning the sorter sorts the list at once.
             CType(sender, ListView).ListViewItemSorter = New ListViewItemComparer(e.Column, _ListViewSortOrder, sysDate)
             'ソートが完了したとき、ListViewItemSorterをnullに戻しておくとよい
             CType(sender, ListView).ListViewItemSorter = Nothing
         Catch ex As System.Exception
-            _AccessLog.WriteLog(enmLogKind.UPD, Now, enmMessageLevel.fERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1502]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -370,7 +370,7 @@ DETECT_CHANGED:
             Me.ResumeLayout()
             '編集内容を反映させる（多重処理高速化）
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.UPD, Now, enmMessageLevel.fERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1503]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -384,7 +384,7 @@ DETECT_CHANGED:
         Try
             ManagePanels.SelectedPanel = ManagedPanel1
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.UPD, Now, enmMessageLevel.fERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1504]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -480,7 +480,7 @@ DETECT_CHANGED:
                     End If
             End Select
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.UPD, Now, enmMessageLevel.fERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1505]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -538,7 +538,7 @@ DETECT_CHANGED:
             End If
             ManagePanels.SelectedPanel = ManagedPanel4   'リストア設定及び削除画面の表示
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.UPD, Now, enmMessageLevel.fERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1506]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -602,7 +602,7 @@ DETECT_CHANGED:
                     _isOptionChanged(3) = False         'パネル変更有無を初期化（パネル別）
             End Select
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.UPD, Now, enmMessageLevel.fERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1507]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -643,7 +643,7 @@ DETECT_CHANGED:
                     PrepareLogOperation()
             End Select
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.UPD, Now, enmMessageLevel.fERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1508]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -673,7 +673,7 @@ DETECT_CHANGED:
             'リストの表示を更新
             ListViewRestore1.Refresh()
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.UPD, Now, enmMessageLevel.fERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1509]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' Runs on both early exits as well, so the dialog is disposed after every click.
@@ -710,7 +710,7 @@ DETECT_CHANGED:
                     btnCommon_Click(btnSupport, e)
             End Select
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.UPD, Now, enmMessageLevel.fERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1510]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

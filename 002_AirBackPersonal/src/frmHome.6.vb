@@ -37,7 +37,7 @@ Partial Public Class frmHome
             End Select
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.PG操作ログ, Now, AccessLog.AccessLog.enmMessageLevel.エラー, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1511]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -70,7 +70,7 @@ Partial Public Class frmHome
             End Select
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.PG操作ログ, Now, AccessLog.AccessLog.enmMessageLevel.エラー, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1512]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -129,7 +129,7 @@ Partial Public Class frmHome
             End Select
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.PG操作ログ, Now, AccessLog.AccessLog.enmMessageLevel.エラー, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1513]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -185,7 +185,7 @@ Partial Public Class frmHome
                             System.IO.File.Copy(System.IO.Path.Combine(_SetPath, _SettingMain.tSeparateFile(_IndexTabOfBackupTo).FileName), System.IO.Path.Combine(str2, _SettingMain.tSeparateFile(_IndexTabOfBackupTo).FileName))
                         End If
                     End If
-                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.PG操作ログ, Now, AccessLog.AccessLog.enmMessageLevel.情報, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, _SettingMain.tSeparateFile(_IndexTabOfBackupTo).BackupToFolder, "バックアップ先情報削除", "", "")
+                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, _SettingMain.tSeparateFile(_IndexTabOfBackupTo).BackupToFolder, "バックアップ先情報削除", "", "")
 
                     ' Old data lives under BackupToFolder\RI\<user name>. If DeleteOldBackup
                     ' fails, the handler stops before the settings file, list entry and tab are
@@ -197,7 +197,7 @@ Partial Public Class frmHome
                         str2 = System.IO.Path.Combine(str, "RI")
                         str2 = System.IO.Path.Combine(str2, Environment.UserName)
                         If System.IO.Directory.Exists(str2) Then
-                            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.PG操作ログ, Now, AccessLog.AccessLog.enmMessageLevel.情報, Reflection.MethodInfo.GetCurrentMethod.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", "初回ウィザード既存バックアップ削除実行", "", "")
+                            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Reflection.MethodInfo.GetCurrentMethod.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", "初回ウィザード既存バックアップ削除実行", "", "")
                             If Not DeleteOldBackup(str2, Me, False, False) Then
                                 Me.Cursor = Cursors.Default
                                 Exit Sub
@@ -266,14 +266,14 @@ Partial Public Class frmHome
                         ' copy, settings write and return to the main page are all skipped, so the
                         ' page stays in edit mode.
                         If _RdWrSettingFiles.WriteMediaSettings(_IndexTabOfBackupTo, _SettingMain, _SettingsSeparate, "RI", Environment.UserName, False, strMsg) = False Then
-                            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.PG操作ログ, Now, AccessLog.AccessLog.enmMessageLevel.エラー, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", strMsg, "", "")
+                            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", strMsg, "", "")
                             Return
                         End If
                         '-----------------------------------------------------------------------------------------------------
                         CopyAirBackRestore(System.IO.Path.Combine(_SettingMain.tSeparateFile(_IndexTabOfBackupTo).BackupToFolder, "RI"))
                         '-----------------------------------------------------------------------------------------------------
 
-                        _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.PG操作ログ, Now, AccessLog.AccessLog.enmMessageLevel.情報, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, _SettingMain.tSeparateFile(_IndexTabOfBackupTo).BackupToFolder, "バックアップ先情報更新", "", "")
+                        _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, _SettingMain.tSeparateFile(_IndexTabOfBackupTo).BackupToFolder, "バックアップ先情報更新", "", "")
                         _RdWrSettingFiles.Write(_SetPath, False, _SettingMain, _SettingsSeparate, -1)
 
                         If Not _SetBackupTo(_IndexTabOfBackupTo).SelectedPage(enmPageTo.MainWindow, False) Then Return
@@ -326,7 +326,7 @@ Partial Public Class frmHome
                     Application.DoEvents()
 
                     If System.IO.Directory.Exists(strOldBackup) Then
-                        _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.PG操作ログ, Now, AccessLog.AccessLog.enmMessageLevel.情報, Reflection.MethodInfo.GetCurrentMethod.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", "通常既存バックアップ削除実行", "", "")
+                        _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Reflection.MethodInfo.GetCurrentMethod.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", "通常既存バックアップ削除実行", "", "")
                         ' Old data is deleted before moving on. If the delete fails, the wizard
                         ' stays on this page.
                         If Not DeleteOldBackup(strOldBackup, Me, False, False) Then Return
@@ -380,7 +380,7 @@ Partial Public Class frmHome
                     _TabPageManagerTo(_SetBackupTo.Count - 1).Text = NewData.BackupToFolder & strAddNickName
                     _TabPageManagerTo.SelectedIndex = _TabPageManagerTo.Length - 1
 
-                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.PG操作ログ, Now, AccessLog.AccessLog.enmMessageLevel.情報, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, _SettingMain.tSeparateFile(_SetBackupTo.Count - 1).BackupToFolder, "バックアップ先情報追加", "", "")
+                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, _SettingMain.tSeparateFile(_SetBackupTo.Count - 1).BackupToFolder, "バックアップ先情報追加", "", "")
 
                     _SetBackupTo(_SetBackupTo.Count - 1).SetChanged()
 
@@ -394,7 +394,7 @@ Partial Public Class frmHome
 
             End Select
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.PG操作ログ, Now, AccessLog.AccessLog.enmMessageLevel.エラー, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1514]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -445,7 +445,7 @@ Partial Public Class frmHome
 
             End Select
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.PG操作ログ, Now, AccessLog.AccessLog.enmMessageLevel.エラー, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1515]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -482,7 +482,7 @@ Partial Public Class frmHome
 
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.PG操作ログ, Now, AccessLog.AccessLog.enmMessageLevel.エラー, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1516]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

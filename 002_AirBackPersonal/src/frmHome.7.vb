@@ -153,13 +153,13 @@ ToExit:
                     ' Drive types other than fixed, removable and network are stored as None.
                     Select Case objDrive.DriveType
                         Case IO.DriveType.Fixed
-                            _SettingsSeparate(_IndexTabOfBackupFrom).MediaType = enmMediaType.Fixed
+                            _SettingsSeparate(_IndexTabOfBackupFrom).MediaType = enmMediaType.etmHardDisk
                         Case IO.DriveType.Removable
-                            _SettingsSeparate(_IndexTabOfBackupFrom).MediaType = enmMediaType.Removable
+                            _SettingsSeparate(_IndexTabOfBackupFrom).MediaType = enmMediaType.etmUsbDisk
                         Case IO.DriveType.Network
-                            _SettingsSeparate(_IndexTabOfBackupFrom).MediaType = enmMediaType.Network
+                            _SettingsSeparate(_IndexTabOfBackupFrom).MediaType = enmMediaType.etmNet
                         Case Else
-                            _SettingsSeparate(_IndexTabOfBackupFrom).MediaType = enmMediaType.None
+                            _SettingsSeparate(_IndexTabOfBackupFrom).MediaType = enmMediaType.etmInvalid
                     End Select
 
                     '更新カウントを加算
@@ -176,7 +176,7 @@ ToExit:
                     ' this runs: no restore program copy, no deletion of old backups, no settings
                     ' save.
                     If _RdWrSettingFiles.WriteMediaSettings(_IndexTabOfBackupFrom, _SettingMain, _SettingsSeparate, "RI", Environment.UserName, False, sErr) = False Then
-                        _AccessLog.WriteLog(enmLogKind.Direct, Now, enmMessageLevel.Err _
+                        _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.Err _
                                            , Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", sErr, "", "")
                         Me.Cursor = Cursors.Default
                         Exit Sub
@@ -193,7 +193,7 @@ ToExit:
                     End If
 
                     'Access Log書き込み
-                    _AccessLog.WriteLog(enmLogKind.Direct, Now, enmMessageLevel.Inf _
+                    _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.INFORMATION _
                                         , Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0 _
                                         , _SettingMain.tSeparateFile(_IndexTabOfBackupFrom).BackupToFolder, "バックアップ元情報登録", "", "")
 
@@ -259,7 +259,7 @@ ToExit:
             ' Resets the cursor because the exception may come after the wait cursor was set.
             Me.Cursor = Cursors.Default
 
-            _AccessLog.WriteLog(enmLogKind.Direct, Now, enmMessageLevel.Err _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.Err _
                     , Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "" _
                     , ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1517]", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -316,7 +316,7 @@ ToExit:
             End If
 
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Direct, Now, enmMessageLevel.Err _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.Err _
                    , Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "" _
                    , ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1518]", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -335,7 +335,7 @@ ToExit:
             'ツリー表示報功のプレ復元の世代や場所およびファイル情報を初期化し読み込む
             DispPanel4(cmbSetHide.Items(cmbSelBackupSet.SelectedIndex))
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Direct, Now, enmMessageLevel.Err _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.Err _
                    , Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "" _
                    , ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1519]", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -397,7 +397,7 @@ ToExit:
 
 
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Direct, Now, enmMessageLevel.Err _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.Err _
                    , Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "" _
                    , ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1520]", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -451,7 +451,7 @@ ToExit:
             DispListViewRestore(Me.TreeViewRestore.SelectedNode, -1, "")
 
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Direct, Now, enmMessageLevel.Err _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.Err _
                    , Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "" _
                    , ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1521]", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -490,18 +490,18 @@ ToExit:
 
             '基準パスの取得
             Dim sBasePath As String = ""
-            Dim eSourceType As enmRX77SourceType = enmRX77SourceType.LocalDrive
+            Dim eSourceType As enmRX77SourceType = enmRX77SourceType.LD
 
             Select Case Me.TreeViewRestore.SelectedNode.Name
                 Case enmBackupKind.PersonalInformation.ToString
                     eSourceType = enmRX77SourceType.PersonalInformation
-                Case enmBackupKind.MyDocument.ToString
-                    eSourceType = enmRX77SourceType.MyDocument
+                Case enmBackupKind.MyDocuments.ToString
+                    eSourceType = enmRX77SourceType.MD
                 Case enmBackupKind.[Option].ToString
                     eSourceType = enmRX77SourceType.[Option]
                 Case enmBackupKind.InternetExplorer.ToString
-                    eSourceType = enmRX77SourceType.InternetExplorer
-                Case enmBackupKind.Any.ToString
+                    eSourceType = enmRX77SourceType.IE
+                Case enmBackupKind.FolderAtc.ToString
                     If lblHit.Text = "" Then
                         Exit Sub
                     Else
@@ -515,8 +515,8 @@ ToExit:
 
 
             '移動した場合ファイル表示にするか、フォルダ表示も含めるか
-            If (eSourceType = enmRX77SourceType.LocalDrive _
-                Or eSourceType = enmRX77SourceType.NETORKDRIVE) _
+            If (eSourceType = enmRX77SourceType.LD _
+                Or eSourceType = enmRX77SourceType.NP) _
                 AndAlso sBasePath = lblFolderKeep.Text Then
 
                 ListViewRestore1.Enabled = False
@@ -536,7 +536,7 @@ ToExit:
             '最上位パスの作成, strLFDは最上位フォルダー
             Dim strLFD As String = ""
             Select Case eSourceType
-                Case enmRX77SourceType.LocalDrive
+                Case enmRX77SourceType.LD
                     ' lblHit holds the source location. For example "C:\Data" gives the folder
                     ' C\Data under the base, "C:" gives C, and a network "\\server\share" gives
                     ' server\share.
@@ -545,7 +545,7 @@ ToExit:
                     Else
                         strLFD = System.IO.Path.Combine(sBasePath, lblHit.Text.Replace(":", ""))
                     End If
-                Case enmRX77SourceType.NETORKDRIVE
+                Case enmRX77SourceType.NP
                     strLFD = System.IO.Path.Combine(sBasePath, lblHit.Text.Replace("\\", ""))
                 Case Else
                     strLFD = sBasePath
@@ -558,25 +558,25 @@ ToExit:
             Me.ListViewRestore2.Visible = False
             '移動処理
             If strGUP.IndexOf(strLFD) >= 0 Then
-                If (eSourceType = enmRX77SourceType.LocalDrive _
-                    Or eSourceType = enmRX77SourceType.NETORKDRIVE) Then
+                If (eSourceType = enmRX77SourceType.LD _
+                    Or eSourceType = enmRX77SourceType.NP) Then
 
                     If strGUP.IndexOf(strLFD) < 0 Then
                         DispNodes(GetGenerationString, Me.TreeViewRestore.Nodes(0).Nodes(6), Me.ListViewRestore2, "")
                         Me.btnReleaseKey.Enabled = False
                     Else
                         lblFolderKeep.Text = System.IO.Path.GetDirectoryName(lblFolderKeep.Text)
-                        DispFileAndFolder(GetGenerationString, enmBackupKind.Any.ToString, lblFolderKeep.Text, Me.ListViewRestore1, "")
+                        DispFileAndFolder(GetGenerationString, enmBackupKind.FolderAtc.ToString, lblFolderKeep.Text, Me.ListViewRestore1, "")
                     End If
                 Else
                     lblFolderKeep.Text = System.IO.Path.GetDirectoryName(lblFolderKeep.Text)
-                    DispFileAndFolder(GetGenerationString, enmBackupKind.Any.ToString, lblFolderKeep.Text, Me.ListViewRestore1, "")
+                    DispFileAndFolder(GetGenerationString, enmBackupKind.FolderAtc.ToString, lblFolderKeep.Text, Me.ListViewRestore1, "")
                 End If
             Else
                 ' Outside the top folder of a drive or network source, the generation is rebuilt
                 ' and the source list is shown again in ListViewRestore2.
-                If (eSourceType = enmRX77SourceType.LocalDrive _
-                    Or eSourceType = enmRX77SourceType.NETORKDRIVE) Then
+                If (eSourceType = enmRX77SourceType.LD _
+                    Or eSourceType = enmRX77SourceType.NP) Then
 
                     Me.ResetControlGeneration()
                     SetBackupGeneration(eSourceType, GetTargetBase(eSourceType, _SettingMain.tSeparateFile(Me.cmbSetHide.Items(Me.cmbSelBackupSet.SelectedIndex)).BackupToFolder))
@@ -593,7 +593,7 @@ ToExit:
             End If
 
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Direct, Now, enmMessageLevel.Err _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.Err _
                    , Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "" _
                    , ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1522]", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -638,7 +638,7 @@ ToNext2:
 
 
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Direct, Now, enmMessageLevel.Err _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.Err _
                    , Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "" _
                    , ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1523]", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -43,7 +43,7 @@ Partial Public Class frmHome
         Catch ex As Exception
             ' Each handler logs the exception and shows it with its own M-number; nothing is
             ' rethrown.
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.uerr, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                 Now, _
                                 AccessLog.AccessLog.enmMessageLevel.err, _
                                 Me.Name, _
@@ -74,7 +74,7 @@ Partial Public Class frmHome
             frmSearch = Nothing
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.uerr, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                 Now, _
                                 AccessLog.AccessLog.enmMessageLevel.err, _
                                 Me.Name, _
@@ -163,7 +163,7 @@ Partial Public Class frmHome
             lblGeneration.Text = "最新"
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.uerr, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                 Now, _
                                 AccessLog.AccessLog.enmMessageLevel.err, _
                                 Me.Name, _
@@ -197,7 +197,7 @@ Partial Public Class frmHome
                     End If
             End Select
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.uerr, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                 Now, _
                                 AccessLog.AccessLog.enmMessageLevel.err, _
                                 Me.Name, _
@@ -230,7 +230,7 @@ Partial Public Class frmHome
 
             oFolder.Dispose()
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.uerr, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                 Now, _
                                 AccessLog.AccessLog.enmMessageLevel.err, _
                                 Me.Name, _
@@ -368,9 +368,9 @@ Partial Public Class frmHome
                         End If
                     End If
                     'ログ
-                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.uerr, _
+                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                         Now, _
-                                        AccessLog.AccessLog.enmMessageLevel.info, _
+                                        AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
                                         Me.Name, _
                                         System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", "ノーマルリストア実行", "", "")
 
@@ -452,9 +452,9 @@ Partial Public Class frmHome
                     End If
 
                     'ログ
-                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.uerr, _
+                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                         Now, _
-                                        AccessLog.AccessLog.enmMessageLevel.info, _
+                                        AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
                                         Me.Name, _
                                         System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", "ノーマル削除実行", "", "")
 
@@ -502,7 +502,7 @@ Partial Public Class frmHome
             End Select
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.uerr, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                 Now, _
                                 AccessLog.AccessLog.enmMessageLevel.err, _
                                 Me.Name, _
@@ -532,16 +532,16 @@ Partial Public Class frmHome
                     _ListViewSortOrder = SortOrder.Ascending
             End Select
 
-            Dim vSortItem As ListViewItemComparer.enmSortItem = ListViewItemComparer.enmSortItem.empty
+            Dim vSortItem As ListViewItemComparer.enmSortItem = ListViewItemComparer.enmSortItem.strText
             ' Only column 0 (name) and column 1 (date) get a comparison kind; any other column is
-            ' sorted with enmSortItem.empty.
+            ' sorted with enmSortItem.strText.
             Select Case e.Column
                 Case 0
                     'ファイル名カラム 名称
                     vSortItem = ListViewItemComparer.enmSortItem.strText
                 Case 1
                     '日付カラム 最終更新日時
-                    vSortItem = ListViewItemComparer.enmSortItem.dtDate
+                    vSortItem = ListViewItemComparer.enmSortItem.FullDate
             End Select
 
             ' Assigning ListViewItemSorter sorts the items at once. Clearing it on the next line
@@ -552,7 +552,7 @@ Partial Public Class frmHome
             ListViewRestore1.ListViewItemSorter = Nothing
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.uerr, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                 Now, _
                                 AccessLog.AccessLog.enmMessageLevel.err, _
                                 Me.Name, _
@@ -584,7 +584,7 @@ Partial Public Class frmHome
                                   "")
             End If
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.uerr, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                 Now, _
                                 AccessLog.AccessLog.enmMessageLevel.err, _
                                 Me.Name, _
@@ -620,7 +620,7 @@ Partial Public Class frmHome
             ' another node is selected.
             If TreeViewRestore.SelectedNode.Text = "任意のフォルダ" Then
                 TreeViewRestore.SelectedNode.Tag = ht.Item.Text
-                startFolder = GetTargetBase(enmRX77SourceType.Restore, _
+                startFolder = GetTargetBase(enmRX77SourceType.LD, _
                                             _SettingMain.tSeparateFile(cmbSetHide.Items(cmbSelBackupSet.SelectedIndex)).BackupToFolder)
             End If
 
@@ -658,7 +658,7 @@ Partial Public Class frmHome
                 End If
             Next
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.uerr, _
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, _
                                 Now, _
                                 AccessLog.AccessLog.enmMessageLevel.err, _
                                 Me.Name, _

@@ -36,7 +36,7 @@ Partial Public Class frmHome
             End Select
             _isOptionChanged(0) = True
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Err3, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1534]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -66,7 +66,7 @@ Partial Public Class frmHome
             fdlg.Dispose()
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Err3, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1535]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -118,7 +118,7 @@ Partial Public Class frmHome
                     Dim msg As String = ""
                     For ix As Integer = 0 To _SettingMain.tSeparateFile.Count - 1
                         If _RdWrSettingFiles.WriteMediaSettings(ix, _SettingMain, _SettingsSeparate, "RI", System.Environment.UserName, False, msg) = False Then
-                            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Err3, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", msg, "", "")
+                            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", msg, "", "")
                             Exit Sub
                         End If
                     Next
@@ -128,7 +128,7 @@ Partial Public Class frmHome
                     'メインフォームへユーザー設定のファイルが更新された旨を送る(コメンドなしなので変更なし)
                     frmStartup.SendWRF(_IndexTabOfBackupFrom, False, False)
 
-                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Trace, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", "オプション(共通設定)設定", "", "")
+                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", "オプション(共通設定)設定", "", "")
                 Case sender Is btnPanel5Cancel
                     SetCommon1Data()
                 Case sender Is btnSetProxy
@@ -146,7 +146,7 @@ Partial Public Class frmHome
             _isOptionChanged(0) = False
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Err3, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1536]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -197,7 +197,7 @@ Partial Public Class frmHome
                     Dim msg As String = ""
                     For ix As Integer = 0 To _SettingMain.tSeparateFile.Count - 1
                         If _RdWrSettingFiles.WriteMediaSettings(ix, _SettingMain, _SettingsSeparate, "RI", System.Environment.UserName, False, msg) = False Then
-                            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Err3, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", msg, "", "")
+                            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", msg, "", "")
                             Exit Sub
                         End If
                     Next
@@ -207,14 +207,14 @@ Partial Public Class frmHome
                     'メインフォームへユーザー設定のファイルが更新された旨を送る(コメンドなしなので変更なし)
                     frmStartup.SendWRF(_IndexTabOfBackupFrom, False, False)
 
-                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Trace, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", "オプション(パフォーマンス)設定", "", "")
+                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", "オプション(パフォーマンス)設定", "", "")
                 Case sender Is btnPanel7Cancel
                     SetCommon3Data()
             End Select
             _isOptionChanged(3) = False
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Err3, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1537]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -278,11 +278,11 @@ Partial Public Class frmHome
             txtNewPassword.Text = ""
             txtNewPasswordR.Text = ""
 
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Trace, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", "オプション(セキュリティ設定)設定", "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", "オプション(セキュリティ設定)設定", "", "")
             _isOptionChanged(1) = False
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Err3, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1538]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -326,7 +326,7 @@ Partial Public Class frmHome
                     picCurrentIcon.Image = CommonVB.CommonFunc.GetIconImage(".abk", My.Resources.AirBackIcon.ToBitmap, True)
                     str = Application.ExecutablePath
             End Select
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Trace, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", "オプション(アイコン設定)設定", "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", "オプション(アイコン設定)設定", "", "")
             'setting registry
             frmStartup.SetHKLMValueToRegistry("SOFTWARE\Classes\AirBack.Document\DefaultIcon default \" + ControlChars.Quote + ControlChars.Quote + _
                                                     str + ",0" + ControlChars.Quote + "\" + ControlChars.Quote)
@@ -334,7 +334,7 @@ Partial Public Class frmHome
             Dim msg As String = ""
             For ix As Integer = 0 To _SettingMain.tSeparateFile.Count - 1
                 If _RdWrSettingFiles.WriteMediaSettings(ix, _SettingMain, _SettingsSeparate, "RI", System.Environment.UserName, True, msg) = False Then
-                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Err3, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", msg, "", "")
+                    _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", msg, "", "")
                     Exit Sub
                 End If
             Next
@@ -347,7 +347,7 @@ Partial Public Class frmHome
                             "AirBack 情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Err3, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1539]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -362,14 +362,14 @@ Partial Public Class frmHome
                     ProcCommNext(btnPanel7Next, btnPanel7Prev, cmbPanel7SelectDay)
             End Select
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Err3, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1540]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
     'バックアップログコンボボックス変更
     Private Sub cmbPanel7SelectDay_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPanel7SelectDay.SelectedIndexChanged
-        DispLogBackupOrRestore(CommonVB.CommonFunc.enmLogMode.BackupLog, CDate(cmbPanel7SelectDay.Items(cmbPanel7SelectDay.SelectedIndex)))
+        DispLogBackupOrRestore(CommonVB.CommonFunc.enmLogMode.Backup, CDate(cmbPanel7SelectDay.Items(cmbPanel7SelectDay.SelectedIndex)))
     End Sub
 
     'リストアログ１つ古いor新しいボタン
@@ -382,14 +382,14 @@ Partial Public Class frmHome
                     ProcCommNext(btnPanel8Next, btnPanel8Prev, cmbPanel8SelectDay)
             End Select
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Err3, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1541]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
     'リストアログコンボボックス変更
     Private Sub cmbPanel8SelectDay_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPanel8SelectDay.SelectedIndexChanged
-        DispLogBackupOrRestore(CommonVB.CommonFunc.enmLogMode.RestoreLog, CDate(cmbPanel8SelectDay.Items(cmbPanel8SelectDay.SelectedIndex)))
+        DispLogBackupOrRestore(CommonVB.CommonFunc.enmLogMode.Restore, CDate(cmbPanel8SelectDay.Items(cmbPanel8SelectDay.SelectedIndex)))
     End Sub
 
     'バックアップ操作ログ１つ古いor新しいボタン
@@ -402,7 +402,7 @@ Partial Public Class frmHome
                     ProcCommNext(btnPanel9Next, btnPanel9Prev, cmbPanel9SelectDay)
             End Select
         Catch ex As Exception
-            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.trace, Now, AccessLog.AccessLog.enmMessageLevel.Err3, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1542]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

@@ -268,7 +268,7 @@ Public Class frmStartup
             modAirBack._AccessLog = New AccessLog.AccessLog(modAirBack._LogPath)
 
             Dim strInfoReg As String = GetRegInfo(modAirBack._eModeAct)
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.INFO, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.INFORMATION, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", "AirBack起動：" & strInfoReg, "", "")
 
@@ -440,7 +440,7 @@ Public Class frmStartup
 
             ' Any startup failure is logged and ends the process with End, which skips FormClosed
             ' and so sends no FIN.
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
             MessageBox.Show(Me, "起動できません。" & vbCrLf & ex.Message, "AirBack 警告", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -523,7 +523,7 @@ Public Class frmStartup
             Return True
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
              Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, _
              "", ex.Message, "", "")
             Return False
@@ -548,7 +548,7 @@ Public Class frmStartup
             Return True
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
              Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, _
              "", ex.Message, "", "")
             Return False
@@ -686,7 +686,7 @@ Public Class frmStartup
             End If
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
         End Try
@@ -709,14 +709,14 @@ Public Class frmStartup
             'リソースを開放する
             Me.BackgroundWorkerForMedia.Dispose()
 
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.INFO, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.INFORMATION, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", "AirBack終了", "", "")
 
             Application.Exit()
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, "frmStartup_FormClosed", 0, 0, 0,
                          "", ex.Message, "", "")
         End Try
@@ -734,7 +734,7 @@ Public Class frmStartup
             End Select
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
         Finally
@@ -845,7 +845,7 @@ Public Class frmStartup
             End While
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                             Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                             "", ex.Message, "", "")
         End Try
@@ -946,7 +946,7 @@ Public Class frmStartup
             End Select
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                         Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                         "", ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1702]", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -961,7 +961,7 @@ Public Class frmStartup
                                                  modAirBack._HostName, modAirBack._PortUiToAgent, "", False)
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
              Me.Name, "SendBAO", 0, 0, 0, _
              "", ex.Message, "", "")
             Return False
@@ -1016,7 +1016,7 @@ Public Class frmStartup
             End If
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
         Finally
@@ -1078,7 +1078,7 @@ Public Class frmStartup
             End If
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                         Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                         "", ex.Message, "", "")
         End Try
@@ -1188,7 +1188,7 @@ Public Class frmStartup
                 _RdWrSettingFiles = _
                     New ReadWriteSettingFiles.ReadWriteSettingFiles(_SetPath, _LogPath) '設定ファイル読み書きクラスをインスタンス化
 
-                _AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.INFO, _
+                _AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.INFORMATION, _
                              Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                              "", "ドライブレター変更 " & Owner & ":\→" & orgletter & ":\", "", "")
 
@@ -1240,7 +1240,7 @@ Public Class frmStartup
             End If
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                         Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                         "", ex.Message, "", "")
         Finally
@@ -1383,7 +1383,7 @@ LBL_CHECKED:
                     ' A failed write returns False at once. Earlier destinations have already been
                     ' changed in memory, and later ones keep their old letter.
                     If Not _RdWrSettingFiles.WriteMediaSettings(i, _SettingMain, _SettingsSeparate, "RI", Environment.UserName, False, strErr) Then
-                        _AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+                        _AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                             Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                             "", strErr, "", "")
                         Return False
@@ -1401,7 +1401,7 @@ LBL_CHECKED:
             Return True
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
              Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, _
              "", ex.Message, "", "")
             Return False
@@ -1416,7 +1416,7 @@ LBL_CHECKED:
             SendFIN = _ToAgent.SendMsgToAgent(ToAgent.enmSendMsg.FIN, _
                                                  modAirBack._HostName, modAirBack._PortUiToAgent, "", False)
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
              Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, _
              "", ex.Message, "", "")
             Return False
@@ -1442,7 +1442,7 @@ LBL_CHECKED:
                                                      modAirBack._HostName, modAirBack._PortUiToAgent, index.ToString("0000"), False)
             End If
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
              Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
              "", ex.Message, "", "")
             Return False
@@ -1499,7 +1499,7 @@ LBL_CHECKED:
             Me.NotifyIconAirBack.ShowBalloonTip(5000)
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                         Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                         "", ex.Message, "", "")
         End Try
@@ -1520,7 +1520,7 @@ LBL_CHECKED:
 
             Exit Sub
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                         Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                         "", ex.Message, "", "")
         End Try
@@ -1539,7 +1539,7 @@ LBL_CHECKED:
             lstLogMsg.Invoke(Work)
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
         End Try
@@ -1560,7 +1560,7 @@ LBL_CHECKED:
             _eTimerMode = enmTimerMode.ExecuteMedia
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
         End Try
@@ -1587,7 +1587,7 @@ LBL_CHECKED:
 
             Exit Sub
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                         Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                         "", ex.Message, "", "")
         End Try
@@ -1600,7 +1600,7 @@ LBL_CHECKED:
             _eTimerMode = enmTimerMode.None
             _frmMediaFind = Nothing
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
         End Try
@@ -1633,7 +1633,7 @@ LBL_CHECKED:
             End Select
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
         End Try
@@ -1754,7 +1754,7 @@ LBL_CHECKED:
             End Select
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
         End Try
@@ -1780,7 +1780,7 @@ LBL_CHECKED:
                     '据え置きメッセージ
             End Select
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
         End Try
@@ -1823,7 +1823,7 @@ LBL_CHECKED:
             Return True
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
             Throw New ApplicationException(ex.Message & vbCrLf & MethodBase.GetCurrentMethod.Name)
@@ -1854,7 +1854,7 @@ LBL_CHECKED:
 
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
             Throw New ApplicationException(ex.Message & vbCrLf & MethodBase.GetCurrentMethod.Name)
@@ -1959,7 +1959,7 @@ LBL_CHECKED:
             End If
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
             Throw New ApplicationException(ex.Message & vbCrLf & MethodBase.GetCurrentMethod.Name)
@@ -2045,7 +2045,7 @@ LBL_NEXT_BAK:
             Next
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
             Throw New ApplicationException(ex.Message & vbCrLf & MethodBase.GetCurrentMethod.Name)
@@ -2089,7 +2089,7 @@ LBL_NEXT_BAK:
             Return enmActStatus.WAIT
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
                          Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
                          "", ex.Message, "", "")
             Throw New ApplicationException(ex.Message & vbCrLf & MethodBase.GetCurrentMethod.Name)
@@ -2135,7 +2135,7 @@ LBL_NEXT_BAK:
             Me.lstLogMsg.Items.Add(Now.ToString("yyyy/MM/dd HH:mm:ss") & " " & StrMsg)
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.ERR, Now(), enmMessageLevel.ERR, _
+            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
              Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, _
              "", ex.Message, "", "")
         End Try

@@ -147,13 +147,13 @@ Module modCommon
         ' MessageLevel is compared with the enum's integer value as text, not with the letters I A
         ' W E. Anything else gives an empty string.
         Select Case MessageLevel
-            Case CInt(enmMessageLevel.level0).ToString
+            Case CInt(enmMessageLevel.INFORMATION).ToString
                 Return _AccessLog.rm.GetString("I")
-            Case CInt(enmMessageLevel.level1).ToString
+            Case CInt(enmMessageLevel.WARNNING).ToString
                 Return _AccessLog.rm.GetString("A")
-            Case CInt(enmMessageLevel.level2).ToString
+            Case CInt(enmMessageLevel.ALERT).ToString
                 Return _AccessLog.rm.GetString("W")
-            Case CInt(enmMessageLevel.level3).ToString
+            Case CInt(enmMessageLevel.ERR).ToString
                 Return _AccessLog.rm.GetString("E")
             Case Else
                 Return ""
@@ -223,20 +223,20 @@ Module modCommon
                     End If
                 End If
 
-                .Nodes.Add(enmBackupKind.MyDocument.ToString, BackupKind(enmBackupKind.MyDocument))
+                .Nodes.Add(enmBackupKind.MyDocuments.ToString, BackupKind(enmBackupKind.MyDocuments))
                 .Nodes(.Nodes.Count - 1).ImageIndex = 2
                 .Nodes(.Nodes.Count - 1).SelectedImageIndex = 2
                 If SettingS.tSetting IsNot Nothing Then
-                    If SettingS.tSetting(CInt(enmBackupKind.MyDocument)).BackupObject.Count = 1 Then
+                    If SettingS.tSetting(CInt(enmBackupKind.MyDocuments)).BackupObject.Count = 1 Then
                         '初期設定
-                        .Nodes(.Nodes.Count - 1).Tag = SettingS.tSetting(CInt(enmBackupKind.MyDocument)).BackupObject(0)
+                        .Nodes(.Nodes.Count - 1).Tag = SettingS.tSetting(CInt(enmBackupKind.MyDocuments)).BackupObject(0)
                     End If
                 End If
 
                 If _eModeAct = enmModeAct.NORMAL Then
                     ' The music node appears only on Vista and later.
                     Select Case GetOsVersion()
-                        Case enmOsKind.Win7OrLater, enmOsKind.Vista
+                        Case enmOsKind.Windows7, enmOsKind.WindowsVista
                             .Nodes.Add(enmBackupKind.MyMusic.ToString, BackupKind(enmBackupKind.MyMusic))
                             .Nodes(.Nodes.Count - 1).ImageIndex = 3
                             .Nodes(.Nodes.Count - 1).SelectedImageIndex = 3
@@ -247,16 +247,16 @@ Module modCommon
                                 End If
                             End If
                     End Select
-                    .Nodes.Add(enmBackupKind.MyPicture.ToString, BackupKind(enmBackupKind.MyPicture))
+                    .Nodes.Add(enmBackupKind.MyPictures.ToString, BackupKind(enmBackupKind.MyPictures))
                     .Nodes(.Nodes.Count - 1).ImageIndex = 4
                     .Nodes(.Nodes.Count - 1).SelectedImageIndex = 4
                     If SettingS.tSetting IsNot Nothing Then
-                        If SettingS.tSetting(CInt(enmBackupKind.MyPicture)).BackupObject.Count = 1 Then
+                        If SettingS.tSetting(CInt(enmBackupKind.MyPictures)).BackupObject.Count = 1 Then
                             '初期設定
-                            .Nodes(.Nodes.Count - 1).Tag = SettingS.tSetting(CInt(enmBackupKind.MyPicture)).BackupObject(0)
+                            .Nodes(.Nodes.Count - 1).Tag = SettingS.tSetting(CInt(enmBackupKind.MyPictures)).BackupObject(0)
                         End If
                     End If
-                    .Nodes.Add(enmBackupKind.MyMail.ToString, BackupKind(enmBackupKind.MyMail))
+                    .Nodes.Add(enmBackupKind.Mailer.ToString, BackupKind(enmBackupKind.Mailer))
                     .Nodes(.Nodes.Count - 1).ImageIndex = 5
                     .Nodes(.Nodes.Count - 1).SelectedImageIndex = 5
                     If IsOneTree Then
@@ -399,7 +399,7 @@ Module modCommon
 
                 '各設定のバックアップ種類ごとに、ノードをチェック
                 Select Case SettingS.tSetting(i).BackupKind
-                    Case enmBackupKind.DeSkTop, enmBackupKind.MyDocument, enmBackupKind.MyMusic, enmBackupKind.MyPicture '単独のノード
+                    Case enmBackupKind.DeSkTop, enmBackupKind.MyDocuments, enmBackupKind.MyMusic, enmBackupKind.MyPictures '単独のノード
                         ' Desktop, documents, music and pictures are searched through the whole
                         ' tree and need exactly one match. A missing node, such as music before
                         ' Vista, is skipped.
@@ -419,7 +419,7 @@ Module modCommon
                             For Each ChildNode In NodeRoot(0).Nodes
                                 j = 0
                                 'メールの場合：まず、何もはずしていないものとしておく
-                                If SettingS.tSetting(i).BackupKind = enmBackupKind.MyMail Then
+                                If SettingS.tSetting(i).BackupKind = enmBackupKind.Mailer Then
                                     ' Mail children default to Tag 1, so children with no match
                                     ' later read as not excluded.
                                     ChildNode.Tag = "1"
@@ -428,7 +428,7 @@ Module modCommon
                                     If ChildNode.Name = Names5 Then
                                         ChildNode.Checked = True
                                         'メールの場合
-                                        If SettingS.tSetting(i).BackupKind = enmBackupKind.MyMail Then
+                                        If SettingS.tSetting(i).BackupKind = enmBackupKind.Mailer Then
                                             ' IsNotRejectTrash runs parallel to BackupObject: item
                                             ' j belongs to folder name j. Both lists must keep the
                                             ' same length and order.
@@ -628,9 +628,9 @@ NextChild:
             ' as Device. Paths shorter than two characters throw.
             Select Case StrPath.Substring(0, 2)
                 Case "\\"
-                    Return enmRX77SourceType.NAS
+                    Return enmRX77SourceType.NP
                 Case Else
-                    Return enmRX77SourceType.Device
+                    Return enmRX77SourceType.LD
             End Select
         Catch ex As Exception
             Throw New System.ApplicationException(ex.Message & vbCrLf & _
@@ -674,9 +674,9 @@ NextChild:
             For Each NodeTmp In NodeRoot.Nodes
                 Select Case NodeTmp.Name
                     Case enmBackupKind.DeSkTop.ToString, _
-                         enmBackupKind.MyDocument.ToString, _
+                         enmBackupKind.MyDocuments.ToString, _
                          enmBackupKind.MyMusic.ToString, _
-                         enmBackupKind.MyPicture.ToString
+                         enmBackupKind.MyPictures.ToString
                         strTmp = ""
                         Select Case NodeTmp.Name
                             Case enmBackupKind.DeSkTop.ToString
@@ -685,17 +685,17 @@ NextChild:
                                 ' The stored path comes from the current user's special folder,
                                 ' not from the tree.
                                 strTmp = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
-                            Case enmBackupKind.MyDocument.ToString
+                            Case enmBackupKind.MyDocuments.ToString
                                 LOOP_POINT_Target = 1
-                                enmBackupKindTarget = enmBackupKind.MyDocument
+                                enmBackupKindTarget = enmBackupKind.MyDocuments
                                 strTmp = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
                             Case enmBackupKind.MyMusic.ToString
                                 LOOP_POINT_Target = 2
                                 enmBackupKindTarget = enmBackupKind.MyMusic
                                 strTmp = Environment.GetFolderPath(Environment.SpecialFolder.MyMusic)
-                            Case enmBackupKind.MyPicture.ToString
+                            Case enmBackupKind.MyPictures.ToString
                                 LOOP_POINT_Target = 3
-                                enmBackupKindTarget = enmBackupKind.MyPicture
+                                enmBackupKindTarget = enmBackupKind.MyPictures
                                 strTmp = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
                         End Select
                         stTmp.Initialize(enmBackupKindTarget)
@@ -744,12 +744,12 @@ NextChild:
                             End If
                         Next NodeTmp2
 
-                    Case enmBackupKind.MyMail.ToString, _
+                    Case enmBackupKind.Mailer.ToString, _
                          enmBackupKind.Browser.ToString
                         Select Case NodeTmp.Name
-                            Case enmBackupKind.MyMail.ToString
+                            Case enmBackupKind.Mailer.ToString
                                 LOOP_POINT = 4
-                                eBackupKind = enmBackupKind.MyMail
+                                eBackupKind = enmBackupKind.Mailer
                             Case enmBackupKind.Browser.ToString
                                 LOOP_POINT = 5
                                 eBackupKind = enmBackupKind.Browser
@@ -770,7 +770,7 @@ NextChild:
                                 cntChecked += 1
                                 stTmp.BackupObject.Add(NodeTmp2.Name)
                                 'メールの場合
-                                If NodeTmp.Name = enmBackupKind.MyMail.ToString Then
+                                If NodeTmp.Name = enmBackupKind.Mailer.ToString Then
                                     ' For mail, IsNotRejectTrash gets one flag per added
                                     ' BackupObject. The flag is False on the first run, True when
                                     ' the node has no Tag, and otherwise True only for Tag 1.
@@ -810,33 +810,33 @@ NextChild:
         ' Maps by position in FIX_DIR using an exact text match; any other name gives None.
         Select Case StrSrc
             Case FIX_DIR(0)
-                Return enmRX77SourceType.DeSkTop
+                Return enmRX77SourceType.LD
             Case FIX_DIR(1)
-                Return enmRX77SourceType.MyDocument
+                Return enmRX77SourceType.NP
             Case FIX_DIR(2)
-                Return enmRX77SourceType.MyMusic
+                Return enmRX77SourceType.MD
             Case FIX_DIR(3)
-                Return enmRX77SourceType.MyPicture
+                Return enmRX77SourceType.MM
             Case FIX_DIR(4)
-                Return enmRX77SourceType.MyMail
+                Return enmRX77SourceType.MP
             Case FIX_DIR(5)
-                Return enmRX77SourceType.Browser
+                Return enmRX77SourceType.DT
             Case FIX_DIR(6)
-                Return enmRX77SourceType.FolderAtc
+                Return enmRX77SourceType.OE
             Case FIX_DIR(7)
-                Return enmRX77SourceType.AirBack
+                Return enmRX77SourceType.OL
             Case FIX_DIR(8)
-                Return enmRX77SourceType.AirBackList
+                Return enmRX77SourceType.TB
             Case FIX_DIR(9)
-                Return enmRX77SourceType.MyMailSetting
+                Return enmRX77SourceType.WM
             Case FIX_DIR(10)
-                Return enmRX77SourceType.MyMailAccount
+                Return enmRX77SourceType.WL
             Case FIX_DIR(11)
-                Return enmRX77SourceType.BrowserSetting
+                Return enmRX77SourceType.BK
             Case FIX_DIR(12)
-                Return enmRX77SourceType.BrowserFavorite
+                Return enmRX77SourceType.IE
             Case FIX_DIR(13)
-                Return enmRX77SourceType.FontFolder
+                Return enmRX77SourceType.FF
             Case Else
                 Return enmRX77SourceType.None
         End Select
@@ -902,7 +902,7 @@ NextChild:
             '---------------------------------------------------------------------
 
             lstRestore.Add(eRX77SourceType.ToString & _
-                           "|" & enmKindOfLstmsg.Folder & _
+                           "|" & enmRestoreType.Folder & _
                            "|" & StartPath & "|" & _
                            RestoreFolder & "|0")
             ' The entry just added reads kind name|folder kind number|source|destination|0. The
@@ -956,7 +956,7 @@ NextChild:
                 End If
                 '-----------------------------------------------------
                 If (IsTemporaryFolder = False) And _
-                    ((eRX77SourceType = enmRX77SourceType.DeSkTop) Or (eRX77SourceType = enmRX77SourceType.MyDocument)) Then
+                    ((eRX77SourceType = enmRX77SourceType.DT) Or (eRX77SourceType = enmRX77SourceType.MD)) Then
                     ' For desktop and documents outside a temporary folder, the base is
                     ' StartPathDE, and this overrides the one-pack choice made just above.
                     If bRetRX77GetOriginalFileName Then
@@ -969,7 +969,7 @@ NextChild:
 
                 lstRestore.Add( _
                     eRX77SourceType.ToString & _
-                    "|" & enmKindOfLstmsg.File & _
+                    "|" & enmRestoreType.File & _
                     "|" & FileI.FullName & "|" & _
                     RestoreFile & "|" & _
                     IIf(bRetRX77GetOriginalFileName, "1", "0").ToString)
@@ -983,8 +983,8 @@ NextChild:
         Catch ex As Exception
             ' Any exception is logged and turned into NG; entries added before it stay in the
             ' list.
-            _AccessLog.WriteLog(enmLogKind.Debug, Now(), _
-                                enmMessageLevel.level3, _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now(), _
+                                enmMessageLevel.ERR, _
                                 "modCommon", _
                                 System.Reflection.MethodBase.GetCurrentMethod().Name, _
                                 0, 0, 0, "", ex.Message, "", "")
@@ -1060,8 +1060,8 @@ NextChild:
 
             Return True
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Debug, Now(), _
-                                enmMessageLevel.level3, _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now(), _
+                                enmMessageLevel.ERR, _
                                 "modCommon", _
                                 System.Reflection.MethodBase.GetCurrentMethod().Name, _
                                 0, 0, 0, "", ex.Message, "", "")
@@ -1102,8 +1102,8 @@ NextChild:
             IO.File.Copy(System.IO.Path.Combine(strStartPath, "AirBackRestore.exe"), System.IO.Path.Combine(copyPath, "AirBackRestore.exe"), True)
             Return True
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Debug, Now(), _
-                                enmMessageLevel.level3, _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now(), _
+                                enmMessageLevel.ERR, _
                                 "modCommon", _
                                 System.Reflection.MethodBase.GetCurrentMethod().Name, _
                                 0, 0, 0, "", ex.Message, "", "")
@@ -1189,8 +1189,8 @@ NextChild:
             End If
             Return retRestoreOrDelete
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Debug, Now(), _
-                    enmMessageLevel.level3, _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now(), _
+                    enmMessageLevel.ERR, _
                     System.Reflection.MethodBase.GetCurrentMethod().Name, _
                     System.Reflection.MethodBase.GetCurrentMethod().Name, _
                     0, 0, 0, "", ex.Message, "", "")
@@ -1234,11 +1234,11 @@ NextChild:
             '自分自身もリストへ
             If isNotDeleteStartFolder = False Then
                 ' Delete entries have three fields: an empty source kind, the list kind and the
-                ' path. The list kind is the numeric value of enmKindOfLstmsg, because the &
+                ' path. The list kind is the numeric value of enmRestoreType, because the &
                 ' operator turns an enum into its number. The start folder goes in last, after
                 ' everything inside it, so the list can be worked through in order and each folder
                 ' is already empty when its turn comes.
-                lstDelete.Add("|" & enmKindOfLstmsg.Folder & _
+                lstDelete.Add("|" & enmRestoreType.Folder & _
                               "|" & pathDel)
                 cntD += 1
                 pd.CountUp()
@@ -1246,8 +1246,8 @@ NextChild:
             pd.Message = "削除リスト作成中... " & pd.Total.ToString
             Return enmRetMakeList.OK
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Debug, Now(), _
-                                enmMessageLevel.level3, _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now(), _
+                                enmMessageLevel.ERR, _
                                 System.Reflection.MethodBase.GetCurrentMethod().Name, _
                                 System.Reflection.MethodBase.GetCurrentMethod().Name, _
                                 0, 0, 0, "", ex.Message, "", "")
@@ -1282,7 +1282,7 @@ NextChild:
                 If pd.Canceled Then
                     Return enmRetMakeList.CANCEL
                 End If
-                lstDelete.Add("|" & enmKindOfLstmsg.File & _
+                lstDelete.Add("|" & enmRestoreType.File & _
                               "|" & FiI.FullName)
                 cntF += 1
                 pd.CountUp()
@@ -1299,7 +1299,7 @@ NextChild:
                 ' of the next pass.
                 RetMake = MakeDeleteItem(DirI.FullName, pd, lstDelete, cntF, cntD)
                 '先に自分自身を終了処理として追加
-                lstDelete.Add("|" & enmKindOfLstmsg.Folder & _
+                lstDelete.Add("|" & enmRestoreType.Folder & _
                               "|" & DirI.FullName)
                 cntD += 1
                 pd.CountUp()
@@ -1308,8 +1308,8 @@ NextChild:
 
             Return RetMake
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Debug, Now(), _
-                                enmMessageLevel.level3, _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now(), _
+                                enmMessageLevel.ERR, _
                                 System.Reflection.MethodBase.GetCurrentMethod().Name, _
                                 System.Reflection.MethodBase.GetCurrentMethod().Name, _
                                 0, 0, 0, "", ex.Message, "", "")
@@ -1363,8 +1363,8 @@ NextChild:
             My.Settings.Save()
             Return True
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Debug, Now(), _
-                    enmMessageLevel.level3, _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now(), _
+                    enmMessageLevel.ERR, _
                     System.Reflection.MethodBase.GetCurrentMethod().Name, _
                     System.Reflection.MethodBase.GetCurrentMethod().Name, _
                     0, 0, 0, "", ex.Message, "", "")
@@ -1408,8 +1408,8 @@ NextChild:
             Return True
 
         Catch ex As Exception
-            _AccessLog.WriteLog(enmLogKind.Debug, Now(), _
-                    enmMessageLevel.level3, _
+            _AccessLog.WriteLog(enmLogKind.OPERATION, Now(), _
+                    enmMessageLevel.ERR, _
                     System.Reflection.MethodBase.GetCurrentMethod().Name, _
                     System.Reflection.MethodBase.GetCurrentMethod().Name, _
                     0, 0, 0, "", ex.Message, "", "")

@@ -635,8 +635,8 @@ Public Class CommonBackupSetting
             ' checked. CheckedChanged fires only when the value actually changes, so an unchecked
             ' row keeps the disabled state set at the top of this method.
             chkBox.Checked = IsCheck
-            ' Favorite items show their first path as the check box tooltip.
-            If _tDataSetting.BackupKind = CommonFunc.enmBackupKind.Favorite AndAlso _tDataSetting.BackupObject.Count > 0 Then
+            ' Folder items show their first path as the check box tooltip.
+            If _tDataSetting.BackupKind = CommonFunc.enmBackupKind.FolderAtc AndAlso _tDataSetting.BackupObject.Count > 0 Then
                 ToolTipPath.SetToolTip(chkBox, _tDataSetting.BackupObject(0))
             End If
 
@@ -686,12 +686,12 @@ Public Class CommonBackupSetting
                         End If
                     Next nLoop
                     lblChange.Text = IIf(_tDataSetting.BackupObject.Count = nCount, SetStatus(0), SetStatus(1)).ToString
-                Case CommonFunc.enmBackupKind.MyDocument
+                Case CommonFunc.enmBackupKind.MyDocuments
                     '除外設定 :ファイル・フォルダでなく、内容であるためIsRejectAllの設定状況を使用
 
 
                     Select Case CommonFunc.GetOsVersion
-                        Case CommonFunc.enmOsKind.Xp
+                        Case CommonFunc.enmOsKind.WindowsXpOrOther
                             ' On XP the default exclusion is exactly My Pictures, and the status
                             ' is blank only in that state with a non-empty backup list. AndAlso
                             ' keeps RejectFolder(0) from being read unless the count check has
@@ -700,7 +700,7 @@ Public Class CommonBackupSetting
                                                 (_tDataSetting.RejectFile.Count = 0 And _tDataSetting.RejectFolder.Count = 1) AndAlso _
                                                 _tDataSetting.RejectFolder(0) = System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyPictures), SetStatus(0), SetStatus(1)).ToString
 
-                        Case CommonFunc.enmOsKind.Vista
+                        Case CommonFunc.enmOsKind.WindowsVista
                             ' On Vista the default exclusions are My Music then My Pictures, in
                             ' that order.
                             lblChange.Text = IIf(_tDataSetting.BackupObject.Count > 0 AndAlso _

@@ -65,7 +65,7 @@ Public Class frmSelectFolderAndFile
 
             Select Case e.Column
                 Case 0
-                    sortItem = CommonVB.ListViewItemComparer.enmSortItem.Name
+                    sortItem = CommonVB.ListViewItemComparer.enmSortItem.strText
                 Case 1
                     sortItem = CommonVB.ListViewItemComparer.enmSortItem.Size
             End Select
@@ -123,18 +123,18 @@ Public Class frmSelectFolderAndFile
             ' path. FileSelect keeps its list, because DispItems reads the chosen root from entry
             ' 0. When everything is unticked, BackupObject is passed on unchanged.
             If (lstRejectFolder.Count + lstRejectFile.Count) <> ListViewExclude.Items.Count Then
-                If _tSetting.BackupKind <> CommonVB.CommonFunc.enmBackupKind.FileSelect Then
+                If _tSetting.BackupKind <> CommonVB.CommonFunc.enmBackupKind.FolderAtc Then
                     _tSetting.BackupObject.Clear()
                 End If
 
                 Select Case _tSetting.BackupKind
                     Case CommonVB.CommonFunc.enmBackupKind.Desktop
                         _tSetting.BackupObject.Add(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
-                    Case CommonVB.CommonFunc.enmBackupKind.MyDocument
+                    Case CommonVB.CommonFunc.enmBackupKind.MyDocuments
                         _tSetting.BackupObject.Add(Environment.GetFolderPath(Environment.SpecialFolder.Personal))
                     Case CommonVB.CommonFunc.enmBackupKind.MyMusic
                         _tSetting.BackupObject.Add(Environment.GetFolderPath(Environment.SpecialFolder.MyMusic))
-                    Case CommonVB.CommonFunc.enmBackupKind.MyPicture
+                    Case CommonVB.CommonFunc.enmBackupKind.MyPictures
                         _tSetting.BackupObject.Add(Environment.GetFolderPath(Environment.SpecialFolder.MyPictures))
                     Case Else
                 End Select
@@ -179,13 +179,13 @@ Public Class frmSelectFolderAndFile
                 Select Case _tSetting.BackupKind
                     Case CommonVB.CommonFunc.enmBackupKind.Desktop
                         strRootPath = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
-                    Case CommonVB.CommonFunc.enmBackupKind.MyDocument
+                    Case CommonVB.CommonFunc.enmBackupKind.MyDocuments
                         strRootPath = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
                     Case CommonVB.CommonFunc.enmBackupKind.MyMusic
                         strRootPath = Environment.GetFolderPath(Environment.SpecialFolder.MyMusic)
-                    Case CommonVB.CommonFunc.enmBackupKind.MyPicture
+                    Case CommonVB.CommonFunc.enmBackupKind.MyPictures
                         strRootPath = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
-                    Case CommonVB.CommonFunc.enmBackupKind.FileSelect
+                    Case CommonVB.CommonFunc.enmBackupKind.FolderAtc
                         ' An empty BackupObject throws here and is reported as S3105.
                         strRootPath = _tSetting.BackupObject.Item(0)
                     Case Else
@@ -259,7 +259,7 @@ Public Class frmSelectFolderAndFile
                     RejectCount += 1
                 Else
                     Select Case _tSetting.BackupKind
-                        Case CommonVB.CommonFunc.enmBackupKind.MyDocument '個人フォルダ配下にあるマイミュージックとマイピクチャは除外する
+                        Case CommonVB.CommonFunc.enmBackupKind.MyDocuments '個人フォルダ配下にあるマイミュージックとマイピクチャは除外する
                             ' This is an exact, case-sensitive comparison of full paths.
                             If (FolderInfo.FullName = Environment.GetFolderPath(Environment.SpecialFolder.MyMusic) = True) Or _
                               (FolderInfo.FullName = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures) = True) Then

@@ -161,7 +161,7 @@ Public Class SetBackupFrom
                 If Dri.DriveType = IO.DriveType.Network Then
                     Dim Strdrive As String = IO.Path.GetPathRoot(StrPath)
                     Dim StrNetPath As String = ""
-                    If CommonVB.CommonFunc.GetUNCPath(Strdrive, StrNetPath) = CommonVB.CommonFunc.enmUNCPathConnected.Login Then
+                    If CommonVB.CommonFunc.GetUNCPath(Strdrive, StrNetPath) = CommonVB.CommonFunc.enmUNCPathConnected.CONNECT Then
 
                         If StrNetPath.EndsWith("\") Then
                             StrNetPath = StrNetPath.Remove(StrNetPath.Length - 1, 1)
@@ -281,7 +281,7 @@ Public Class SetBackupFrom
                         CommonBackupSetting2.InitControl(_tMainSetting, _tSeparateSetting.tSetting(i), CommonBackupSetting2.Location, CommonVB.CommonFunc.BackupKind(1), doAct, PanelMain.BackColor, False)
                     Case 2 'Windows差分更新
                         Select Case CommonVB.CommonFunc.GetOsVersion
-                            Case CommonVB.CommonFunc.enmOsKind.VistaOrNewer
+                            Case CommonVB.CommonFunc.enmOsKind.WindowsVista
                                 CommonBackupSetting3.InitControl(_tMainSetting, _tSeparateSetting.tSetting(i), CommonBackupSetting3.Location, CommonVB.CommonFunc.BackupKind(2), doAct, PanelMain.BackColor, True)
                             Case Else
                                 CommonBackupSetting3.InitControl(_tMainSetting, _tSeparateSetting.tSetting(i), CommonBackupSetting3.Location, CommonVB.CommonFunc.BackupKind(2), doAct, PanelMain.BackColor, False)
