@@ -121,17 +121,6 @@ Partial Public Class frmHome
     Friend WithEvents btnAccessVector As System.Windows.Forms.Button
 
 #Region "Declare/Enum"
-    ''' <summary>
-    ''' The values are fixed explicitly, so reordering the members keeps each number, but any code
-    ''' that stores or casts these modes as integers depends on 0 to 4 staying as they are.
-    ''' </summary>
-    Enum enmScrMode
-        Panel = 0
-        Detail = 1
-        Icon = 2
-        Preview = 3
-        Hidden = 4
-    End Enum
 
     ''' <summary>
     ''' These start at the zero value of their enmPage enums until they are assigned.

@@ -1893,7 +1893,7 @@ LBL_CHECKED:
             iniName = IO.Path.Combine(strFolderBase, iniName)
 
             '上書きコピーして更新
-            Dim iniNameOrg As String = Application.ExecutablePath.ToLower.Replace("exe", "ini")
+            Dim iniNameOrg As String = IO.Path.ChangeExtension(Application.ExecutablePath, "ini")
             If Not System.IO.File.Exists(iniName) Then
                 System.IO.File.Copy(iniNameOrg, iniName, True)
             End If

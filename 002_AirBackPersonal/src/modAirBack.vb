@@ -7,7 +7,14 @@ Module modAirBack
         NORMAL = 1
     End Enum
 
-    Public _FirstPoint As Point
+    ''' <summary>Values of My.Settings.ActMode: the form the program opens with.</summary>
+    Public Enum enmActFrm
+        ActivationForm = 0
+        EasyForm = 1
+        HomeForm = 2
+    End Enum
+
+    Public _FirstPoint As New Point(-1, -1)
 
     'Create Setting management
     Public _RdWrSettingFiles As ReadWriteSettingFiles.ReadWriteSettingFiles
