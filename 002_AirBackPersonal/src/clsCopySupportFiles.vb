@@ -1,5 +1,4 @@
 Imports System.IO
-Imports AirBackSupport.InterfaceSupportFileCollector
 
 ''' <summary>
 ''' Gathers support files into a folder that already exists: the ini file itself, the folder named

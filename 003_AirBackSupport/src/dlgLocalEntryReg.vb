@@ -101,7 +101,7 @@ Public Class dlgLocalEntryReg
         If ((e.KeyChar < "0"c Or "9"c < e.KeyChar) And _
             (e.KeyChar < "A"c Or "Z"c < e.KeyChar) And _
             (e.KeyChar < "a"c Or "z"c < e.KeyChar) And _
-            (e.KeyChar <> System.ChrW(System.Windows.Forms.Keys.Back))) Then
+            (e.KeyChar <> ChrW(System.Windows.Forms.Keys.Back))) Then
             e.Handled = True
         End If
     End Sub
