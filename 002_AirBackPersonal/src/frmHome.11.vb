@@ -555,7 +555,7 @@ EndProcess:
                     .InitControl(BDrives, _TimeOut, False, False)
                     .Parent = Me._TabPageManagerTo(_TabPageManagerTo.Length - 1)
 
-                    .SelectedPage(Global.SetBackupTo.SetBackupTo.enmPage.Folder, False)
+                    .SelectedPage(Global.SetBackupTo.SetBackupTo.enmPage.Confirm, False)
                     .Left = 8
                     .Top = 6
                 End With

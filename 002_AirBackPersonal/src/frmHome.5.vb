@@ -421,7 +421,7 @@ DETECT_CHANGED:
                     TabBackupFrom.TabPages.Clear()          'バックアップ先設定画面変数(TabBackupFrom)内容の初期化
                     Call _TabPageManagerFrom.RemoveAllTabPage()
                     'ボタンの状態を初期化
-                    SetButtonSet3(SetBackupFrom.SetBackupFrom.enmPage.Panel0)
+                    SetButtonSet3(SetBackupFrom.SetBackupFrom.enmPage.Next1)
 
                     'バックアップ先をコントロールに反映
                     If (_SettingMain.tSeparateFile Is Nothing) Then
@@ -459,7 +459,7 @@ DETECT_CHANGED:
                     Call _TabPageManagerTo.RemoveAllTabPage()
 
                     'ボタンの状態を初期化
-                    SetButtonSet2(SetBackupTo.SetBackupTo.enmPage.Panel0)
+                    SetButtonSet2(SetBackupTo.SetBackupTo.enmPage.Confirm)
 
                     'バックアップ先をコントロールに反映
                     SetPanelBackupTo(_SetBackupTo, _SettingMain.tSeparateFile)

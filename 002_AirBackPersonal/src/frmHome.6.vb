@@ -80,8 +80,8 @@ Partial Public Class frmHome
     Private Sub btnComm21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnComm21.Click
         Try
             Select Case eButtonSet2
-                Case enmPageTo.MainWindow    'メイン画面
-                    Call SetButtonSet2(enmPageTo.SetBackupTo_Request)
+                Case enmPageTo.Confirm    'メイン画面
+                    Call SetButtonSet2(enmPageTo.Add1)
 
                     'Tabを追加
                     Call AddTabForBackupTo()
@@ -95,33 +95,33 @@ Partial Public Class frmHome
                     ' at 293 stops it, and stepping back at 127 starts it again.
                     tmrWatch.Enabled = True
 
-                Case enmPageTo.EditBackupTo, enmPageTo.SelectBackupToDelChecked, enmPageTo.SetBackupTo_Request
+                Case enmPageTo.Edit, enmPageTo.Delete, enmPageTo.Add1
                     MsgBox("ありえない")
 
-                Case enmPageTo.SetBackupToManual_Middle     '設定中
+                Case enmPageTo.Add2     '設定中
                     '-----------------------------------------------------
-                    If _SetBackupTo(_SetBackupTo.Count - 1).SelectedPage(enmPageTo.SetBackupTo_Request, False) = False Then Return
+                    If _SetBackupTo(_SetBackupTo.Count - 1).SelectedPage(enmPageTo.Add1, False) = False Then Return
                     'ボタンを初期化
-                    Call SetButtonSet2(enmPageTo.SetBackupTo_Request)
+                    Call SetButtonSet2(enmPageTo.Add1)
 
                     ProgressStep1.StepBack()
 
                     tmrWatch.Enabled = True
                     '-----------------------------------------------------
-                Case enmPageTo.SetBackupToManual_Folder     '設定中
+                Case enmPageTo.Add3     '設定中
                     '-----------------------------------------------------
-                    If _SetBackupTo(_SetBackupTo.Count - 1).SelectedPage(enmPageTo.SetBackupToManual_Middle, False) = False Then Return
+                    If _SetBackupTo(_SetBackupTo.Count - 1).SelectedPage(enmPageTo.Add2, False) = False Then Return
                     'ボタンを初期化
-                    Call SetButtonSet2(enmPageTo.SetBackupToManual_Middle)
+                    Call SetButtonSet2(enmPageTo.Add2)
 
                     ProgressStep1.StepBack()
                     '-----------------------------------------------------
 
-                Case enmPageTo.SetBackupToManual_Drive      'ドライブモード
+                Case enmPageTo.Add4      'ドライブモード
                     '-----------------------------------------------------
-                    If _SetBackupTo(_SetBackupTo.Count - 1).SelectedPage(enmPageTo.SetBackupToManual_Folder, False) = False Then Return
+                    If _SetBackupTo(_SetBackupTo.Count - 1).SelectedPage(enmPageTo.Add3, False) = False Then Return
                     'ボタンを初期化
-                    Call SetButtonSet2(enmPageTo.SetBackupToManual_Folder)
+                    Call SetButtonSet2(enmPageTo.Add3)
 
                     ProgressStep1.StepBack()
                     '-----------------------------------------------------
@@ -140,20 +140,20 @@ Partial Public Class frmHome
         Dim str2 As String
         Try
             Select Case eButtonSet2
-                Case enmPageTo.MainWindow    'メイン画面
+                Case enmPageTo.Confirm    'メイン画面
                     ' The tab chosen here is kept and reused when the edit is confirmed, even if
                     ' the selection changes later.
                     _IndexTabOfBackupTo = TabBackupTo.SelectedIndex
 
-                    If _SetBackupTo(_IndexTabOfBackupTo).SelectedPage(enmPageTo.EditBackupTo, False) = False Then Return
+                    If _SetBackupTo(_IndexTabOfBackupTo).SelectedPage(enmPageTo.Edit, False) = False Then Return
                     'ボタンを初期化
-                    Call SetButtonSet2(enmPageTo.EditBackupTo)
+                    Call SetButtonSet2(enmPageTo.Edit)
 
                     _TabPageManagerTo.ChangeOneVisible(_IndexTabOfBackupTo)
 
                     _SetBackupTo(_IndexTabOfBackupTo).SetChanged()
 
-                Case enmPageTo.SelectBackupToDelChecked     '選択中削除
+                Case enmPageTo.Delete     '選択中削除
                     If MessageBox.Show(Me, "バックアップ先情報の削除を行います。", "AirBack 確認", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Cancel Then Return
 
                     Me.Cursor = Cursors.WaitCursor
@@ -210,7 +210,7 @@ Partial Public Class frmHome
                     End If
 
                     'ボタンを初期化
-                    Call SetButtonSet2(enmPageTo.MainWindow)
+                    Call SetButtonSet2(enmPageTo.Confirm)
                     ' The list, the tab pages and tSeparateFile share one index. All three are
                     ' removed at _IndexTabOfBackupTo so the remaining destinations stay aligned.
                     _SetBackupTo.RemoveAt(_IndexTabOfBackupTo)
@@ -249,7 +249,7 @@ Partial Public Class frmHome
 
                     Me.Cursor = Cursors.Default
 
-                Case enmPageTo.EditBackupTo    '変更中
+                Case enmPageTo.Edit    '変更中
                     If MessageBox.Show(Me, "バックアップ先情報の変更を行います。", "AirBack 確認", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Cancel Then Return
 
                     ' If the input check fails, nothing is saved and the edit page stays open.
@@ -276,7 +276,7 @@ Partial Public Class frmHome
                         _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, _SettingMain.tSeparateFile(_IndexTabOfBackupTo).BackupToFolder, "バックアップ先情報更新", "", "")
                         _RdWrSettingFiles.Write(_SetPath, False, _SettingMain, _SettingsSeparate, -1)
 
-                        If Not _SetBackupTo(_IndexTabOfBackupTo).SelectedPage(enmPageTo.MainWindow, False) Then Return
+                        If Not _SetBackupTo(_IndexTabOfBackupTo).SelectedPage(enmPageTo.Confirm, False) Then Return
 
                         _SetBackupTo(_IndexTabOfBackupTo).SetChanged()
 
@@ -286,7 +286,7 @@ Partial Public Class frmHome
                         ' result.
                         _TabPageManagerTo(_IndexTabOfBackupTo).Text = _SettingMain.tSeparateFile(_IndexTabOfBackupTo).BackupToFolder & strNickName
 
-                        Call SetButtonSet2(enmPageTo.MainWindow)
+                        Call SetButtonSet2(enmPageTo.Confirm)
 
                         _TabPageManagerTo.ChangeAllVisible()
                         _TabPageManagerTo.SelectedIndex = _IndexTabOfBackupTo
@@ -296,15 +296,15 @@ Partial Public Class frmHome
                         End If
                     End If
 
-                Case enmPageTo.SetBackupTo_Request  '設定中（バックアップ設定要求）
+                Case enmPageTo.Add1  '設定中（バックアップ設定要求）
                     tmrWatch.Enabled = False
 
-                    If _SetBackupTo(_SetBackupTo.Count - 1).SelectedPage(enmPageTo.SetBackupToManual_Middle, False) = False Then Return
-                    Call SetButtonSet2(enmPageTo.SetBackupToManual_Middle)
+                    If _SetBackupTo(_SetBackupTo.Count - 1).SelectedPage(enmPageTo.Add2, False) = False Then Return
+                    Call SetButtonSet2(enmPageTo.Add2)
 
                     ProgressStep1.StepUp()
 
-                Case enmPageTo.SetBackupToManual_Middle     '設定中
+                Case enmPageTo.Add2     '設定中
                     Dim j As Integer
                     '同一のバックアップ先が既に使用されていないか確認
                     For j = 0 To _SetBackupTo.Count - 2
@@ -332,18 +332,18 @@ Partial Public Class frmHome
                         If Not DeleteOldBackup(strOldBackup, Me, False, False) Then Return
                     End If
 
-                    If _SetBackupTo(_SetBackupTo.Count - 1).SelectedPage(enmPageTo.SetBackupToManual_Folder, False) = False Then Return
-                    Call SetButtonSet2(enmPageTo.SetBackupToManual_Folder)
+                    If _SetBackupTo(_SetBackupTo.Count - 1).SelectedPage(enmPageTo.Add3, False) = False Then Return
+                    Call SetButtonSet2(enmPageTo.Add3)
 
                     ProgressStep1.StepUp()
 
-                Case enmPageTo.SetBackupToManual_Folder     '設定中
-                    If _SetBackupTo(_SetBackupTo.Count - 1).SelectedPage(enmPageTo.SetBackupToManual_Drive, False) = False Then Return
-                    Call SetButtonSet2(enmPageTo.SetBackupToManual_Drive)
+                Case enmPageTo.Add3     '設定中
+                    If _SetBackupTo(_SetBackupTo.Count - 1).SelectedPage(enmPageTo.Add4, False) = False Then Return
+                    Call SetButtonSet2(enmPageTo.Add4)
 
                     ProgressStep1.StepUp()
 
-                Case enmPageTo.SetBackupToManual_Drive      'ドライブモード
+                Case enmPageTo.Add4      'ドライブモード
                     If MessageBox.Show(Me, "バックアップ先の追加を行います。", "AirBack 確認", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Cancel Then Return
 
                     Dim NewData As ReadWriteSettingFiles.ReadWriteSettingFiles.typSeparateFile = _SetBackupTo(_SetBackupTo.Count - 1).GetAddData
@@ -387,8 +387,8 @@ Partial Public Class frmHome
                     ProgressStep1.StepInit()
                     ProgressStep1.Visible = False
 
-                    Call SetButtonSet2(enmPageTo.MainWindow)
-                    _SetBackupTo(TabBackupTo.SelectedIndex).SelectedPage(enmPageTo.MainWindow, False)
+                    Call SetButtonSet2(enmPageTo.Confirm)
+                    _SetBackupTo(TabBackupTo.SelectedIndex).SelectedPage(enmPageTo.Confirm, False)
 
                     MessageBox.Show(Me, "引き続きバックアップ元の設定を行ってください。", "AirBack 情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
@@ -402,27 +402,27 @@ Partial Public Class frmHome
         Dim i As Integer
         Try
             Select Case eButtonSet2
-                Case enmPageTo.MainWindow    'メイン画面
+                Case enmPageTo.Confirm    'メイン画面
                     _IndexTabOfBackupTo = TabBackupTo.SelectedIndex
 
-                    Call SetButtonSet2(enmPageTo.SelectBackupToDelChecked)
-                    If _SetBackupTo(_IndexTabOfBackupTo).SelectedPage(enmPageTo.SelectBackupToDelChecked, False) = False Then Return
+                    Call SetButtonSet2(enmPageTo.Delete)
+                    If _SetBackupTo(_IndexTabOfBackupTo).SelectedPage(enmPageTo.Delete, False) = False Then Return
                     _TabPageManagerTo.ChangeOneVisible(_IndexTabOfBackupTo)
 
                 ' Canceling edit or delete returns every destination page to the main page, not
                 ' only the selected one.
-                Case enmPageTo.EditBackupTo, enmPageTo.SelectBackupToDelChecked
+                Case enmPageTo.Edit, enmPageTo.Delete
                     For i = 0 To _SetBackupTo.Count - 1
-                        _SetBackupTo(i).SelectedPage(enmPageTo.MainWindow, True)
+                        _SetBackupTo(i).SelectedPage(enmPageTo.Confirm, True)
                     Next
 
-                    Call SetButtonSet2(enmPageTo.MainWindow)
+                    Call SetButtonSet2(enmPageTo.Confirm)
                     _TabPageManagerTo.ChangeAllVisible()
 
                     '-------------
                     _TabPageManagerTo.SelectedIndex = _IndexTabOfBackupTo
                     '-------------
-                Case enmPageTo.SetBackupTo_Request, enmPageTo.SetBackupToManual_Middle, enmPageTo.SetBackupToManual_Folder, enmPageTo.SetBackupToManual_Drive
+                Case enmPageTo.Add1, enmPageTo.Add2, enmPageTo.Add3, enmPageTo.Add4
                     ' Canceling the wizard clears every list item and tab. The panels are then
                     ' rebuilt from the saved tSeparateFile entries, so the unsaved new destination
                     ' is discarded.
@@ -434,7 +434,7 @@ Partial Public Class frmHome
                     TabBackupTo.TabPages.Clear()
                     _TabPageManagerTo.RemoveAllTabPage()
 
-                    Call SetButtonSet2(enmPageTo.MainWindow)
+                    Call SetButtonSet2(enmPageTo.Confirm)
                     Call SetPanelBackupTo(_SetBackupTo, _SettingMain.tSeparateFile)
                     ProgressStep1.StepInit()
                     ProgressStep1.Visible = False
@@ -458,20 +458,20 @@ Partial Public Class frmHome
         Try
 
 
-            ' Each source page steps back exactly one page: Request to MainWindow, Folder to
-            ' Request, Word to Folder, Name to Word.
+            ' Each source page steps back exactly one page: Next2 to Next1, Next3 to Next2, Next4 to
+            ' Next3, Next5 to Next4.
             Select Case eButtonSet3
-                Case enmPageFrom.MainWindow
+                Case enmPageFrom.Next1
                     MsgBox("ありえない")
                     Exit Sub
-                Case enmPageFrom.SetBackupFrom_Request
-                    ePage = enmPageFrom.MainWindow
-                Case enmPageFrom.NowSelectFolder
-                    ePage = enmPageFrom.SetBackupFrom_Request
-                Case enmPageFrom.NowSelectFolder_Word
-                    ePage = enmPageFrom.NowSelectFolder
-                Case enmPageFrom.NowSelectFolder_Name
-                    ePage = enmPageFrom.NowSelectFolder_Word
+                Case enmPageFrom.Next2
+                    ePage = enmPageFrom.Next1
+                Case enmPageFrom.Next3
+                    ePage = enmPageFrom.Next2
+                Case enmPageFrom.Next4
+                    ePage = enmPageFrom.Next3
+                Case enmPageFrom.Next5
+                    ePage = enmPageFrom.Next4
             End Select
 
             ' If the page change is refused, the buttons and progress stay as they are.

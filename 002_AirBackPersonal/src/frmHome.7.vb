@@ -11,7 +11,7 @@ Partial Public Class frmHome
     ''' <summary>
     ''' Next button of the backup-source wizard. eButtonSet3 holds the current page. Each case
     ''' checks that page, moves the selected source's wizard forward and advances the progress bar.
-    ''' The P4CopyTarget case saves everything and returns to the home screen.
+    ''' The Next5 case saves everything and returns to the home screen.
     ''' </summary>
     Private Sub btnComm32_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnComm32.Click
         Try
@@ -19,7 +19,7 @@ Partial Public Class frmHome
             Me.PanelRestore1.SuspendLayout()
 
             Select Case eButtonSet3
-                Case SetBackupFrom.SetBackupFrom.enmPage.P0Init
+                Case SetBackupFrom.SetBackupFrom.enmPage.Next1
                     'インデックスを保持
                     If _IndexTabOfBackupFrom < 0 Then
                         ' The tab index is captured only on entering the wizard, and a negative
@@ -30,18 +30,18 @@ Partial Public Class frmHome
                     End If
 
                     'ページ-1へ
-                    If _SetBackupFrom(_IndexTabOfBackupFrom).SelectedPage(SetBackupFrom.SetBackupFrom.enmPage.P1Schedule) = False Then
+                    If _SetBackupFrom(_IndexTabOfBackupFrom).SelectedPage(SetBackupFrom.SetBackupFrom.enmPage.Next2) = False Then
                         MessageBox.Show(Me, "すべての項目が除外されているものがあります。", "AirBack 注意", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Exit Sub
                     End If
                     'ボタンを（１）の状態にする
-                    SetButtonSet3(SetBackupFrom.SetBackupFrom.enmPage.P1Schedule)
+                    SetButtonSet3(SetBackupFrom.SetBackupFrom.enmPage.Next2)
                     '対象となるタブページの表示・非表示を制御する
                     _TabPageManagerFrom.ChangeOneVisible(_IndexTabOfBackupFrom)
                     'プログレス：フォーム下部バックアッププログレス
                     ProgressStep2.StepUp()
 
-                Case SetBackupFrom.SetBackupFrom.enmPage.P1Schedule
+                Case SetBackupFrom.SetBackupFrom.enmPage.Next2
                     'チェック演算関数
                     If CheckSchedule(_IndexTabOfBackupFrom) = False Then
                         MessageBox.Show(Me, "バックアップ方式にスケジュールが選択されていますが、" & vbCrLf _
@@ -50,35 +50,35 @@ Partial Public Class frmHome
                     End If
 
                     'ページ-2へ
-                    If _SetBackupFrom(_IndexTabOfBackupFrom).SelectedPage(SetBackupFrom.SetBackupFrom.enmPage.P2BackupTo) = False Then
+                    If _SetBackupFrom(_IndexTabOfBackupFrom).SelectedPage(SetBackupFrom.SetBackupFrom.enmPage.Next3) = False Then
                         Exit Sub
                     End If
                     'ボタンを（２）の状態にする
-                    SetButtonSet3(SetBackupFrom.SetBackupFrom.enmPage.P2BackupTo)
+                    SetButtonSet3(SetBackupFrom.SetBackupFrom.enmPage.Next3)
                     'プログレス：フォーム下部バックアッププログレス
                     ProgressStep2.StepUp()
 
-                Case SetBackupFrom.SetBackupFrom.enmPage.P2BackupTo
+                Case SetBackupFrom.SetBackupFrom.enmPage.Next3
                     'ページ-3へ
-                    If _SetBackupFrom(_IndexTabOfBackupFrom).SelectedPage(SetBackupFrom.SetBackupFrom.enmPage.P3Check) = False Then
+                    If _SetBackupFrom(_IndexTabOfBackupFrom).SelectedPage(SetBackupFrom.SetBackupFrom.enmPage.Next4) = False Then
                         Exit Sub
                     End If
                     'ボタンを（３）の状態にする
-                    SetButtonSet3(SetBackupFrom.SetBackupFrom.enmPage.P3Check)
+                    SetButtonSet3(SetBackupFrom.SetBackupFrom.enmPage.Next4)
                     'プログレス：フォーム下部バックアッププログレス
                     ProgressStep2.StepUp()
 
-                Case SetBackupFrom.SetBackupFrom.enmPage.P3Check
+                Case SetBackupFrom.SetBackupFrom.enmPage.Next4
                     'ページ-4へ
-                    If _SetBackupFrom(_IndexTabOfBackupFrom).SelectedPage(SetBackupFrom.SetBackupFrom.enmPage.P4CopyTarget) = False Then
+                    If _SetBackupFrom(_IndexTabOfBackupFrom).SelectedPage(SetBackupFrom.SetBackupFrom.enmPage.Next5) = False Then
                         Exit Sub
                     End If
                     'ボタンを（４）の状態にする
-                    SetButtonSet3(SetBackupFrom.SetBackupFrom.enmPage.P4CopyTarget)
+                    SetButtonSet3(SetBackupFrom.SetBackupFrom.enmPage.Next5)
                     'プログレス：フォーム下部バックアッププログレス
                     ProgressStep2.StepUp()
 
-                Case SetBackupFrom.SetBackupFrom.enmPage.P4CopyTarget
+                Case SetBackupFrom.SetBackupFrom.enmPage.Next5
                     ' At least one entry must be checked. The loop jumps to ToExit on the first
                     ' checked entry; otherwise the warning shows and nothing is saved.
                     Dim bChk() As Boolean = _SetBackupFrom(_IndexTabOfBackupFrom).GetChecked
@@ -219,12 +219,12 @@ ToExit:
                     frmStartup.SendWRF(_IndexTabOfBackupFrom, False, False)
 
                     'ページ-0へ
-                    If _SetBackupFrom(_IndexTabOfBackupFrom).SelectedPage(SetBackupFrom.SetBackupFrom.enmPage.P0Init) = False Then
+                    If _SetBackupFrom(_IndexTabOfBackupFrom).SelectedPage(SetBackupFrom.SetBackupFrom.enmPage.Next1) = False Then
                         Me.Cursor = Cursors.Default
                         Exit Sub
                     End If
                     'ボタンを初期状態にする
-                    SetButtonSet3(SetBackupFrom.SetBackupFrom.enmPage.P0Init)
+                    SetButtonSet3(SetBackupFrom.SetBackupFrom.enmPage.Next1)
                     'すべてのタブページを表示
                     _TabPageManagerFrom.ChangeAllVisible()
                     ' Reselects the edited source once all tabs are shown again.
@@ -291,7 +291,7 @@ ToExit:
             _TabPageManagerFrom.RemoveAllTabPage()
 
             'ボタンつくる
-            SetButtonSet3(SetBackupFrom.SetBackupFrom.enmPage.P0Init)
+            SetButtonSet3(SetBackupFrom.SetBackupFrom.enmPage.Next1)
 
             'バックアップ元が１つもない場合
             If _SettingMain.tSeparateFile Is Nothing Then
