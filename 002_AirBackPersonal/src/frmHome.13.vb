@@ -62,7 +62,7 @@ Partial Public Class frmHome
             With sbt1
                 .InitControl(CommonVB.SingletonDrives.GetInstance(), _TimeOut, True, False)
                 .Parent = Me._TabPageManagerTo(_TabPageManagerTo.Length - 1)
-                .SelectedPage(Global.SetBackupTo.SetBackupTo.enmPage.SetBackupTo_Request, False)
+                .SelectedPage(Global.SetBackupTo.SetBackupTo.enmPage.Add1, False)
                 .Left = 8
                 .Top = 6
                 .Visible = True
