@@ -7,15 +7,6 @@ Imports System.Windows.Forms
 Imports AirBackSupport
 Imports Xunit
 
-' TODO lead: use AirBackPersonal.clsCopySupportFiles once 002 builds
-Friend Class TestSupportFileCollector
-    Implements InterfaceSupportFileCollector
-
-    Public Function CopySupportFiles(ByVal dstDir As String, ByVal iniFile As String) As Boolean Implements InterfaceSupportFileCollector.CopySupportFiles
-        File.Copy(iniFile, Path.Combine(dstDir, Path.GetFileName(iniFile)))
-        Return True
-    End Function
-End Class
 
 ''' <summary>
 ''' The support panel against the support server stand-in, started in-process on a free port that
@@ -39,7 +30,12 @@ Public Class SupportTests
         _server = New SupportServer.Server(_port, Path.Combine(_dir, "server"))
         _server.Start()
         _ini = Path.Combine(_dir, "AirBackPersonal.ini")
-        File.WriteAllText(_ini, "[Support]" & vbCrLf & "server=http://127.0.0.1:" & _port & "/" & vbCrLf)
+        Directory.CreateDirectory(Path.Combine(_dir, "set"))
+        Directory.CreateDirectory(Path.Combine(_dir, "log"))
+        File.WriteAllText(Path.Combine(_dir, "set", "common.cfg"), "")
+        File.WriteAllText(Path.Combine(_dir, "log", "op_20261215.log"), "")
+        File.WriteAllText(_ini, "[Support]" & vbCrLf & "server=http://127.0.0.1:" & _port & "/" & vbCrLf & _
+                          "[Folder]" & vbCrLf & "Set=" & Path.Combine(_dir, "set") & vbCrLf & "Log=" & Path.Combine(_dir, "log") & vbCrLf)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -118,7 +114,7 @@ Public Class SupportTests
         Using host As New Form, panel As New userControlSupport
             host.Controls.Add(panel)
             host.Show()
-            panel.SetSupportFileCollector = New TestSupportFileCollector
+            panel.SetSupportFileCollector = New AirBackPersonal.clsCopySupportFiles
             Init(panel)
             WithDialogs(host, Sub(f)
                                   If TypeOf f Is dlgAfterMakeSupportData Then shown = Find(f, "lblMain").Text
@@ -131,6 +127,8 @@ Public Class SupportTests
         Assert.StartsWith("サポート番号：" & Path.GetFileNameWithoutExtension(stored(0)), shown)
         Using zip As ZipArchive = ZipFile.OpenRead(stored(0))
             Assert.Contains(zip.Entries, Function(entry) entry.Name = "AirBackPersonal.ini")
+            Assert.Contains(zip.Entries, Function(entry) entry.Name = "common.cfg")
+            Assert.Contains(zip.Entries, Function(entry) entry.Name = "op_20261215.log")
         End Using
     End Sub
 
