@@ -198,8 +198,8 @@ Public Class frmEasyBackup
                     Dim stDriveRoot As String = System.IO.Path.GetPathRoot(.SelectedPath)
                     drFolder = New System.IO.DriveInfo(stDriveRoot)
                     'バックアップ元に指定できないもの
-                    If (.SelectedPath.ToUpper = System.Environment.GetEnvironmentVariable("SystemDrive").ToUpper + "\" Or _
-                        .SelectedPath.ToUpper = System.Environment.GetEnvironmentVariable("windir").ToUpper Or _
+                    If (.SelectedPath.ToUpper = (System.Environment.GetEnvironmentVariable("SystemDrive") & "").ToUpper + "\" Or _
+                        .SelectedPath.ToUpper = (System.Environment.GetEnvironmentVariable("windir") & "").ToUpper Or _
                         .SelectedPath.ToUpper = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles).ToUpper) _
                     Then
                         MessageBox.Show(Me, "指定されたバックアップ元は許可されていません。" & vbCrLf & "別のドライブまたはフォルダを選択してください。", "AirBack 確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

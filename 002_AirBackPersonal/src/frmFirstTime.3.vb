@@ -386,8 +386,8 @@ lblRetry:
                     ' Compared as whole strings, ignoring case. Only the system drive root (for
                     ' example "C:\"), the Windows folder itself and Program Files itself are
                     ' refused. Their subfolders pass this test.
-                    ElseIf .SelectedPath.ToUpper = Environment.GetEnvironmentVariable("SystemDrive").ToUpper & "\" _
-                        Or .SelectedPath.ToUpper = Environment.GetEnvironmentVariable("windir").ToUpper _
+                    ElseIf .SelectedPath.ToUpper = (Environment.GetEnvironmentVariable("SystemDrive") & "").ToUpper & "\" _
+                        Or .SelectedPath.ToUpper = (Environment.GetEnvironmentVariable("windir") & "").ToUpper _
                         Or .SelectedPath.ToUpper = System.Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles).ToUpper Then
                         MessageBox.Show(Me, "指定されたバックアップ元は許可されていません。" & vbCrLf & "別のドライブまたはフォルダを選択してください。", "AirBack 確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub

@@ -520,7 +520,7 @@ Partial Public Class frmFirstTime
             For ixPanel3 = 0 To _DispDriveInfo.Count - 1
                 ' SystemDrive has no trailing backslash, so "C:" becomes "C:\" before the
                 ' case-insensitive match. Only the first matching row is disabled.
-                If _DispDriveInfo(ixPanel3).GetLogicalDrive.ToUpper = Environment.GetEnvironmentVariable("SystemDrive").ToUpper & "\" Then
+                If _DispDriveInfo(ixPanel3).GetLogicalDrive.ToUpper = (Environment.GetEnvironmentVariable("SystemDrive") & "").ToUpper & "\" Then
                     _DispDriveInfo(ixPanel3).Enabled = False
                     IsSelDrive = ixPanel3
                     Exit For

@@ -1658,7 +1658,8 @@ LBL_CHECKED:
                 IO.Directory.CreateDirectory(CommonFunc.AddFolderSlash(dataFolder))
             End If
 
-            Me.FileSystemWatcherKick.Path = dataFolder
+            ' The watcher needs the platform's separators (MONO_IOMAP maps file calls only).
+            Me.FileSystemWatcherKick.Path = dataFolder.Replace("\"c, IO.Path.DirectorySeparatorChar)
             Me.FileSystemWatcherKick.Filter = FILE_CMD
 
             Dim ps As Process = System.Diagnostics.Process.GetCurrentProcess()

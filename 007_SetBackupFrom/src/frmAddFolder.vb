@@ -70,7 +70,7 @@ Public Class frmAddFolder
 
             ' The match ignores case but must be exact, so subfolders of these pass. SystemDrive
             ' holds a value like "C:", hence the added "\".
-            If txtAddFolder.Text.ToUpper = System.Environment.GetEnvironmentVariable("SystemDrive").ToUpper & "\" Or txtAddFolder.Text.ToUpper = System.Environment.GetEnvironmentVariable("windir").ToUpper Or txtAddFolder.Text.ToUpper = ProgramFiles32.ToUpper Or txtAddFolder.Text.ToUpper = ProgramFiles64.ToUpper Then
+            If txtAddFolder.Text.ToUpper = (System.Environment.GetEnvironmentVariable("SystemDrive") & "").ToUpper & "\" Or txtAddFolder.Text.ToUpper = (System.Environment.GetEnvironmentVariable("windir") & "").ToUpper Or txtAddFolder.Text.ToUpper = ProgramFiles32.ToUpper Or txtAddFolder.Text.ToUpper = ProgramFiles64.ToUpper Then
                 MessageBox.Show(Me, "指定されたバックアップ元は許可されていません。" & _
                                 ControlChars.NewLine & "別のフォルダを選択してください。", "AirBack 確認", _
                                 MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -460,7 +460,7 @@ Public Module CommonFunc
 #Region "OS・バージョン"
     Public Function GetOsVersion() As enmOsKind
         Dim v As Version = Environment.OSVersion.Version
-        If Environment.OSVersion.Platform <> PlatformID.Win32NT Then Return enmOsKind.Windows7
+        If Environment.OSVersion.Platform <> PlatformID.Win32NT Then Return enmOsKind.WindowsVista
         Select Case True
             Case v.Major = 5 AndAlso v.Minor = 0
                 Return enmOsKind.enmWindows2000
