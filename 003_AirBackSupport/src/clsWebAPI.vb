@@ -299,7 +299,8 @@ Public Class clsWebAPI
                 ServicePointManager.ServerCertificateValidationCallback = AddressOf OnRemoteCertificateValidationCallback
                 ' Without a proxy, VB's built-in download shows its own progress UI, times out
                 ' after 10000 ms, overwrites the file, and throws on cancel.
-                My.Computer.Network.DownloadFile(DURL, Savefilename, "", "", True, 10000, True, UICancelOption.ThrowException)
+                ' No progress window (showUI False): Mono's VB runtime fails while building it.
+                My.Computer.Network.DownloadFile(DURL, Savefilename, "", "", False, 10000, True, UICancelOption.ThrowException)
             Else
                 ' proxyHost must be "host:port". Fewer than two parts returns False without
                 ' logging, parts after the second are ignored, and a non-numeric port makes
