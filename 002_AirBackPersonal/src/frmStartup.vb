@@ -1658,9 +1658,10 @@ LBL_CHECKED:
                 IO.Directory.CreateDirectory(CommonFunc.AddFolderSlash(dataFolder))
             End If
 
-            ' The watcher needs the platform's separators (MONO_IOMAP maps file calls only).
-            Me.FileSystemWatcherKick.Path = dataFolder.Replace("\"c, IO.Path.DirectorySeparatorChar)
+            ' The watcher needs the platform's separators (MONO_IOMAP maps file calls only). Mono's
+            ' running watcher takes the filter only when the path (re)starts it: the filter goes first.
             Me.FileSystemWatcherKick.Filter = FILE_CMD
+            Me.FileSystemWatcherKick.Path = dataFolder.Replace("\"c, IO.Path.DirectorySeparatorChar)
 
             Dim ps As Process = System.Diagnostics.Process.GetCurrentProcess()
             Dim myName As String = System.Diagnostics.Process.GetCurrentProcess.ProcessName
