@@ -27,6 +27,13 @@ Public Class SetBackupTo
     ''' InitControl overwrites this default.
     ''' </summary>
     Dim _timeOut As Integer = 5000
+    Public Sub New()
+        InitializeComponent()
+        ' Mono scales the pages to its fonts but not the fixed size of the control, which then cut
+        ' off the folder buttons: the fixed size follows the scaled pages (unchanged on Windows).
+        Me.MaximumSize = PanelManagerBackupTo.Size
+        Me.MinimumSize = PanelManagerBackupTo.Size
+    End Sub
     ''' <summary>
     ''' Tracks the last checked destroy option. It starts False, matching rdbDestroyData1 being
     ''' checked at design time.
