@@ -85,6 +85,8 @@ Partial Public Class frmHome
             'バックアップ元設定（相手先）画面：バックアップ元アイコンを設定
             picCurrentIcon.Image = GetIconImage(_SettingMain.RelationExt, My.Resources.AirBackIcon.ToBitmap, True)
 
+            ' Mono draws no text in a right-aligned NumericUpDown: the days are shown left-aligned.
+            nudSaveInterval.TextAlign = HorizontalAlignment.Left
             '事前にオプション画面の設定を読み込んでおく
             SetCommon1Data()
             SetCommon2Data()

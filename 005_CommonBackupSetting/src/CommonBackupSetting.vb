@@ -57,6 +57,9 @@ Public Class CommonBackupSetting
         ' The interval box and its label share the schedule button's row slot. The method handler
         ' shows only one of them at a time.
         lblFix1.Top = btnSchedule.Top
+        ' Mono draws no text in a right-aligned NumericUpDown: the counts are shown left-aligned.
+        numUpDwInterval.TextAlign = HorizontalAlignment.Left
+        numUpDwGeneration.TextAlign = HorizontalAlignment.Left
         ' 除外設定を空白にする
         lblChange.Text = ""
         _isChanged = False
