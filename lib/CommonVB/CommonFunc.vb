@@ -484,7 +484,7 @@ Public Module CommonFunc
     ''' isNoHyphen the hyphens are removed.
     ''' </summary>
     Public Sub GetMeVersionWithAgent(ByRef verMain As String, ByRef verAgent As String, ByVal isNoHyphen As Boolean)
-        Dim exe As String = Reflection.Assembly.GetEntryAssembly().Location
+        Dim exe As String = Application.ExecutablePath
         verMain = FileVersionInfo.GetVersionInfo(exe).ProductVersion
         Dim agent As String = Path.Combine(Path.GetDirectoryName(exe), "AirBackAgent.exe")
         verAgent = If(File.Exists(agent), FileVersionInfo.GetVersionInfo(agent).ProductVersion, "")
