@@ -112,6 +112,8 @@ Partial Public Class frmFirstTime
             Me.cmbGeneration.SelectedIndex = 1  ' *DEFAULT*
             Me.cmbDelMethod.SelectedIndex = 0
             Me.cmbCnvFileName.SelectedIndex = 0
+            ' Mono draws no text in a right-aligned NumericUpDown: the generations are shown left-aligned.
+            Me.numUpDwGeneration.TextAlign = HorizontalAlignment.Left
 
             ' Display icon.
             Me.picCurrentIcon.Image = GetIconImage(".abk", My.Resources.AirBackIcon.ToBitmap, False)
