@@ -44,7 +44,11 @@ Public Class JobsWizardTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If _tray IsNot Nothing Then _tray.BackgroundWorkerForMedia.CancelAsync()
+        If _tray IsNot Nothing Then
+            ' As its FormClosed does: Mono's disposed NotifyIcon stays shown and its finalizer then fails.
+            _tray.NotifyIconAirBack.Visible = False
+            _tray.BackgroundWorkerForMedia.CancelAsync()
+        End If
         For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
             form.Dispose()
         Next
