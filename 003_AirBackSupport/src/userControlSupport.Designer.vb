@@ -200,8 +200,8 @@ Partial Class userControlSupport
         '
         'userControlSupport
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        ' Not scaled: the hosts give the panel at most 432 pixels across.
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.Controls.Add(Me.grpLicence)
         Me.Controls.Add(Me.grpSupport)
         Me.Controls.Add(Me.lblVersion)
