@@ -121,13 +121,15 @@ int32_t RX77Init(int32_t mode)
 }
 
 /* Base folder of one source kind under a backup destination, shared with the agent stand-in:
- * folder + "\" (unless it ends in '\' or '/') + "RI\BACKUP\" + kind + "\". out holds 512 bytes. */
+ * folder + "/" (unless it ends in '\' or '/') + "RI/BACKUP/" + kind + "/". out holds 512 bytes.
+ * The separator is this platform's, as the DLL answers with Windows': the restore pages compare
+ * the base with the paths that a directory walk returns. */
 int RX77GetTargetBase(int32_t kind, const char *folder, char *out)
 {
     size_t n = folder ? strlen(folder) : 0;
     int ok = n > 0 && out &&
-             snprintf(out, 512, "%s%sRI\\BACKUP\\%d\\", folder,
-                      folder[n - 1] == '\\' || folder[n - 1] == '/' ? "" : "\\", (int)kind) < 512;
+             snprintf(out, 512, "%s%sRI/BACKUP/%d/", folder,
+                      folder[n - 1] == '\\' || folder[n - 1] == '/' ? "" : "/", (int)kind) < 512;
     if (out && !ok)
         *out = '\0';
     vb_copy_back_safe(folder);
