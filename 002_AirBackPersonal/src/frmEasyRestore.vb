@@ -343,7 +343,7 @@ Public Class frmEasyRestore
                                 ' The leaf text "D:\" becomes "D\" so it is a relative folder
                                 ' under Top_bak. Path.Combine would return a rooted second
                                 ' argument unchanged.
-                                Dim strDriveLetter As String = leaf.Text : strDriveLetter = Replace(strDriveLetter, ":\", "\")
+                                Dim strDriveLetter As String = leaf.Text : strDriveLetter = Replace(strDriveLetter, ":\", "\").TrimStart("/"c) ' "/home/u" is stored as home/u
                                 ' Network drives are restored directly into the destination
                                 ' folder. The drive name is applied on the backup side instead.
                                 Top_org = txtFolderPath.Text

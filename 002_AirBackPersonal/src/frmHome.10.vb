@@ -417,7 +417,7 @@ Partial Public Class frmHome
                                         ' layout, so "C:\data" is searched as
                                         ' strTargetBase\C\data while the destination stays
                                         ' "C:\data".
-                                        strSearchFolder = Path.Combine(strTargetBase, strFolderTo.Replace(":", ""))
+                                        strSearchFolder = Path.Combine(strTargetBase, strFolderTo.Replace(":", "").TrimStart("/"c)) ' "/home/u" is stored as home/u
                                     Case Else
                                         ' The leading backslash must be removed, because
                                         ' Path.Combine discards strOriginalFolder when its

@@ -541,7 +541,7 @@ ToExit:
                     ' C\Data under the base, "C:" gives C, and a network "\\server\share" gives
                     ' server\share.
                     If lblHit.Text.Length > 2 Then
-                        strLFD = System.IO.Path.Combine(sBasePath, lblHit.Text.Replace(":\", "\"))
+                        strLFD = System.IO.Path.Combine(sBasePath, lblHit.Text.Replace(":\", "\").TrimStart("/"c)) ' "/home/u" is stored as home/u
                     Else
                         strLFD = System.IO.Path.Combine(sBasePath, lblHit.Text.Replace(":", ""))
                     End If

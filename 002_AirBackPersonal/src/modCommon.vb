@@ -869,6 +869,11 @@ NextChild:
             Dim RestoreFile As String
             Dim oFname As Text.StringBuilder
 
+            ' The walk below hands back full paths in the platform's form (Mono: "/", no doubled
+            ' separator), so the paths given are put in that form before they are compared.
+            StartPath = System.IO.Path.GetFullPath(StartPath)
+            StartPathDE = System.IO.Path.GetFullPath(StartPathDE)
+            TargetBaseGen = System.IO.Path.GetFullPath(TargetBaseGen)
             DirInfo = New System.IO.DirectoryInfo(AddFolderSlash(StartPath))  '対象ディレクトリを取得
             ' A missing start folder gives NG and adds nothing to the list.
             If DirInfo.Exists = False Then
@@ -895,7 +900,7 @@ NextChild:
             ' Replace leaves the separator that followed the base. For example, base D:\bk\LD and
             ' start D:\bk\LD\a\b give \a\b. The leading \ is dropped because Path.Combine treats a
             ' path that starts with \ as rooted and would then discard ToRestore.
-            If RestoreFolder.StartsWith("\") Then
+            If RestoreFolder.StartsWith("\") OrElse RestoreFolder.StartsWith("/") Then
                 RestoreFolder = RestoreFolder.Substring(1, RestoreFolder.Length - 1)
             End If
             RestoreFolder = System.IO.Path.Combine(ToRestore, RestoreFolder)
@@ -956,9 +961,9 @@ NextChild:
                 End If
                 '-----------------------------------------------------
                 If (IsTemporaryFolder = False) And _
-                    ((eRX77SourceType = enmRX77SourceType.DT) Or (eRX77SourceType = enmRX77SourceType.MD)) Then
-                    ' For desktop and documents outside a temporary folder, the base is
-                    ' StartPathDE, and this overrides the one-pack choice made just above.
+                    ((eRX77SourceType = enmRX77SourceType.DT) Or (eRX77SourceType = enmRX77SourceType.MD) Or (eRX77SourceType = enmRX77SourceType.LD) Or (eRX77SourceType = enmRX77SourceType.NP)) Then
+                    ' For desktop, documents and folder sources outside a temporary folder, the
+                    ' base is StartPathDE, and this overrides the one-pack choice made just above.
                     If bRetRX77GetOriginalFileName Then
                         RestoreFile = System.IO.Path.Combine(ToRestore + StartPath.Replace(StartPathDE, ""), oFname.ToString)
                     Else
