@@ -341,6 +341,11 @@ Partial Public Class frmHome
         ListViewTmp.Enabled = True
     End Sub
 
+    ''' <summary>Keeps where a list was pressed: its double click opens the item there.</summary>
+    Private Sub ListViewRestore_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ListViewRestore1.MouseDown, ListViewRestore2.MouseDown
+        _ListViewHitPoint = e.Location
+    End Sub
+
     ''' <summary>
     ''' Slot of the folder source whose path is folder, or the folder shown in lblHit when folder
     ''' is ""; -1 when there is none.
