@@ -459,7 +459,7 @@ Public Class RestoreOrDelete
                             ' The parent folder is created first so the copy has somewhere to
                             ' write.
                             If Not Directory.Exists(AddFolderSlash(Path.GetDirectoryName(split(3)))) Then Directory.CreateDirectory(AddFolderSlash(Path.GetDirectoryName(split(3))))
-                            If File.Exists(split(3)) AndAlso (File.GetAttributes(split(3)) And FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then IsReadonly = True
+                            IsReadonly = File.Exists(split(3)) AndAlso (File.GetAttributes(split(3)) And FileAttributes.ReadOnly) = FileAttributes.ReadOnly
                             ' Once IsAll is set by choosing ALL, existing files are overwritten
                             ' without asking.
                             If Not IsAll AndAlso File.Exists(split(3)) Then
@@ -799,7 +799,7 @@ Public Class RestoreOrDelete
     End Sub
 
     ''' <summary>
-    ''' DC is counted under LN. A kind not listed here is not counted.
+    ''' The folder sources (LD, NP) are counted under LN. A kind not listed here is not counted.
     ''' </summary>
     Private Sub CountUpRestore(ByVal BackupKind As String, ByVal eRestoreType As enmRestoreType, ByVal IsNotFreePath As Boolean, _
                                ByVal IsSuccess As Boolean, ByVal lnSuccess As Long, ByRef tRestoreCount As typRestoreCount)
@@ -813,7 +813,7 @@ Public Class RestoreOrDelete
                     Call Me.CountUpFile(IsSuccess, tRestoreCount.MM)
                 Case enmRX77SourceType.MP.ToString
                     Call Me.CountUpFile(IsSuccess, tRestoreCount.MP)
-                Case enmRX77SourceType.LN.ToString, enmRX77SourceType.DC.ToString
+                Case enmRX77SourceType.LD.ToString, enmRX77SourceType.NP.ToString
                     Call Me.CountUpFile(IsSuccess, tRestoreCount.LN)
                 Case enmRX77SourceType.IE.ToString
                     Call Me.CountUpFile(IsSuccess, tRestoreCount.IE)

@@ -38,7 +38,7 @@ Partial Class dlgOverWrite
         Me.lblFileName.AutoEllipsis = True
         Me.lblFileName.Location = New System.Drawing.Point(12, 33)
         Me.lblFileName.Name = "lblFileName"
-        Me.lblFileName.Size = New System.Drawing.Size(400, 12)
+        Me.lblFileName.Size = New System.Drawing.Size(400, 18)
         '
         'lblReadonly
         '
