@@ -28,8 +28,8 @@ Public Class AgentTests
   Private ReadOnly _source As String = Path.Combine(_root, "source")
   ''' <summary>Inside the source, so that only RejectFolderName keeps the backup out of itself.</summary>
   Private ReadOnly _dest As String = Path.Combine(_source, "backup")
-  Private ReadOnly _portUiToAgent As Integer = FreePort()
-  Private ReadOnly _portAgentToUi As Integer = FreePort()
+  Private ReadOnly _portUiToAgent As Integer = CommunicateAgentTests.FreePort()
+  Private ReadOnly _portAgentToUi As Integer = CommunicateAgentTests.FreePort()
   ''' <summary>The process KickAgent's Process.Start gives, and the agent found by name.</summary>
   Private _launched, _agent As Process
 
@@ -59,12 +59,6 @@ Public Class AgentTests
     Directory.Delete(_root, True)
   End Sub
 
-  Private Shared Function FreePort() As Integer
-    Dim probe As New TcpListener(IPAddress.Loopback, 0)
-    probe.Start()
-    FreePort = CType(probe.LocalEndpoint, IPEndPoint).Port
-    probe.Stop()
-  End Function
 
   ''' <summary>One destination with one folder source, as the program's settings pages save them.</summary>
   Private Sub WriteSettings(ByVal dest As String, Optional ByVal onDay As Date = Nothing)

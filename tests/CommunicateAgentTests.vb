@@ -6,7 +6,7 @@ Imports Xunit
 
 Public Class CommunicateAgentTests
 
-  Private Shared Function FreePort() As Integer
+  Friend Shared Function FreePort() As Integer
     Dim probe As New TcpListener(IPAddress.Loopback, 0)
     probe.Start()
     FreePort = CType(probe.LocalEndpoint, IPEndPoint).Port

@@ -23,26 +23,6 @@ Public Class ControlsTests
     End Function
 
     ''' <summary>
-    ''' Answers the modal dialog of type T that the next click opens: once it is shown, answer runs
-    ''' on it, and the dialog is closed in any case so the click returns.
-    ''' </summary>
-    Private Shared Function AnswerDialog(Of T As Form)(answer As Action(Of T)) As Timer
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick, Sub()
-                                   Dim dlg As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                                   If dlg Is Nothing OrElse Not dlg.Visible Then Return
-                                   timer.Stop()
-                                   Try
-                                       answer(dlg)
-                                   Finally
-                                       If dlg.Visible Then dlg.Close()
-                                   End Try
-                               End Sub
-        timer.Start()
-        Return timer
-    End Function
-
-    ''' <summary>
     ''' One destination with its six fixed sources and one folder. The desktop row is on, backed
     ''' up on set days (week 1, Sunday 7:05), keeps 5 generations and deletes later.
     ''' </summary>
@@ -93,7 +73,7 @@ Public Class ControlsTests
             Assert.True(destination.SelectedPage(PageTo.Add4, False))
             ' The key button shows the typed passphrase in clear text.
             Dim shown As String = Nothing
-            Using AnswerDialog(Of SetBackupTo.dlgCheckPassphrase)(Sub(dlg) shown = Find(Of TextBox)(dlg, "txtPassphrase").Text)
+            Using ProgramTests.AnswerDialog(Of SetBackupTo.dlgCheckPassphrase)(Sub(dlg) shown = Find(Of TextBox)(dlg, "txtPassphrase").Text)
                 Find(Of Button)(destination, "btnConfirmPassphrase1").PerformClick()
             End Using
             Assert.Equal("秘密pass", shown)
@@ -151,7 +131,7 @@ Public Class ControlsTests
             sources.SelectedPage(PageFrom.Next1)
             Assert.True(sources.SelectedPage(PageFrom.Next2))
             Dim row As CommonBackupSetting.CommonBackupSetting = Find(Of CommonBackupSetting.CommonBackupSetting)(sources, "CommonBackupSetting1")
-            Using AnswerDialog(answer)
+            Using ProgramTests.AnswerDialog(answer)
                 Find(Of Button)(row, "btnSchedule").PerformClick()
             End Using
             Return row.GetData

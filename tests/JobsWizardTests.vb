@@ -34,13 +34,13 @@ Public Class JobsWizardTests
         Directory.CreateDirectory(_profile)
         Dim ini As String = Path.Combine(_profile, exeName & ".ini")
         File.Copy(Path.Combine(Path.GetDirectoryName(GetType(frmStartup).Assembly.Location), "AirBackPersonal.ini"), ini)
-        _portAgentToUi = FreePort()
+        _portAgentToUi = CommunicateAgentTests.FreePort()
         modCommon.WriteToIni(ini, "Folder", "Set", _profile)
         modCommon.WriteToIni(ini, "Folder", "Log", _log)
         modCommon.WriteToIni(ini, "Folder", "Temp", Path.Combine(_dir, "temp"))
-        modCommon.WriteToIni(ini, "TCP/IP", "PortUiToAgent", FreePort().ToString)
+        modCommon.WriteToIni(ini, "TCP/IP", "PortUiToAgent", CommunicateAgentTests.FreePort().ToString)
         modCommon.WriteToIni(ini, "TCP/IP", "PortAgentToUi", _portAgentToUi.ToString)
-        modCommon.WriteToIni(ini, "Support", "server", "http://127.0.0.1:" & FreePort() & "/")
+        modCommon.WriteToIni(ini, "Support", "server", "http://127.0.0.1:" & CommunicateAgentTests.FreePort() & "/")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -57,12 +57,6 @@ Public Class JobsWizardTests
         Directory.Delete(_dir, True)
     End Sub
 
-    Private Shared Function FreePort() As Integer
-        Dim probe As New TcpListener(IPAddress.Loopback, 0)
-        probe.Start()
-        FreePort = CType(probe.LocalEndpoint, IPEndPoint).Port
-        probe.Stop()
-    End Function
 
     ''' <summary>The program's start: its tray form loads, as the application framework shows it.</summary>
     Private Sub StartProgram()
