@@ -318,21 +318,21 @@ Partial Public Class frmHome
         ListViewTmp.Items.Clear()
         lblFolderKeep.Text = folder.TrimEnd("\"c, "/"c)
         If Directory.Exists(folder) Then
-            For Each d As String In Directory.GetDirectories(folder)
-                Dim item As ListViewItem = ListViewTmp.Items.Add(Path.GetFileName(d))
-                item.Tag = d
-                item.SubItems.Add("")
-                item.SubItems.Add("ファイル フォルダ")
-                item.SubItems.Add(Directory.GetLastWriteTime(d).ToString("yyyy/MM/dd HH:mm"))
+            ' Rows as the source lists show them (CommonFunc.AddItemToListView); Tag as above.
+            Dim dirs() As String = Directory.GetDirectories(folder)
+            Dim files() As String = Directory.GetFiles(folder)
+            Dim items(dirs.Length + files.Length - 1) As ListViewItem
+            Dim iconHandles As New List(Of IntPtr)
+            Dim index As Integer = 0
+            ImageListForIcon.Images.Clear()
+            For Each d As String In dirs
+                If AddItemToListView(False, d, Directory.GetLastWriteTime(d), items, ImageListForIcon, iconHandles, index) Then items(index - 1).Tag = d
             Next
-            For Each f As String In Directory.GetFiles(folder)
-                Dim fi As New FileInfo(f)
-                Dim item As ListViewItem = ListViewTmp.Items.Add(fi.Name)
-                item.Tag = fi.Name
-                item.SubItems.Add(Math.Ceiling(fi.Length / 1024).ToString("#,##0"))
-                item.SubItems.Add(fi.Extension.TrimStart("."c).ToUpper & " ファイル")
-                item.SubItems.Add(fi.LastWriteTime.ToString("yyyy/MM/dd HH:mm"))
+            For Each f As String In files
+                If AddItemToListView(False, f, File.GetLastWriteTime(f), items, ImageListForIcon, iconHandles, index) Then items(index - 1).Tag = Path.GetFileName(f)
             Next
+            ReDim Preserve items(index - 1)
+            ListViewTmp.Items.AddRange(items)
         End If
         ListViewTmp.EndUpdate()
         ListViewRestore2.Visible = False
