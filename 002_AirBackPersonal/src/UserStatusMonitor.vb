@@ -49,6 +49,9 @@ Public Class UserStatusMonitor
 
         ' この呼び出しは、Windows フォーム デザイナで必要です。
         InitializeComponent()
+        ' For Mono: it draws a cell's text only if a whole line fits in the row less 3 pixels, and a
+        ' line of Japanese in this font is taller than 20 there, so the rows grow to fit one.
+        dgvStatusBackup.RowTemplate.Height = Math.Max(dgvStatusBackup.RowTemplate.Height, TextRenderer.MeasureText("種別", dgvStatusBackup.DefaultCellStyle.Font).Height + 4)
         _eLogMode = eLogMode
         If (_eLogMode = enmLogMode.Restore) Then
             ' The real-time mode does not show a next-run column.
