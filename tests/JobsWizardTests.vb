@@ -25,6 +25,7 @@ Public Class JobsWizardTests
     Private ReadOnly _log As String = Path.Combine(_dir, "log")
     Private ReadOnly _messages As New List(Of String)
     Private _portAgentToUi As Integer
+    Private ReadOnly _portSupport As Integer = CommunicateAgentTests.FreePort()
     Private _tray As frmStartup
 
     Public Sub New()
@@ -40,7 +41,7 @@ Public Class JobsWizardTests
         modCommon.WriteToIni(ini, "Folder", "Temp", Path.Combine(_dir, "temp"))
         modCommon.WriteToIni(ini, "TCP/IP", "PortUiToAgent", CommunicateAgentTests.FreePort().ToString)
         modCommon.WriteToIni(ini, "TCP/IP", "PortAgentToUi", _portAgentToUi.ToString)
-        modCommon.WriteToIni(ini, "Support", "server", "http://127.0.0.1:" & CommunicateAgentTests.FreePort() & "/")
+        modCommon.WriteToIni(ini, "Support", "server", "http://127.0.0.1:" & _portSupport & "/")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -338,5 +339,72 @@ Public Class JobsWizardTests
         Assert.Equal(0, sources)
         Assert.Equal({missing, "×", "×"}, destination)
         Assert.Empty(_messages)
+    End Sub
+
+    ''' <summary>The support server stand-in on the ini's port, started once the program has started.</summary>
+    Private Function StartSupportServer() As SupportServer.Server
+        Dim server As New SupportServer.Server(_portSupport, Path.Combine(_dir, "server"))
+        server.Start()
+        Return server
+    End Function
+
+    <Fact>
+    Public Sub UpdateConfirmedOnTheHomeSupportPageTakesTheTrayFormsUpdateStep()
+        WriteSettings(SourceTree("src"), Path.Combine(_dir, "destA"))
+        StartProgram()
+        Dim server As SupportServer.Server = StartSupportServer()
+        Try
+            Directory.CreateDirectory(Path.Combine(_dir, "server", "data", "files"))
+            File.WriteAllText(Path.Combine(_dir, "server", "data", "files", "AirBackSetup.msi"), "msi")
+            File.WriteAllText(Path.Combine(_dir, "server", "data", "update"), "{""version"":""1.6.0"",""file"":""http://127.0.0.1:" & _portSupport & "/files/AirBackSetup.msi""}")
+            AirBackPersonal.My.MySettings.Default.ActMode = enmActFrm.HomeForm
+            _tray.ToolStripMenuItemOpen.PerformClick()
+            _frmHome.btnSupport.PerformClick()
+            Using Answer(Message(DialogResult.Yes), Message(DialogResult.OK))
+                DirectCast(_frmHome.UserControlSupport.Controls.Find("btnUpdate", True).Single(), Button).PerformClick()
+            End Using
+        Finally
+            server.Stop()
+        End Try
+        ' Downloaded, then the tray form's step: here no updater was shipped beside the program.
+        Assert.Equal("msi", File.ReadAllText(Path.Combine(Path.GetTempPath(), "AirBackSetup.msi")))
+        Assert.Equal({"新しいバージョン (1.6.0) があります。" & vbCrLf & "アップデートしますか？", _
+                      "再インストールするための環境がありません。[" & Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "ConsoleAfterDownLoad.exe") & "]"}, _messages)
+    End Sub
+
+    <Fact>
+    Public Sub ProxySetOnTheEasySupportPageIsSavedAtExit()
+        WriteSettings(SourceTree("src"), Path.Combine(_dir, "destA"))
+        StartProgram()
+        Dim server As SupportServer.Server = StartSupportServer()
+        Try
+            AirBackPersonal.My.MySettings.Default.ActMode = enmActFrm.EasyForm
+            _tray.ToolStripMenuItemOpen.PerformClick()
+            ClickPanel(_frmEasyMenu.PanelButton3)           ' サポート
+            Using Answer(Function(dlg)
+                             If Not TypeOf dlg Is AirBackSupport.dlgProxy Then Return False
+                             DirectCast(dlg.Controls.Find("rdbProxy3", True).Single(), RadioButton).Checked = True
+                             Dim values() As String = {"127", "0", "0", "1", _portSupport.ToString, "user1", "pass1"}
+                             Dim names() As String = {"txtIP1", "txtIP2", "txtIP3", "txtIP4", "txtPort", "txtUser", "txtPass"}
+                             For i As Integer = 0 To names.Length - 1
+                                 dlg.Controls.Find(names(i), True).Single().Text = values(i)
+                             Next
+                             DirectCast(dlg.Controls.Find("btnOK", True).Single(), Button).PerformClick()
+                             Return True
+                         End Function)
+                DirectCast(_frmEasySupport.UserControlSupport.Controls.Find("btnProxy", True).Single(), Button).PerformClick()
+            End Using
+        Finally
+            server.Stop()
+        End Try
+        Using Answer(Message(DialogResult.OK))
+            _tray.ToolStripMenuItemEnd.PerformClick()       ' 終了
+        End Using
+
+        ' As the next start reads them.
+        AirBackPersonal.My.MySettings.Default.Reload()
+        Dim user As String = "", pass As String = "", host As String = "", isIE As Boolean = True
+        modCommon.GetSettingProxy(AirBackPersonal.My.MySettings.Default, user, pass, host, isIE)
+        Assert.Equal({"user1", "pass1", "127.0.0.1:" & _portSupport, "False"}, {user, pass, host, isIE.ToString})
     End Sub
 End Class

@@ -350,6 +350,11 @@ Public Class frmEasySupport
         End Try
     End Sub
 
+    Private Sub UserControlSupport_KickUpdateProcess(ByVal fileMsi As String) Handles UserControlSupport.KickUpdateProcess
+        ' The downloaded update takes the tray form's step, as the check at start does.
+        frmStartup._userControlSupport_KickUpdateProcess(fileMsi)
+    End Sub
+
 
     ''' <summary>
     ''' ベクターショップを開く

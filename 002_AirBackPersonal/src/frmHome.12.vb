@@ -512,6 +512,11 @@ Partial Public Class frmHome
 
     End Sub
 
+    Private Sub UserControlSupport_KickUpdateProcess(ByVal fileMsi As String) Handles UserControlSupport.KickUpdateProcess
+        ' The downloaded update takes the tray form's step, as the check at start does.
+        frmStartup._userControlSupport_KickUpdateProcess(fileMsi)
+    End Sub
+
     Private Sub btnAccessVector_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAccessVector.Click
         Try
             ' Process.Start with a URL opens it with the shell's default handler. A failure is

@@ -158,7 +158,7 @@ Public Class frmStartup
 
 #Region "イベント"
 
-    Private Sub _userControlSupport_KickUpdateProcess(ByVal fileMsi As String) Handles _userControlSupport.KickUpdateProcess
+    Friend Sub _userControlSupport_KickUpdateProcess(ByVal fileMsi As String) Handles _userControlSupport.KickUpdateProcess
         ' The agent is stopped before the installer starts. End then ends this process at once
         ' without FormClosed, so no FIN is sent. The MSI path is quoted so a path with spaces
         ' stays one argument.
@@ -702,6 +702,14 @@ Public Class frmStartup
 
             'アイコン表示終了
             Me.NotifyIconAirBack.Visible = False
+            ' A proxy set on a support page since its last Init is handed back and saved, as at start.
+            If _userControlSupport IsNot Nothing Then
+                Dim strProxyUser As String = "", strProxyPass As String = "", strProxyAddress As String = ""
+                Dim isUseProxy As Boolean = False, needUpdateIni As Boolean = False
+                _userControlSupport.Init(IIf(modAirBack._eModeAct = enmModeAct.LITE, True, False), False, "", False, False, False, False, _
+                                         Nothing, Nothing, Nothing, Nothing, strProxyUser, strProxyPass, strProxyAddress, isUseProxy, needUpdateIni, False)
+                If needUpdateIni Then Call SaveSettingProxy(strProxyUser, strProxyPass, strProxyAddress, isUseProxy, My.Settings)
+            End If
             '画面終了
             If Not _isShutDown Then Call SendFIN()
             'バックグラウンド処理終了
