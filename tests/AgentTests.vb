@@ -61,7 +61,7 @@ Public Class AgentTests
 
 
   ''' <summary>One destination with one folder source, as the program's settings pages save them.</summary>
-  Private Sub WriteSettings(ByVal dest As String, Optional ByVal onDay As Date = Nothing)
+  Private Sub WriteSettings(ByVal dest As String, Optional ByVal onDay As Date = Nothing, Optional ByVal programs() As String = Nothing)
     Dim main As New typSettingMain
     main.Initialize()
     Dim destination As New typSeparateFile
@@ -88,6 +88,14 @@ Public Class AgentTests
       folder.DayOfWeek(onDay.DayOfWeek).Add(onDay.ToString("HH:mm"))
     End If
     separates(0).tSetting.Add(folder)
+    ' Mail and browser program keys in their slots (FF the browser here).
+    For Each key As String In If(programs, New String() {})
+      Dim slot As Integer = If(key = "FF", enmBackupKind.Browser, enmBackupKind.Mailer)
+      Dim program As typSetting = separates(0).tSetting(slot)
+      program.IsDoAct = True
+      program.BackupObject.Add(key)
+      separates(0).tSetting(slot) = program
+    Next
     rw.Write(_set, True, main, separates, -1)
   End Sub
 
@@ -98,6 +106,7 @@ Public Class AgentTests
     info.UseShellExecute = False
     info.CreateNoWindow = True
     info.EnvironmentVariables("XDG_CONFIG_HOME") = _profile
+    info.EnvironmentVariables("MONO_REGISTRY_PATH") = Path.Combine(_root, "registry")
     _launched = Process.Start(info)
     Dim started() As Process = Nothing
     WaitFor(Function()
@@ -169,6 +178,30 @@ Public Class AgentTests
     WaitFor(Function() Status("LN").StartsWith("9,0,"))
     Assert.Equal("a2", File.ReadAllText(Path.Combine(copyOf("01"), "a.txt")))
     Assert.False(Directory.Exists(base.ToString & "02"))
+  End Sub
+
+  <Fact> Public Sub BackUpNowCopiesTheDataFolderOfEachMailAndBrowserProgramFound()
+    ' Thunderbird and Firefox look installed: their keys in the agent's own Mono registry. Outlook does not.
+    Directory.CreateDirectory(Path.Combine(_root, "registry", "LocalMachine", "software", "clients", "mail", "mozilla thunderbird"))
+    Directory.CreateDirectory(Path.Combine(_root, "registry", "LocalMachine", "software", "clients", "startmenuinternet", "firefox.exe"))
+    Directory.CreateDirectory(Path.Combine(_profile, "Thunderbird", "Profiles", "x.default", "Mail"))
+    File.WriteAllText(Path.Combine(_profile, "Thunderbird", "Profiles", "x.default", "Mail", "Inbox"), "mail")
+    Directory.CreateDirectory(Path.Combine(_profile, "Mozilla", "Firefox", "Profiles", "y.default"))
+    File.WriteAllText(Path.Combine(_profile, "Mozilla", "Firefox", "Profiles", "y.default", "places.sqlite"), "bookmarks")
+    WriteSettings(_dest, programs:={"TB", "OL", "FF"})
+    StartAgent("edition=rx77c_110")
+    Assert.True(SendToAgent(ToAgent.enmSendMsg.BAO))
+    WaitFor(Function() Status("TB").StartsWith("1,0,") AndAlso Status("FF").StartsWith("1,0,"))
+
+    ' Where the restore page (frmHome.11) takes each program's generation from.
+    Dim copyOf As Func(Of enmRX77SourceType, String, String) = Function(kind, name)
+                                                                  Dim base As New StringBuilder(512)
+                                                                  Assert.True(RX77GetTargetBase(kind, _dest, base))
+                                                                  Return File.ReadAllText(Path.Combine(base.ToString & "00", "Profiles", name))
+                                                                End Function
+    Assert.Equal("mail", copyOf(enmRX77SourceType.TB, Path.Combine("x.default", "Mail", "Inbox")))
+    Assert.Equal("bookmarks", copyOf(enmRX77SourceType.FF, Path.Combine("y.default", "places.sqlite")))
+    Assert.Contains("Outlook が見つかりません。", File.ReadAllText(Path.Combine(_log, "bk_OL_" & Now.ToString("yyyyMMdd") & ".log")))
   End Sub
 
   <Fact> Public Sub SettingsReadAgainOnWrfSendAnUnreachableDestinationToKickErrorOccur()

@@ -14,9 +14,10 @@
 ' executable file ("mono-sgen"), so GetProcessesByName("AirBackAgent") finds an agent only when that file
 ' is named AirBackAgent: the agent starts itself once more through a copy of the running Mono runtime
 ' named AirBackAgent beside it, and the first process ends at once.
-' Left out: mail and browser data (no mailer or browser is registered here; each key is logged as not
-' found), compression, encryption and file name conversion, DeleteMode, drive-letter moves
-' (KickExecuteMedia / KickFindMedia), and "immediate" (すぐに) sources run on BAO and the argument 1 only.
+' Left out: mail and browser programs whose data folder is not known, or that are not registered (each
+' such key is logged), compression, encryption and file name conversion, DeleteMode, drive-letter moves
+' (KickExecuteMedia / KickFindMedia), and "immediate" (すぐに) sources, and mail and browser sources, run
+' on BAO and the argument 1 only.
 Imports System.IO
 Imports System.Text
 

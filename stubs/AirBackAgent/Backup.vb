@@ -1,8 +1,10 @@
 ' Part of the AirBackAgent stand-in (see AirBackAgent.vb): one backup run. For each destination with
-' sources, each area (RX77GetTargetBase of DT, MD, MM, MP, LD or NP) gets a new generation "00" after the
-' older ones move up one (or 00 is overwritten under IsOneGeneration when it was made today). A fixed
-' folder's contents go to the root of 00; any other folder to 00\<path without ":" and leading "\" or "/">,
-' where the restore pages look. Plain copies under the original names, with their last-write times.
+' sources, each area (RX77GetTargetBase of DT, MD, MM, MP, LD or NP, or the kind of a mail or browser
+' program found in the registry) gets a new generation "00" after the older ones move up one (or 00 is
+' overwritten under IsOneGeneration when it was made today). A fixed folder's contents go to the root of
+' 00; a program's data folder (ProgramFolder) to 00\<its name>; any other folder to 00\<path without ":"
+' and leading "\" or "/">, where the restore pages look. Plain copies under the original names, with
+' their last-write times.
 ' Written for the program: STATUS\<yyyyMMddHHmmss>.status in its data folder while the run lasts; in the log
 ' folder one line per file in bk_<key>_yyyyMMdd.log (the 13 tab-separated fields AccessLog reads for
 ' BACKUP) and the day's counts in bk_yyyyMMdd.status ([destination] key=ok,ng,next run), key being the
@@ -76,11 +78,11 @@ Partial Friend Class Agent
     Private Sub BackupDestination(ByVal main As typSettingMain, ByVal dest As typSeparateFile, ByVal sources As List(Of typSetting),
                                   ByVal groups As HashSet(Of String), ByVal started As Date, ByVal logPath As String)
         Dim areas As New Dictionary(Of enmRX77SourceType, List(Of typSetting))
-        Dim programs As New List(Of String)
+        Dim programs As New Dictionary(Of String, typSetting)
         For Each t As typSetting In sources
             Dim kind As enmRX77SourceType = SourceType(t)
             If kind = enmRX77SourceType.None Then
-                If groups Is Nothing Then programs.AddRange(t.BackupObject)
+                If groups Is Nothing Then t.BackupObject.ForEach(Sub(key) programs(key) = t)
             ElseIf groups Is Nothing OrElse groups.Contains(GroupOf(dest.BackupToFolder, kind)) Then
                 If Not areas.ContainsKey(kind) Then areas(kind) = New List(Of typSetting)
                 areas(kind).Add(t)
@@ -94,14 +96,23 @@ Partial Friend Class Agent
             Return
         End If
 
-        For Each key As String In programs
-            ' Mailers and browsers are found in the registry, as the settings page finds them.
+        For Each program As KeyValuePair(Of String, typSetting) In programs
+            Dim key As String = program.Key
+            ' Mailers and browsers are found in the registry, as the settings page finds them. The data
+            ' folder of one found is backed up as an area of its own kind.
             Dim isFound As Boolean = False
             For Each entry As String In MailerBrowser
                 If entry.StartsWith(key & "::") Then isFound = ExistsRegKey(Split(entry, "::")(2), Nothing)
             Next
-            WriteLog(logPath, key, key, dest, LEVEL_WARNING, 0, 0,
-                     GetMailerBrowerName(key, 0) & If(isFound, " はこのエージェントではバックアップしません。", " が見つかりません。"), "", "")
+            Dim folder As String = ProgramFolder(key)
+            If isFound AndAlso folder <> "" Then
+                Dim copy As typSetting = program.Value.CloneCopy
+                copy.BackupObject = New List(Of String) From {folder}
+                areas(GetRx77SourceTypeMailorBrowser(key)) = New List(Of typSetting) From {copy}
+            Else
+                WriteLog(logPath, key, key, dest, LEVEL_WARNING, 0, 0,
+                         GetMailerBrowerName(key, 0) & If(isFound, " はこのエージェントではバックアップしません。", " が見つかりません。"), "", "")
+            End If
         Next
 
         For Each area As KeyValuePair(Of enmRX77SourceType, List(Of typSetting)) In areas
@@ -133,6 +144,10 @@ Partial Friend Class Agent
             Dim target As String = gen0
             If run.Kind = enmRX77SourceType.LD OrElse run.Kind = enmRX77SourceType.NP Then
                 target = Path.Combine(gen0, source.Replace(":", "").TrimStart("\"c, "/"c))
+            ElseIf run.Kind >= enmRX77SourceType.OE AndAlso run.Kind <= enmRX77SourceType.FF Then
+                ' A program's data folder under its own name: a restore puts 00's contents back into the
+                ' folder above it (for Internet Explorer, the one above Favorites).
+                target = Path.Combine(gen0, Path.GetFileName(source))
             End If
             run.RejectFolders = NormalPaths(run.Main.RejectFolderName, t.RejectFolder)
             run.RejectFiles = NormalPaths(t.RejectFile)
@@ -204,6 +219,25 @@ Partial Friend Class Agent
             CopyFolder(run, folder, Path.Combine(target, Path.GetFileName(folder)))
         Next
     End Sub
+
+    ''' <summary>
+    ''' The usual data folder of a mailer or browser in the user's profile, where Windows keeps it; "" where
+    ''' it is not known (Becky! keeps its mail where it was installed; Mono knows no Favorites folder).
+    ''' </summary>
+    Private Shared Function ProgramFolder(ByVal key As String) As String
+        Dim roaming As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
+        Dim local As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
+        Select Case key
+            Case "OE" : Return Path.Combine(local, "Identities")
+            Case "OL" : Return Path.Combine(local, "Microsoft", "Outlook")
+            Case "WM" : Return Path.Combine(local, "Microsoft", "Windows Mail")
+            Case "WL" : Return Path.Combine(local, "Microsoft", "Windows Live Mail")
+            Case "TB" : Return Path.Combine(roaming, "Thunderbird", "Profiles")
+            Case "FF" : Return Path.Combine(roaming, "Mozilla", "Firefox", "Profiles")
+            Case "IE" : Return Environment.GetFolderPath(Environment.SpecialFolder.Favorites)
+            Case Else : Return ""
+        End Select
+    End Function
 
     ''' <summary>Paths compare in lower case with "/" for "\" and no trailing separator (RejectFolderName holds them lower-cased).</summary>
     Private Shared Function NormalPath(ByVal p As String) As String
