@@ -144,7 +144,7 @@ Partial Friend Class Agent
             Dim target As String = gen0
             If run.Kind = enmRX77SourceType.LD OrElse run.Kind = enmRX77SourceType.NP Then
                 target = Path.Combine(gen0, source.Replace(":", "").TrimStart("\"c, "/"c))
-            ElseIf run.Kind >= enmRX77SourceType.OE AndAlso run.Kind <= enmRX77SourceType.FF Then
+            ElseIf GetRx77SourceTypeMailorBrowser(run.Kind.ToString) <> enmRX77SourceType.None Then
                 ' A program's data folder under its own name: a restore puts 00's contents back into the
                 ' folder above it (for Internet Explorer, the one above Favorites).
                 target = Path.Combine(gen0, Path.GetFileName(source))
