@@ -27,6 +27,7 @@ Public Class JobsWizardTests
     Private _portAgentToUi As Integer
     Private ReadOnly _portSupport As Integer = CommunicateAgentTests.FreePort()
     Private _tray As frmStartup
+    Private _server As SupportServer.Server
 
     Public Sub New()
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(_dir, "config"))
@@ -54,6 +55,7 @@ Public Class JobsWizardTests
             form.Dispose()
         Next
         If _tray IsNot Nothing Then _tray.Dispose()     ' hidden, so not among the open forms
+        If _server IsNot Nothing Then _server.Stop()
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", _oldConfig)
         Directory.Delete(_dir, True)
     End Sub
@@ -341,31 +343,26 @@ Public Class JobsWizardTests
         Assert.Empty(_messages)
     End Sub
 
-    ''' <summary>The support server stand-in on the ini's port, started once the program has started.</summary>
-    Private Function StartSupportServer() As SupportServer.Server
-        Dim server As New SupportServer.Server(_portSupport, Path.Combine(_dir, "server"))
-        server.Start()
-        Return server
-    End Function
+    ''' <summary>The program's start with one destination, then the support server stand-in on the ini's port.</summary>
+    Private Sub StartProgramAndSupportServer()
+        WriteSettings(SourceTree("src"), Path.Combine(_dir, "destA"))
+        StartProgram()
+        _server = New SupportServer.Server(_portSupport, Path.Combine(_dir, "server"))
+        _server.Start()
+    End Sub
 
     <Fact>
     Public Sub UpdateConfirmedOnTheHomeSupportPageTakesTheTrayFormsUpdateStep()
-        WriteSettings(SourceTree("src"), Path.Combine(_dir, "destA"))
-        StartProgram()
-        Dim server As SupportServer.Server = StartSupportServer()
-        Try
-            Directory.CreateDirectory(Path.Combine(_dir, "server", "data", "files"))
-            File.WriteAllText(Path.Combine(_dir, "server", "data", "files", "AirBackSetup.msi"), "msi")
-            File.WriteAllText(Path.Combine(_dir, "server", "data", "update"), "{""version"":""1.6.0"",""file"":""http://127.0.0.1:" & _portSupport & "/files/AirBackSetup.msi""}")
-            AirBackPersonal.My.MySettings.Default.ActMode = enmActFrm.HomeForm
-            _tray.ToolStripMenuItemOpen.PerformClick()
-            _frmHome.btnSupport.PerformClick()
-            Using Answer(Message(DialogResult.Yes), Message(DialogResult.OK))
-                DirectCast(_frmHome.UserControlSupport.Controls.Find("btnUpdate", True).Single(), Button).PerformClick()
-            End Using
-        Finally
-            server.Stop()
-        End Try
+        StartProgramAndSupportServer()
+        Directory.CreateDirectory(Path.Combine(_dir, "server", "data", "files"))
+        File.WriteAllText(Path.Combine(_dir, "server", "data", "files", "AirBackSetup.msi"), "msi")
+        File.WriteAllText(Path.Combine(_dir, "server", "data", "update"), "{""version"":""1.6.0"",""file"":""http://127.0.0.1:" & _portSupport & "/files/AirBackSetup.msi""}")
+        AirBackPersonal.My.MySettings.Default.ActMode = enmActFrm.HomeForm
+        _tray.ToolStripMenuItemOpen.PerformClick()
+        _frmHome.btnSupport.PerformClick()
+        Using Answer(Message(DialogResult.Yes), Message(DialogResult.OK))
+            DirectCast(_frmHome.UserControlSupport.Controls.Find("btnUpdate", True).Single(), Button).PerformClick()
+        End Using
         ' Downloaded, then the tray form's step: here no updater was shipped beside the program.
         Assert.Equal("msi", File.ReadAllText(Path.Combine(Path.GetTempPath(), "AirBackSetup.msi")))
         Assert.Equal({"新しいバージョン (1.6.0) があります。" & vbCrLf & "アップデートしますか？", _
@@ -374,29 +371,17 @@ Public Class JobsWizardTests
 
     <Fact>
     Public Sub ProxySetOnTheEasySupportPageIsSavedAtExit()
-        WriteSettings(SourceTree("src"), Path.Combine(_dir, "destA"))
-        StartProgram()
-        Dim server As SupportServer.Server = StartSupportServer()
-        Try
-            AirBackPersonal.My.MySettings.Default.ActMode = enmActFrm.EasyForm
-            _tray.ToolStripMenuItemOpen.PerformClick()
-            ClickPanel(_frmEasyMenu.PanelButton3)           ' サポート
-            Using Answer(Function(dlg)
-                             If Not TypeOf dlg Is AirBackSupport.dlgProxy Then Return False
-                             DirectCast(dlg.Controls.Find("rdbProxy3", True).Single(), RadioButton).Checked = True
-                             Dim values() As String = {"127", "0", "0", "1", _portSupport.ToString, "user1", "pass1"}
-                             Dim names() As String = {"txtIP1", "txtIP2", "txtIP3", "txtIP4", "txtPort", "txtUser", "txtPass"}
-                             For i As Integer = 0 To names.Length - 1
-                                 dlg.Controls.Find(names(i), True).Single().Text = values(i)
-                             Next
-                             DirectCast(dlg.Controls.Find("btnOK", True).Single(), Button).PerformClick()
-                             Return True
-                         End Function)
-                DirectCast(_frmEasySupport.UserControlSupport.Controls.Find("btnProxy", True).Single(), Button).PerformClick()
-            End Using
-        Finally
-            server.Stop()
-        End Try
+        StartProgramAndSupportServer()
+        AirBackPersonal.My.MySettings.Default.ActMode = enmActFrm.EasyForm
+        _tray.ToolStripMenuItemOpen.PerformClick()
+        ClickPanel(_frmEasyMenu.PanelButton3)           ' サポート
+        Using Answer(Function(dlg)
+                         If Not TypeOf dlg Is AirBackSupport.dlgProxy Then Return False
+                         SupportTests.SetManualProxy(dlg, _portSupport)
+                         Return True
+                     End Function)
+            DirectCast(_frmEasySupport.UserControlSupport.Controls.Find("btnProxy", True).Single(), Button).PerformClick()
+        End Using
         Using Answer(Message(DialogResult.OK))
             _tray.ToolStripMenuItemEnd.PerformClick()       ' 終了
         End Using

@@ -51,6 +51,17 @@ Public Class SupportTests
         DirectCast(Find(parent, name), Button).PerformClick()
     End Sub
 
+    ''' <summary>In dlgProxy: 手動, 127.0.0.1:port, user1 / pass1, OK.</summary>
+    Friend Shared Sub SetManualProxy(ByVal dlg As Form, ByVal port As Integer)
+        DirectCast(Find(dlg, "rdbProxy3"), RadioButton).Checked = True
+        Dim values() As String = {"127", "0", "0", "1", port.ToString(), "user1", "pass1"}
+        Dim names() As String = {"txtIP1", "txtIP2", "txtIP3", "txtIP4", "txtPort", "txtUser", "txtPass"}
+        For i As Integer = 0 To names.Length - 1
+            Find(dlg, names(i)).Text = values(i)
+        Next
+        Click(dlg, "btnOK")
+    End Sub
+
     Private Sub Init(ByVal panel As userControlSupport)
         Dim user As String = "", pass As String = "", host As String = "", isIE As Boolean = False, changed As Boolean = False
         panel.Init(False, False, _ini, False, False, False, False, Nothing, Nothing, Nothing, Nothing, user, pass, host, isIE, changed, False)
@@ -144,13 +155,7 @@ Public Class SupportTests
                                       f.Close()
                                       Return
                                   End If
-                                  DirectCast(Find(f, "rdbProxy3"), RadioButton).Checked = True
-                                  Dim values() As String = {"127", "0", "0", "1", _port.ToString(), "user1", "pass1"}
-                                  Dim names() As String = {"txtIP1", "txtIP2", "txtIP3", "txtIP4", "txtPort", "txtUser", "txtPass"}
-                                  For i As Integer = 0 To names.Length - 1
-                                      Find(f, names(i)).Text = values(i)
-                                  Next
-                                  Click(f, "btnOK")
+                                  SetManualProxy(f, _port)
                               End Sub, Sub() isSet = panel.SetProxy(host, user, pass, proxy, isIE))
             Assert.True(isSet)
         End Using
