@@ -59,7 +59,6 @@ Public Class AgentTests
     Directory.Delete(_root, True)
   End Sub
 
-
   ''' <summary>One destination with one folder source, as the program's settings pages save them.</summary>
   Private Sub WriteSettings(ByVal dest As String, Optional ByVal onDay As Date = Nothing, Optional ByVal programs() As String = Nothing)
     Dim main As New typSettingMain
