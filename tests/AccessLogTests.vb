@@ -37,6 +37,11 @@ Public Class AccessLogTests
         Assert.True(log.ReadLogVarReverse(enmLogKind.OPERATION, "20261215", 10, 0, last, rev))
         Assert.Equal({"second", "first"}, rev.Select(Function(r) r.SrcFileName).ToArray)
         Assert.Equal(-1L, last)
+
+        ' A message with a line feed in it leaves two short lines, which are left out.
+        log.WriteLog(enmLogKind.OPERATION, _day.AddSeconds(2), enmMessageLevel.ERR, "frmHome", "Load", 0, 0, 1, "", "third" & vbLf & "line", "")
+        log.ReadLogVar(enmLogKind.OPERATION, 0, buf, last, , "20261215")
+        Assert.Equal({"first", "second"}, buf.Select(Function(r) r.SrcFileName).ToArray)
     End Sub
 
     <Fact>

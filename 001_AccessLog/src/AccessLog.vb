@@ -130,7 +130,7 @@ Public Class AccessLog
       impl = impl & CorrespondCode.ToString("0000") & vbTab
       ' For an error logged with code 0, the Win32 last-error value fills the runtime column.
       If MessageLevel = enmMessageLevel.ERR AndAlso RunTimeErrCode = 0 Then
-        RunTimeErrCode = GetLastError()
+        RunTimeErrCode = System.Runtime.InteropServices.Marshal.GetLastWin32Error()
       End If
       impl = impl & RunTimeErrCode.ToString("00000") & vbTab
       impl = impl & BackupSet.Trim() & vbTab
@@ -204,7 +204,7 @@ Public Class AccessLog
         ReadDate = Now.ToString("yyyyMMdd")
       End If
       '******  MOD  2005.11.22
-      fname = MakeFileName(LogKind, ReadDate)
+      fname = MakeFileName(LogKind, ReadDate, StrExtract)
       '*
       RetryCount = 0
       Do While True
@@ -345,7 +345,8 @@ Public Class AccessLog
         End Select
         current += 1
       Next buf
-      LastPosition = fi.Length - 1
+      ReDim Preserve tBuff(current - 1)
+      LastPosition = fs.Position - 1
     Catch ex As Exception
       Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod().Name)
     Finally
@@ -542,6 +543,7 @@ Public Class AccessLog
         End Select
         idx += 1
       Next LineItem
+      ReDim Preserve tBuff(idx - 1)
       Return True
     Catch ex As Exception
       Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod().Name)
