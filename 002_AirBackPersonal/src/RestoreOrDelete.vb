@@ -410,6 +410,7 @@ Public Class RestoreOrDelete
                 ' Reset for every entry. Entries whose target does not exist, and every entry
                 ' after ALL was chosen, are restored without a prompt.
                 eDlgRet = enmDlgRet.YES
+                IsReadonly = False
 
                 Select Case _RestoreType
                     Case enmRestoreType.Folder
@@ -1114,9 +1115,9 @@ Public Class RestoreOrDelete
                 End Select
 
                 Me._pd.TopMost = True
-                ' Value is set to the zero-based index of the entry just handled.
-                Me._pd.Value = i
-                Me._pd.Message = i.ToString & "/" & lstDelete.Count.ToString & "件 削除完了..."
+                ' Value is set to the number of entries handled so far.
+                Me._pd.Value = i + 1
+                Me._pd.Message = (i + 1).ToString & "/" & lstDelete.Count.ToString & "件 削除完了..."
 
             Next
 
