@@ -72,8 +72,8 @@ Public Class TabPageManager
     End Sub
     Public Sub RemoveTabPage(ByVal index As Integer)
         Try
+            _tabControl.TabPages.Remove(_tabPageInfos(index).TabPage)  '指定されたページを削除
             _tabPageInfos.RemoveAt(index)
-            _tabControl.TabPages.RemoveAt(0)                         '１つしかない = 親 を削除
         Catch ex As System.Exception
             Throw New ApplicationException(ex.Message + vbCrLf + Reflection.MethodBase.GetCurrentMethod().Name)
         End Try
