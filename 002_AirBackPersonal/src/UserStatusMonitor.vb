@@ -79,7 +79,7 @@ Public Class UserStatusMonitor
             If e.RowIndex < 0 Then Exit Sub
             If e.ColumnIndex <> 4 Then Exit Sub
 
-            Dim sIndex As String = dgvStatusBackup(5, e.RowIndex).Value.ToString
+            Dim sIndex As String = Convert.ToString(dgvStatusBackup(5, e.RowIndex).Value)
             If sIndex Is Nothing Then Exit Sub
             If sIndex = "" Then Exit Sub
 
