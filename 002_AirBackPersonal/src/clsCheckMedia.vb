@@ -157,6 +157,7 @@ Public Class clsCheckMedia
                     If infRecord.Length > 5 AndAlso infRecord(4) = IndividualMedia Then
                         Exit While
                     End If
+                    infRecord = Nothing
                 End If
             End While
 
