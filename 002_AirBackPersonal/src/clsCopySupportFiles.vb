@@ -123,7 +123,7 @@ Public Class clsCopySupportFiles
             '３．もしも、ログフォルダが、AirBackデータフォルダーのようにストレージでない場合（NWとかUSBとか）
             '   当然のように、現在バックアップしているバックアップファイルは存在しないので、コピー不要である。
             '----------------------
-            If logFolder.ToLower.IndexOf(cfgFolder.ToLower) = 0 Then
+            If (logFolder.ToLower.TrimEnd(Path.DirectorySeparatorChar) + Path.DirectorySeparatorChar).IndexOf(cfgFolder.ToLower.TrimEnd(Path.DirectorySeparatorChar) + Path.DirectorySeparatorChar) = 0 Then
                 Return True
             End If
             'NOTE: ログフォルダは重複防止を行わない
@@ -189,7 +189,9 @@ Public Class clsCopySupportFiles
                     Continue For
                 End If
 
-                CopyDirectory(dir, destDirName + System.IO.Path.GetFileName(dir))
+                If CopyDirectory(dir, destDirName + System.IO.Path.GetFileName(dir), msg) = False Then
+                    Return False
+                End If
             Next dir
             Return True
         Catch ex As Exception
