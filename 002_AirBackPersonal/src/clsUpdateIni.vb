@@ -80,7 +80,7 @@ Public Class clsUpdateIni
             End If
 
             'verup1.0.2
-            If dstIniVer < "1.0.1" Then
+            If dstIniVer < "1.0.2" Then
                 'ポート番号を追加
                 If WriteToIni(targetIniFile, "TCP/IP", "PortUiToAgent", "60001") = False Then
                     Return False
@@ -130,7 +130,7 @@ Public Class clsUpdateIni
             'verup1.0.6 内容は常に更新
             If dstIniVer < "1.0.5" Then
                 wkVer = ReadStringFromIni(srcIniFile, "Network", "Timeout", "5000")
-                If WriteToIni(targetIniFile, "Network", "Timeout", "5000") = False Then
+                If WriteToIni(targetIniFile, "Network", "Timeout", wkVer) = False Then
                     Return False
                 End If
 
