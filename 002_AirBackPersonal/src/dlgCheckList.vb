@@ -198,6 +198,7 @@ Public Class dlgCheckList
             ResumeLayout()
 
         Catch ex As Exception
+            ResumeLayout()
             ' After this message the dialog still opens, showing the rows filled so far.
             MessageBox.Show(Me, _
                 ex.Message, "AirBack エラー [M0401]", _
