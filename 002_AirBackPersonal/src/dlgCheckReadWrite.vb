@@ -83,6 +83,7 @@ Public Class dlgCheckReadWrite
 
         Catch ex As Exception
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M0501]", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Finally
             Me.Cursor = Cursors.Default
         End Try
