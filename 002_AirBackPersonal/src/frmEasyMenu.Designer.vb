@@ -131,7 +131,7 @@ Partial Class frmEasyMenu
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmEasyMenu"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "Air Back Personal "
         Me.ResumeLayout(False)
         Me.PerformLayout()
