@@ -64,6 +64,7 @@ Public Class frmEasyMenu
     End Sub
     Private Sub frmEasyMenu_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         Try
+            RemoveHandler My.Settings.SettingChanging, AddressOf Settings_SettingChanging
         Catch ex As Exception
         End Try
     End Sub
