@@ -6,7 +6,7 @@ Imports System.Drawing
 Public Class frmEasyRestore
 
     Public Sub SetRstReady(ByVal IsReady As Boolean)
-        If _RestoreOrDelete IsNot Nothing Then _RestoreOrDelete.SetRstReady = True
+        If _RestoreOrDelete IsNot Nothing Then _RestoreOrDelete.SetRstReady = IsReady
     End Sub
     Public Sub SetRstResult(ByVal iRet As Integer)
         ' The result code is stored only for reporting. 0 means success, 1 partial failure and 2
@@ -90,7 +90,7 @@ Public Class frmEasyRestore
                 End If
             Next
 
-            If _SettingM.tSeparateFile.Count > 0 Then cmbSelectSet.SelectedIndex = 0
+            If cmbSelectSet.Items.Count > 0 Then cmbSelectSet.SelectedIndex = 0
 
             TreeViewSelect.ExpandAll()
             TreeViewSelect.TopNode = TreeViewSelect.Nodes(0)
@@ -108,7 +108,7 @@ Public Class frmEasyRestore
                 ' The menu form is recreated if it was never made or has been disposed, because
                 ' showing a disposed form throws.
                 If _frmEasyMenu Is Nothing OrElse _frmEasyMenu.IsDisposed Then _frmEasyMenu = New frmEasyMenu
-                frmEasyMenu.Show()
+                _frmEasyMenu.Show()
             End If
         Catch ex As Exception
             _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
