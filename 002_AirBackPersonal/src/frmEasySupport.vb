@@ -160,6 +160,8 @@ Public Class frmEasySupport
                                             ByVal e As System.Windows.Forms.FormClosingEventArgs) _
                                             Handles MyBase.FormClosing
         Try
+            RemoveHandler My.Settings.SettingChanging, AddressOf Settings_SettingChanging
+
             '==========================================================
             ' ×ボタン押下時に元のメニューに戻る
             '==========================================================
@@ -339,6 +341,9 @@ Public Class frmEasySupport
                     Exit For
                 Next
 
+                If running = True Then
+                    Threading.Thread.Sleep(1000)
+                End If
             Loop While (running = True)
 
             ' The agent is started again only after the old one is gone, so two agents never run
