@@ -147,35 +147,34 @@ lblRetry:
 
     Private Sub btnRefer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefer.Click
         Try
-            Dim DialogCont As New FolderBrowserDialog
-            With DialogCont
-                .RootFolder = System.Environment.SpecialFolder.MyComputer
-                .SelectedPath = txtFolder.Text
-                .ShowNewFolderButton = True
-                .Description = "バックアップ先フォルダを指定してください"
+            Using DialogCont As New FolderBrowserDialog
+                With DialogCont
+                    .RootFolder = System.Environment.SpecialFolder.MyComputer
+                    .SelectedPath = txtFolder.Text
+                    .ShowNewFolderButton = True
+                    .Description = "バックアップ先フォルダを指定してください"
 
-                If .ShowDialog = DialogResult.OK Then
-                    ' If the drive is refused, nothing on the form changes.
-                    If Not CheckDriveCanNotUse(.SelectedPath) Then
-                        Exit Sub
+                    If .ShowDialog = DialogResult.OK Then
+                        ' If the drive is refused, nothing on the form changes.
+                        If Not CheckDriveCanNotUse(.SelectedPath) Then
+                            Exit Sub
+                        End If
+
+                        txtFolder.Text = .SelectedPath
+
+                        ' The nickname defaults to the chosen path only when the user has not typed
+                        ' one.
+                        If txtNick.Text = "" Then
+                            txtNick.Text = .SelectedPath
+                        End If
+                        ' The drive info display is updated only when the new folder is on a different
+                        ' root.
+                        If DispDriveInfoOne.GetLogicalDrive() <> System.IO.Path.GetPathRoot(.SelectedPath) Then
+                            DispDriveInfoOne.SetDriveName(True) = System.IO.Path.GetPathRoot(.SelectedPath)
+                        End If
                     End If
-
-                    txtFolder.Text = .SelectedPath
-
-                    ' The nickname defaults to the chosen path only when the user has not typed
-                    ' one.
-                    If txtNick.Text = "" Then
-                        txtNick.Text = .SelectedPath
-                    End If
-                    ' The drive info display is updated only when the new folder is on a different
-                    ' root.
-                    If DispDriveInfoOne.GetLogicalDrive() <> System.IO.Path.GetPathRoot(.SelectedPath) Then
-                        DispDriveInfoOne.SetDriveName(True) = System.IO.Path.GetPathRoot(.SelectedPath)
-                    End If
-                End If
-            End With
-
-            DialogCont.Dispose()
+                End With
+            End Using
         Catch ex As Exception
             _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, DateAndTime.Now, AccessLog.AccessLog.enmMessageLevel.Err, _
                                 Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", _
