@@ -54,6 +54,9 @@ Partial Public Class frmHome
             btnLogKind1.BackColor = Color.WhiteSmoke
             btnLogKind2.BackColor = Color.WhiteSmoke
             btnLogKind3.BackColor = Color.WhiteSmoke
+            btnSupport.BackColor = Color.WhiteSmoke
+            btnChangeMode.BackColor = Color.WhiteSmoke
+            btnClose.BackColor = Color.WhiteSmoke
 
             SplitContainerWelcome.Location = My.Settings.LocationSplitContainerWelcome
             SplitContainerBackup.Location = My.Settings.LocationSplitContainerBackup
