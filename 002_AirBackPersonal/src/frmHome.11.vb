@@ -493,6 +493,7 @@ EndProcess:
                 ' The icon handle from the lookup is released on every pass, after its image has
                 ' been added to the list.
                 CommonVB.CommonFunc.DestroyIcon(FileInfos.hIcon)
+                FileInfos.hIcon = IntPtr.Zero
             Next
 
         Catch ex As Exception
