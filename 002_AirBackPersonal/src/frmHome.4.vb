@@ -31,7 +31,7 @@ Partial Public Class frmHome
         If _RestoreOrDelete Is Nothing Then Return
         ' Does nothing when no restore-or-delete object exists, so a ready notice sent before it
         ' is created is lost.
-        _RestoreOrDelete.SetRstReady = True
+        _RestoreOrDelete.SetRstReady = IsReady
     End Sub
 
     ''' <summary>
