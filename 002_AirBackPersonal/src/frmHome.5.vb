@@ -349,6 +349,7 @@ DETECT_CHANGED:
                 Case sender Is btnChangeMode
                     If (MessageBox.Show(Me, "かんたんモードに切り替えます。よろしいですか？", "AirBack 確認", _
                                         MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Cancel) Then
+                        Me.ResumeLayout()
                         Exit Sub
                     End If
                     ' The mode change is saved before the simple form is shown, so it is kept even
@@ -373,6 +374,8 @@ DETECT_CHANGED:
             '編集内容を反映させる（多重処理高速化）
         Catch ex As Exception
             _AccessLog.WriteLog(enmLogKind.OPERATION, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            Me.Cursor = Cursors.Default 'カーソルの状態をビジーから戻す
+            Me.ResumeLayout()
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1503]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
