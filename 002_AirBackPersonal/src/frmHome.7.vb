@@ -252,8 +252,6 @@ ToExit:
                     _IndexTabOfBackupFrom = -1
 
             End Select
-            'Panel制御.Panel復元１を再開
-            Me.PanelRestore1.ResumeLayout()
             Exit Sub
         Catch ex As Exception
             ' Resets the cursor because the exception may come after the wait cursor was set.
@@ -264,6 +262,9 @@ ToExit:
                     , ex.Message, "", "")
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1517]", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
+        Finally
+            'Panel制御.Panel復元１を再開
+            Me.PanelRestore1.ResumeLayout()
         End Try
     End Sub
     ''' <summary>
