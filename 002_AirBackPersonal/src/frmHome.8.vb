@@ -412,6 +412,7 @@ Partial Public Class frmHome
                             bDeleteReadonly = False
                         Case Windows.Forms.DialogResult.Cancel
                             '取り消し
+                            dlgDeleteReadonly.Dispose()
                             Exit Sub
                     End Select
                     ' The form is disabled only after the dialog is answered.
@@ -507,6 +508,7 @@ Partial Public Class frmHome
                                 AccessLog.AccessLog.enmMessageLevel.err, _
                                 Me.Name, _
                                 System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            Me.Enabled = True
             MessageBox.Show(Me, ex.Message, "AirBack エラー [M1529]", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
