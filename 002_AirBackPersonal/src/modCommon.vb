@@ -416,7 +416,9 @@ Module modCommon
                         ' Other kinds are searched only among the root's direct children.
                         NodeRoot = TreeViewTmp.Nodes(0).Nodes.Find(SettingS.tSetting(i).BackupKind.ToString, False)
                         If (NodeRoot IsNot Nothing) AndAlso (NodeRoot.Length = 1) Then
-                            For Each ChildNode In NodeRoot(0).Nodes
+                            Dim ChildNodes(NodeRoot(0).Nodes.Count - 1) As TreeNode
+                            NodeRoot(0).Nodes.CopyTo(ChildNodes, 0)
+                            For Each ChildNode In ChildNodes
                                 j = 0
                                 'メールの場合：まず、何もはずしていないものとしておく
                                 If SettingS.tSetting(i).BackupKind = enmBackupKind.Mailer Then
@@ -1055,10 +1057,10 @@ NextChild:
             End If
 
             frmInputPasspharase = New dlgInputPassPhrase
-            dlgInputPassPhrase.SetPassPhrase = passPhrase
-            dlgInputPassPhrase.SetPassPhraseMedia = PassPhraseMedia
-            RetVal = dlgInputPassPhrase.ShowDialog
-            dlgInputPassPhrase.Dispose()
+            frmInputPasspharase.SetPassPhrase = passPhrase
+            frmInputPasspharase.SetPassPhraseMedia = PassPhraseMedia
+            RetVal = frmInputPasspharase.ShowDialog
+            frmInputPasspharase.Dispose()
             If RetVal = System.Windows.Forms.DialogResult.Cancel Then
                 Return False
             End If
