@@ -72,31 +72,35 @@ Public Class clsWebAPI
             Dim foolBytes() As Byte = enc.GetBytes(resHeader)
 
             Dim fs As New FileStream(sndFile, FileMode.Open, FileAccess.Read)
-            ' This must equal the exact bytes written, measured after UTF-8 encoding, and it
-            ' must be set before GetRequestStream. Example: 200-byte header + 10000-byte file
-            ' + 30-byte footer = 10230.
-            req.ContentLength = headBytes.Length + foolBytes.Length + fs.Length
-            Dim reqStream As Stream = req.GetRequestStream()
+            Dim reqStream As Stream = Nothing
+            Try
+                ' This must equal the exact bytes written, measured after UTF-8 encoding, and it
+                ' must be set before GetRequestStream. Example: 200-byte header + 10000-byte file
+                ' + 30-byte footer = 10230.
+                req.ContentLength = headBytes.Length + foolBytes.Length + fs.Length
+                reqStream = req.GetRequestStream()
 
-            ' バウンドリーヘッダー書き込み
-            reqStream.Write(headBytes, 0, headBytes.Length)
+                ' バウンドリーヘッダー書き込み
+                reqStream.Write(headBytes, 0, headBytes.Length)
 
-            ' ファイル書き込み
-            Dim filedata(4095) As Byte
-            Dim readSize As Integer = 0
-            ' Copies in 4096-byte chunks and writes only readSize, because the last chunk is
-            ' partial. A 10000-byte file goes as 4096, 4096, 1808. Read returns 0 only at end
-            ' of file.
-            Do While True
-                readSize = fs.Read(filedata, 0, filedata.Length)
+                ' ファイル書き込み
+                Dim filedata(4095) As Byte
+                Dim readSize As Integer = 0
+                ' Copies in 4096-byte chunks and writes only readSize, because the last chunk is
+                ' partial. A 10000-byte file goes as 4096, 4096, 1808. Read returns 0 only at end
+                ' of file.
+                Do While True
+                    readSize = fs.Read(filedata, 0, filedata.Length)
 
-                If readSize = 0 Then
-                    Exit Do
-                End If
-                reqStream.Write(filedata, 0, readSize)
+                    If readSize = 0 Then
+                        Exit Do
+                    End If
+                    reqStream.Write(filedata, 0, readSize)
 
-            Loop
-            fs.Close()
+                Loop
+            Finally
+                fs.Close()
+            End Try
 
             ' フッター書き込み
             reqStream.Write(foolBytes, 0, foolBytes.Length)
@@ -112,8 +116,12 @@ Public Class clsWebAPI
             Dim sr As New StreamReader(resStream, enc)
             ' Each output is assigned only if its line appears, so missing keys keep the
             ' caller's values.
-            CheckResultOfSendData(sr, apiResult, authResult, abaResult, supportNo)
-            sr.Close()
+            Try
+                CheckResultOfSendData(sr, apiResult, authResult, abaResult, supportNo)
+            Finally
+                sr.Close()
+                res.Close()
+            End Try
             Return True
         Catch ex As Exception
             ' GetResponse throws WebException on non-success status codes, so those also end
@@ -329,15 +337,18 @@ Public Class clsWebAPI
                     ' DownloadFile blocks this thread; the dialog is shown first and closed
                     ' once it returns.
                     _pd = New ProgressDialog()
-                    _pd.Title = "ダウンロード進捗状況"
-                    _pd.SetLoop = True
-                    _pd.Show()
-                    _pd.TopMost = True
-                    _pd.Message = DURL.Replace("https://download.example", "") & " を" & vbCrLf & Savefilename & vbCrLf & "にダウンロードしています。"
-                    myWebClient.DownloadFile(DURL, Savefilename)
-                    If Not _pd Is Nothing Then
-                        _pd.Close()
-                    End If
+                    Try
+                        _pd.Title = "ダウンロード進捗状況"
+                        _pd.SetLoop = True
+                        _pd.Show()
+                        _pd.TopMost = True
+                        _pd.Message = DURL.Replace("https://download.example", "") & " を" & vbCrLf & Savefilename & vbCrLf & "にダウンロードしています。"
+                        myWebClient.DownloadFile(DURL, Savefilename)
+                    Finally
+                        If Not _pd Is Nothing Then
+                            _pd.Close()
+                        End If
+                    End Try
                 End If
             End If
             Return True
