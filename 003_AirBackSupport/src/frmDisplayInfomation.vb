@@ -173,6 +173,7 @@ Public Class frmDisplayInfomation
             If _tFileInfo.index < 0 Then
                 _tFileInfo.index = 0
             End If
+            _isDisplayed = False
             Call ReadFileInfoFromRI(_tFileInfo)
             tmrReturn.Enabled = True
         Catch ex As Exception
@@ -328,7 +329,7 @@ Public Class frmDisplayInfomation
             System.Diagnostics.Process.Start(e.Url.AbsoluteUri)
         Catch ex As Exception
             WriteLogForSupport(System.Reflection.MethodBase.GetCurrentMethod.Name & ":" & ex.Message)
-            Throw New Exception(ex.Message)
+            MessageBox.Show(Me, ex.Message, "Air Back エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
