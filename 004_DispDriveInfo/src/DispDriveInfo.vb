@@ -152,6 +152,7 @@ Public Class DispDriveInfo
                 Exit Sub
             End If
 
+            Visible = True
             SuspendLayout()
             With DInfo
                 Select Case .DriveType
@@ -187,7 +188,7 @@ Public Class DispDriveInfo
                     ' and a 331 px base, the used bar is 0.6 × 331 = 198.6, rounded to 199 px.
                     ' When TotalSize is 0 this is skipped and both bars keep their earlier widths.
                     PanelAreaUse.Width = CInt((.TotalSize - .AvailableFreeSpace) / .TotalSize * PanelBase.Width)
-                    PanelAreaFree.Width = CInt(.TotalFreeSpace / .TotalSize * PanelBase.Width)
+                    PanelAreaFree.Width = PanelBase.Width - PanelAreaUse.Width
                 End If
 
                 ' The free bar starts where the used bar ends, so it must be placed after the
