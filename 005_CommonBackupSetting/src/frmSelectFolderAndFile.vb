@@ -158,9 +158,15 @@ Public Class frmSelectFolderAndFile
     Private Sub tmrOneShot_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrOneShot.Tick
         ' The timer is stopped first so the listing runs only once.
         tmrOneShot.Enabled = False
-        DispItems()
-        Application.UseWaitCursor = False
-        Me.Enabled = True
+        Try
+            DispItems()
+        Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            MessageBox.Show(Me, ex.Message, "Air Back エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Application.UseWaitCursor = False
+            Me.Enabled = True
+        End Try
     End Sub
 #End Region
 
@@ -210,14 +216,16 @@ Public Class frmSelectFolderAndFile
                 If strRootPath.Substring(0, 2) = "\\" Then
                     Dim strPath() As String = strRootPath.Split("\")
                     Dim ping As System.Net.NetworkInformation.Ping = New System.Net.NetworkInformation.Ping()
-                    Dim pingrep As System.Net.NetworkInformation.PingReply = ping.Send(strPath(2))
-                    If pingrep.Status <> Net.NetworkInformation.IPStatus.Success Then
-                        Me.Cursor = Windows.Forms.Cursors.Default
-                        MessageBox.Show(Me, "ネットワーク接続ができませんでした。", "AirBack 注意", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                        Exit Sub
-                    Else
+                    Try
+                        Dim pingrep As System.Net.NetworkInformation.PingReply = ping.Send(strPath(2))
+                        If pingrep.Status <> Net.NetworkInformation.IPStatus.Success Then
+                            Me.Cursor = Windows.Forms.Cursors.Default
+                            MessageBox.Show(Me, "ネットワーク接続ができませんでした。", "AirBack 注意", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            Exit Sub
+                        End If
+                    Finally
                         ping.Dispose()
-                    End If
+                    End Try
                 End If
                 DirInfo = New System.IO.DirectoryInfo(CommonVB.CommonFunc.AddFolderSlash(strRootPath))
 
