@@ -148,9 +148,11 @@ Public Class JobsHomeTests
         Assert.Equal("メイン", OnMedium(1).tSeparateFile.Single.Nickname)
         Assert.Equal(wrf + 1, WrfCount())
 
-        ' 削除 of the second.
+        ' 削除 of the second, with its settings exported to a folder typed in.
         home.TabBackupTo.SelectedIndex = 1
         home.btnComm23.PerformClick()
+        Find(Of RadioButton)(home.TabBackupTo.SelectedTab, "rdbExport2").Checked = True
+        Find(Of TextBox)(home.TabBackupTo.SelectedTab, "txtOutFile").Text = Dest(1)
         home.btnComm22.PerformClick()
         Assert.Equal({Dest(1)}, Saved(separates).tSeparateFile.Select(Function(f) f.BackupToFolder))
         Assert.Equal(wrf + 2, WrfCount())

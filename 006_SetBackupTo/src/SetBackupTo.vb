@@ -72,6 +72,9 @@ Public Class SetBackupTo
     End Property
     ReadOnly Property PathExport() As String
         Get
+            If rdbExport2.Checked = True Then
+                Return txtOutFile.Text
+            End If
             Return _ExportFileName
         End Get
     End Property
@@ -169,7 +172,7 @@ Public Class SetBackupTo
             ' Removes from the end backwards so the remaining indexes stay valid while the
             ' collection shrinks.
             For k As Integer = PanelAdd1.Controls.Count - 1 To 0 Step -1
-                PanelAdd1.Controls.RemoveAt(k)
+                PanelAdd1.Controls(k).Dispose()
             Next
             cnt = 0
             For Each drvNam As String In sing.DriveNames()
@@ -266,8 +269,10 @@ Public Class SetBackupTo
                 lblVarConfirmPassphrase.Text = New String("*"c, DoDecryptPassphrase(_tSeparateFileAdd.PassPhrase).Length)
 
                 Dim d As New System.IO.DriveInfo(System.IO.Path.GetPathRoot(_tSeparateFileAdd.BackupToFolder))
-                Dim t As String() = CommonVB.CommonFunc.CnvUnit(CommonVB.CommonFunc.enmCalUnitType.Byte, d.TotalSize - d.AvailableFreeSpace, d.AvailableFreeSpace)
-                lblVarConfirmDiskFree.Text = "使用領域：" & t(0) & " 空き領域：" & t(1)
+                If (d.IsReady = True) Then
+                    Dim t As String() = CommonVB.CommonFunc.CnvUnit(CommonVB.CommonFunc.enmCalUnitType.Byte, d.TotalSize - d.AvailableFreeSpace, d.AvailableFreeSpace)
+                    lblVarConfirmDiskFree.Text = "使用領域：" & t(0) & " 空き領域：" & t(1)
+                End If
 
             End If
             ' Add1 to Add2 takes the first checked drive card. If the folder is blank or lies on
