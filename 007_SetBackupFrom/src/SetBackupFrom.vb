@@ -167,7 +167,7 @@ Public Class SetBackupFrom
                             StrNetPath = StrNetPath.Remove(StrNetPath.Length - 1, 1)
                         End If
 
-                        StrPath = IO.Path.Combine(StrNetPath, IO.Path.GetFileName(StrPath))
+                        StrPath = IO.Path.Combine(StrNetPath, StrPath.Substring(Strdrive.Length))
                     Else
                         MessageBox.Show(Me, "ネットワーク接続されていません。", "AirBack 注意", MessageBoxButtons.OK, MessageBoxIcon.Warning) : Exit Sub
                     End If
@@ -399,11 +399,12 @@ Public Class SetBackupFrom
                 _CommonBackupSetting(j).SelectedIndex = ePage
             Next
             PrevPage = ePage
-            PanelMain.ResumeLayout()
             Return True
 
         Catch ex As Exception
             Throw New ApplicationException((ex.Message & vbCrLf & System.Reflection.MethodInfo.GetCurrentMethod.Name))
+        Finally
+            PanelMain.ResumeLayout()
         End Try
     End Function
 
