@@ -969,7 +969,7 @@ Public Class RestoreOrDelete
                                                                          "RestoreOrDelete", _
                                                                          System.Reflection.MethodBase.GetCurrentMethod.Name & "(file)", _
                                                                          , , _
-                                                                         GetLastError(), _
+                                                                         Marshal.GetLastWin32Error(), _
                                                                          split(2), "", " ", "")
                                             Else
                                                 Threading.Thread.Sleep(100)
@@ -999,7 +999,7 @@ Public Class RestoreOrDelete
                                                                  "RestoreOrDelete", _
                                                                  System.Reflection.MethodBase.GetCurrentMethod.Name & "(file)", _
                                                                  , , _
-                                                                 GetLastError(), _
+                                                                 Marshal.GetLastWin32Error(), _
                                                                  split(2), "", " ", "")
                                     Else
                                         Threading.Thread.Sleep(100)
@@ -1018,7 +1018,7 @@ Public Class RestoreOrDelete
                                                      "RestoreOrDelete", _
                                                      System.Reflection.MethodBase.GetCurrentMethod.Name & "(File)", _
                                                      , , _
-                                                     GetLastError(), _
+                                                     Marshal.GetLastWin32Error(), _
                                                      split(2), "", " ", "")
                             cntNgF += 1
                         End Try
@@ -1055,7 +1055,7 @@ Public Class RestoreOrDelete
                                                                          "RestoreOrDelete", _
                                                                          System.Reflection.MethodBase.GetCurrentMethod.Name & "(folder)", _
                                                                          , , _
-                                                                         GetLastError(), _
+                                                                         Marshal.GetLastWin32Error(), _
                                                                          split(2), "", " ", "")
                                             Else
                                                 Threading.Thread.Sleep(100)
@@ -1090,7 +1090,7 @@ Public Class RestoreOrDelete
                                                                  "RestoreOrDelete", _
                                                                  System.Reflection.MethodBase.GetCurrentMethod.Name & "(folder)", _
                                                                  , , _
-                                                                 GetLastError(), _
+                                                                 Marshal.GetLastWin32Error(), _
                                                                  split(2), "", " ", "")
                                     Else
                                         Threading.Thread.Sleep(100)
@@ -1108,7 +1108,7 @@ Public Class RestoreOrDelete
                                                      "RestoreOrDelete", _
                                                      System.Reflection.MethodBase.GetCurrentMethod.Name & "(Folder)", _
                                                      , , _
-                                                     GetLastError(), _
+                                                     Marshal.GetLastWin32Error(), _
                                                      split(2), "", " ", "")
                             cntNgD += 1
                         End Try
