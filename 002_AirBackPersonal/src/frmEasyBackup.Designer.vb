@@ -300,7 +300,7 @@ Partial Class frmEasyBackup
         Me.MinimizeBox = False
         Me.MinimumSize = New System.Drawing.Size(600, 480)
         Me.Name = "frmEasyBackup"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "Air Back Personal [バックアップ設定]"
         Me.PanelMain.ResumeLayout(False)
         Me.grpBox3.ResumeLayout(False)

@@ -265,7 +265,7 @@ Partial Class frmEasyRestore
         Me.MinimizeBox = False
         Me.MinimumSize = New System.Drawing.Size(600, 480)
         Me.Name = "frmEasyRestore"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "Air Back Personal [リストア]"
         Me.PanelMain.ResumeLayout(False)
         Me.grpBox3.ResumeLayout(False)

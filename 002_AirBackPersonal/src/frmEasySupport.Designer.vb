@@ -100,6 +100,7 @@ Partial Class frmEasySupport
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmEasySupport"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "Air Back Personal [サポート] "
         Me.pnlVector.ResumeLayout(False)
         Me.pnlVector.PerformLayout()

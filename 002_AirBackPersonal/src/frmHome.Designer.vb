@@ -2695,7 +2695,7 @@ Partial Class frmHome
         Me.MaximumSize = New System.Drawing.Size(800, 574)
         Me.MinimumSize = New System.Drawing.Size(800, 574)
         Me.Name = "frmHome"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "Air Back Personal [標準モード] "
         Me.SplitContainerBackup.Panel1.ResumeLayout(False)
         Me.SplitContainerBackup.Panel2.ResumeLayout(False)
