@@ -118,6 +118,7 @@ Public Class frmEasyBackup
 
     '閉じた後処理
     Private Sub frmEasyBackup_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        RemoveHandler My.Settings.SettingChanging, AddressOf Settings_SettingChanging
     End Sub
 
     Private Sub Settings_SettingChanging(ByVal sender As Object, ByVal e As System.Configuration.SettingChangingEventArgs)

@@ -117,6 +117,7 @@ Public Class frmEasyRestore
     End Sub
 
     Private Sub frmEasyRestore_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        RemoveHandler My.Settings.SettingChanging, AddressOf Settings_SettingChanging
     End Sub
 
     Private Sub Settings_SettingChanging(ByVal sender As Object, ByVal e As System.Configuration.SettingChangingEventArgs)

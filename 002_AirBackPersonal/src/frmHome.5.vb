@@ -111,6 +111,7 @@ Partial Public Class frmHome
     ''' <remarks></remarks>
     Private Sub frmHome_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try
+            RemoveHandler My.Settings.SettingChanging, AddressOf Settings_SettingChanging
         Catch ex As Exception
         End Try
 
