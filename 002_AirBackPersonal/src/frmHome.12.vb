@@ -494,8 +494,8 @@ Partial Public Class frmHome
                 Exit For
             Next
             System.Threading.Thread.Sleep(1000)
-            ' There is no timeout and no sleep. The UI thread is blocked until every AirBackAgent
-            ' process has exited, and only then is the agent started again.
+            ' There is no timeout. The UI thread is blocked until every AirBackAgent process has
+            ' exited, and only then is the agent started again.
             Do
                 IsExist = False
                 For Each Item In System.Diagnostics.Process.GetProcessesByName("AirBackAgent")
@@ -503,6 +503,7 @@ Partial Public Class frmHome
                     Exit For
                 Next
                 If IsExist = False Then Exit Do
+                System.Threading.Thread.Sleep(1000)
             Loop
             frmStartup.KickAgent(False)
 
