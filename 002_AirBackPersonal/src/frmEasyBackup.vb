@@ -105,7 +105,7 @@ Public Class frmEasyBackup
             ' the menu back. It is recreated if it was disposed. Closes for other reasons, such as
             ' Windows shutdown, do not reopen it.
             If e.CloseReason = CloseReason.UserClosing Then
-                If _frmEasyMenu.IsDisposed OrElse _frmEasyMenu.IsDisposed Then
+                If _frmEasyMenu Is Nothing OrElse _frmEasyMenu.IsDisposed Then
                     _frmEasyMenu = New frmEasyMenu
                 End If
                 _frmEasyMenu.Show()
