@@ -142,7 +142,7 @@ Public Class AgentTests
     Assert.True(SendToAgent(ToAgent.enmSendMsg.BAO))
     WaitFor(Function() Status("LN").StartsWith("3,0,"))
 
-    ' Where the restore page (frmHome.13 DispNodes) looks for the folder.
+    ' Where the restore page (frmHome.DispNodes) looks for the folder.
     Dim base As New StringBuilder(512)
     Assert.True(RX77GetTargetBase(enmRX77SourceType.LD, _dest, base))
     Dim copyOf As Func(Of String, String) = Function(gen) Path.Combine(base.ToString & gen, _source.Replace(":", "").TrimStart("\"c, "/"c))
@@ -192,7 +192,7 @@ Public Class AgentTests
     Assert.True(SendToAgent(ToAgent.enmSendMsg.BAO))
     WaitFor(Function() Status("TB").StartsWith("1,0,") AndAlso Status("FF").StartsWith("1,0,"))
 
-    ' Where the restore page (frmHome.11) takes each program's generation from.
+    ' Where the restore page (frmHome.MakeListOfRestore2) takes each program's generation from.
     Dim copyOf As Func(Of enmRX77SourceType, String, String) = Function(kind, name)
                                                                   Dim base As New StringBuilder(512)
                                                                   Assert.True(RX77GetTargetBase(kind, _dest, base))
@@ -228,7 +228,7 @@ Public Class AgentTests
     Assert.Equal("3,0," & tomorrow.ToString("yyyy/MM/dd HH:mm", Globalization.CultureInfo.InvariantCulture), Status("LN"))
 
     Assert.True(SendToAgent(ToAgent.enmSendMsg.FIN))
-    ' As the program waits after FIN (frmHome.12, frmEasySupport).
+    ' As the program waits after FIN (frmHome and frmEasySupport, restarting the agent).
     WaitFor(Function() Not Process.GetProcessesByName("AirBackAgent").Any(Function(p) p.Id = _agent.Id))
     _agent = Nothing
   End Sub
