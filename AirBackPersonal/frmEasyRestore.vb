@@ -337,10 +337,10 @@ Public Class frmEasyRestore
                         '実体をチェック
                         For Each leaf As TreeNode In root.Nodes
                             If leaf.Checked Then
-                                ' Each network leaf reads setting slot 6 + its position among the
-                                ' Network leaves. For example, the third leaf reads tSetting(8).
+                                ' Each folder leaf reads setting slot FolderAtc (6) + its position
+                                ' among the folder leaves. For example, the third leaf reads tSetting(8).
                                 ' The tree order must therefore match the order of those slots.
-                                Dim iDriveKind As CommonFunc.enmRX77SourceType = GetDriveKind(_SettingS(_lstBackupSet(cmbSelectSet.SelectedIndex).Index).tSetting(6 + cntDrives).BackupObject(0).ToString)
+                                Dim iDriveKind As CommonFunc.enmRX77SourceType = GetDriveKind(_SettingS(_lstBackupSet(cmbSelectSet.SelectedIndex).Index).tSetting(CInt(CommonFunc.enmBackupKind.FolderAtc) + cntDrives).BackupObject(0))
                                 ' The leaf text "D:\" becomes "D\" so it is a relative folder
                                 ' under Top_bak. Path.Combine would return a rooted second
                                 ' argument unchanged.

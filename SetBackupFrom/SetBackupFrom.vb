@@ -133,7 +133,7 @@ Public Class SetBackupFrom
         Try
             Dim ListExistPath As New List(Of String)
             For Each tSetting As ReadWriteSettingFiles.ReadWriteSettingFiles.typSetting In _tSeparateSetting.tSetting
-                If tSetting.BackupKind = 6 AndAlso tSetting.BackupObject.Count = 1 Then
+                If tSetting.BackupKind = CommonVB.CommonFunc.enmBackupKind.FolderAtc AndAlso tSetting.BackupObject.Count = 1 Then
                     ListExistPath.Add(tSetting.BackupObject(0))
                 End If
             Next
@@ -206,7 +206,7 @@ Public Class SetBackupFrom
 
             Dim WkCommonBackupSetting As New CommonBackupSetting.CommonBackupSetting
 
-            t.Initialize(6)
+            t.Initialize(CommonVB.CommonFunc.enmBackupKind.FolderAtc)
             t.BackupObject.Add(StrPath)
 
             _Changed = True
@@ -275,22 +275,22 @@ Public Class SetBackupFrom
                 doAct = _tSeparateSetting.tSetting(i).IsDoAct
 
                 Select Case _tSeparateSetting.tSetting(i).BackupKind
-                    Case 0 'backupする日時
+                    Case CommonVB.CommonFunc.enmBackupKind.Desktop
                         CommonBackupSetting1.InitControl(_tMainSetting, _tSeparateSetting.tSetting(i), CommonBackupSetting1.Location, CommonVB.CommonFunc.BackupKind(0), doAct, PanelMain.BackColor, False)
-                    Case 1 '日時形式
+                    Case CommonVB.CommonFunc.enmBackupKind.MyDocuments
                         CommonBackupSetting2.InitControl(_tMainSetting, _tSeparateSetting.tSetting(i), CommonBackupSetting2.Location, CommonVB.CommonFunc.BackupKind(1), doAct, PanelMain.BackColor, False)
-                    Case 2 'Windows差分更新
+                    Case CommonVB.CommonFunc.enmBackupKind.MyMusic
                         Select Case CommonVB.CommonFunc.GetOsVersion
                             Case CommonVB.CommonFunc.enmOsKind.WindowsVista
                                 CommonBackupSetting3.InitControl(_tMainSetting, _tSeparateSetting.tSetting(i), CommonBackupSetting3.Location, CommonVB.CommonFunc.BackupKind(2), doAct, PanelMain.BackColor, True)
                             Case Else
                                 CommonBackupSetting3.InitControl(_tMainSetting, _tSeparateSetting.tSetting(i), CommonBackupSetting3.Location, CommonVB.CommonFunc.BackupKind(2), doAct, PanelMain.BackColor, False)
                         End Select
-                    Case 3 '削除時の取り扱い
+                    Case CommonVB.CommonFunc.enmBackupKind.MyPictures
                         CommonBackupSetting4.InitControl(_tMainSetting, _tSeparateSetting.tSetting(i), CommonBackupSetting4.Location, CommonVB.CommonFunc.BackupKind(3), doAct, PanelMain.BackColor, False)
-                    Case 4 '世代管理
+                    Case CommonVB.CommonFunc.enmBackupKind.Mailer
                         CommonBackupSetting5.InitControl(_tMainSetting, _tSeparateSetting.tSetting(i), CommonBackupSetting5.Location, CommonVB.CommonFunc.BackupKind(4), doAct, PanelMain.BackColor, False)
-                    Case 5 'フォルダアイコン
+                    Case CommonVB.CommonFunc.enmBackupKind.Browser
                         CommonBackupSetting6.InitControl(_tMainSetting, _tSeparateSetting.tSetting(i), CommonBackupSetting6.Location, CommonVB.CommonFunc.BackupKind(5), doAct, PanelMain.BackColor, False)
 
                 End Select
@@ -302,7 +302,7 @@ Public Class SetBackupFrom
             Dim StrLabel As String = ""
             Dim Str As String
             For i = 6 To _tSeparateSetting.tSetting.Count - 1
-                If _tSeparateSetting.tSetting(i).BackupKind = 6 Then
+                If _tSeparateSetting.tSetting(i).BackupKind = CommonVB.CommonFunc.enmBackupKind.FolderAtc Then
                     For Each Str In _tSeparateSetting.tSetting(i).BackupObject
                         CommonBackupSetting = New CommonBackupSetting.CommonBackupSetting
 
