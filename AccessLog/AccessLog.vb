@@ -468,7 +468,7 @@ Public Class AccessLog
                 ' cut off by TrimEnd on vbNullChar.
                 RecordData.Add(System.Text.Encoding.UTF8.GetString(dumBuff).TrimEnd(buf))
                 '次行サーチポイントセット
-                CurrentPosition = fs.Seek(-CInt(Fwd - Bwd), SeekOrigin.Current)
+                CurrentPosition = fs.Seek(-(Fwd - Bwd), SeekOrigin.Current)
                 ' The position is back at the start of the line just read. Passing ReadLast as
                 ' ReadStart in a later call continues with older lines.
                 ReadLast = CurrentPosition

@@ -707,7 +707,7 @@ Public Class RestoreOrDelete
         End If
         IsExists = True
 
-        Dim split() As String = str.Split(CChar(","))
+        Dim split() As String = str.Split(","c)
         If split Is Nothing Then Exit Sub
         If split.Length < 2 Then Exit Sub
 
@@ -957,7 +957,7 @@ Public Class RestoreOrDelete
                                             File.SetAttributes(split(2), FileAttributes.Normal)
                                             'リードオンリーが解除されたことを確認
                                             fAttr = File.GetAttributes(split(2))
-                                            If CInt(fAttr And FileAttributes.ReadOnly) <> CInt(FileAttributes.ReadOnly) Then
+                                            If (fAttr And FileAttributes.ReadOnly) <> FileAttributes.ReadOnly Then
                                                 blnSuccessAttr = True
                                                 Exit For
                                             End If
@@ -1043,7 +1043,7 @@ Public Class RestoreOrDelete
                                             File.SetAttributes(AddFolderSlash(split(2)), FileAttributes.Normal)
                                             'リードオンリーが解除されたことを確認
                                             fAttr = File.GetAttributes(AddFolderSlash(split(2)))
-                                            If CInt(fAttr And FileAttributes.ReadOnly) <> CInt(FileAttributes.ReadOnly) Then
+                                            If (fAttr And FileAttributes.ReadOnly) <> FileAttributes.ReadOnly Then
                                                 blnSuccessAttr = True
                                                 Exit For
                                             End If

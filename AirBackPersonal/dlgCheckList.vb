@@ -93,10 +93,10 @@ Public Class dlgCheckList
                         Select Case (.BackupKind)
                             Case CommonVB.CommonFunc.enmBackupKind.Mailer
                                 DataGridViewList.Item(3, row).Value = _
-                                CommonVB.CommonFunc.MethodBackupMailer(CInt(.BackupKindMailer))
+                                CommonVB.CommonFunc.MethodBackupMailer(.BackupKindMailer)
                             Case CommonVB.CommonFunc.enmBackupKind.Browser
                                 DataGridViewList.Item(3, row).Value = _
-                                CommonVB.CommonFunc.MethodBackupInternet(CInt(.BackupKindBrowser))
+                                CommonVB.CommonFunc.MethodBackupInternet(.BackupKindBrowser)
                             Case Else
                                 ' For folders, one reject folder on Windows 2000 and two on XP are
                                 ' discounted before deciding whether exclusions exist. With XP,
@@ -123,7 +123,7 @@ Public Class dlgCheckList
 
                                 'フォルダはフォルダ方式が固定
                                 DataGridViewList.Item(3, row).Value = _
-                                CommonVB.CommonFunc.MethodBackupFolder(CInt(.BackupKindFolder))
+                                CommonVB.CommonFunc.MethodBackupFolder(.BackupKindFolder)
 
                         End Select
 

@@ -91,7 +91,7 @@ Public Class frmEasyBackup
             If cmbSelectSet.Items.Count > 0 AndAlso _SettingM.tSeparateFile.Count > 0 Then
                 ' Going from -1 to 0 raises SelectedIndexChanged, which builds the tree for the
                 ' first destination.
-                cmbSelectSet.SelectedIndex = CInt(0)
+                cmbSelectSet.SelectedIndex = 0
             End If
         Catch ex As System.Exception
             _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
@@ -243,7 +243,7 @@ Public Class frmEasyBackup
 
     Private Sub txtFolderPath_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFolderPath.TextChanged
         Try
-            btnAddFolder.Enabled = CBool(IIf(txtFolderPath.Text = "", False, True))
+            btnAddFolder.Enabled = (txtFolderPath.Text <> "")
         Catch ex As System.Exception
             _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "")
             Throw New System.ApplicationException(ex.Message + vbCrLf + MethodBase.GetCurrentMethod.Name)

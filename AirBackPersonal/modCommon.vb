@@ -784,7 +784,7 @@ NextChild:
                                             stTmp.IsNotRejectTrash.Add(True)
                                         Else
                                             'メールの場合
-                                            stTmp.IsNotRejectTrash.Add(IIf(NodeTmp2.Tag.ToString = "1", True, False))
+                                            stTmp.IsNotRejectTrash.Add(NodeTmp2.Tag.ToString = "1")
                                         End If
                                     End If
                                 End If

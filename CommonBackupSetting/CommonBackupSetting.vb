@@ -218,11 +218,11 @@ Public Class CommonBackupSetting
             Dim tSchdleResult As frmSchedule.typSchdule = _frmSchedule.InfoSchedule
             Dim tSchdle As New frmSchedule.typSchdule
             tSchdle.Initialize()
-            tSchdle.IsEveryWeek = IIf(_tDataSetting.SchduleMode = 31, True, False)
+            tSchdle.IsEveryWeek = (_tDataSetting.SchduleMode = 31)
             For i = 0 To UBound(tSchdle.IsWeek)
                 ' SchduleMode is a bit mask in which bit i maps to IsWeek(i), and 31 (bits 0 to 4)
                 ' means every week. For example, 5 (binary 101) ticks IsWeek(0) and IsWeek(2).
-                tSchdle.IsWeek(i) = IIf((_tDataSetting.SchduleMode >> i And 1) = 1, True, False)
+                tSchdle.IsWeek(i) = ((_tDataSetting.SchduleMode >> i And 1) = 1)
             Next
             Dim ArrSchdle() As String
             Dim strSchdle As String
@@ -378,8 +378,8 @@ Public Class CommonBackupSetting
     ''' <remarks></remarks>
     Private Sub cmbDelMethod_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDelMethod.SelectedIndexChanged
         Try
-            ' Stored as the index text, matching the order of MethodDelete.
-            _tDataSetting.DeleteMode = cmbDelMethod.SelectedIndex.ToString
+            ' Stored as the index, matching the order of MethodDelete.
+            _tDataSetting.DeleteMode = cmbDelMethod.SelectedIndex
 
             _isChanged = True
         Catch ex As Exception
@@ -667,9 +667,8 @@ Public Class CommonBackupSetting
                 ' ArgumentOutOfRangeException.
                 numUpDwGeneration.Value = _tDataSetting.SaveGeneration
             End If
-            ' DeleteMode is stored as the index text ("0" to "2", in MethodDelete order) and
-            ' converted back to an index here. A value outside that range raises
-            ' ArgumentOutOfRangeException.
+            ' DeleteMode holds the index (0 to 2, in MethodDelete order). A value outside that
+            ' range raises ArgumentOutOfRangeException.
             cmbDelMethod.SelectedIndex = _tDataSetting.DeleteMode
 
 

@@ -369,8 +369,8 @@ Public Class SetBackupTo
                 txtEditBackupTo.Text = _tSeparateFileAdd.BackupToFolder
                 txtEditNickName.Text = _tSeparateFileAdd.Nickname
                 txtEditComment.Text = _tSeparateFileAdd.Comment
-                chkBoxEditCompression.Checked = CBool(IIf(_tSeparateFileAdd.IsCompress, True, False))
-                chkBoxEditEncryption.Checked = CBool(IIf(_tSeparateFileAdd.IsEncryption, True, False))
+                chkBoxEditCompression.Checked = _tSeparateFileAdd.IsCompress
+                chkBoxEditEncryption.Checked = _tSeparateFileAdd.IsEncryption
                 Dim s As String = DoDecryptPassphrase(_tSeparateFileAdd.PassPhrase)
                 txtEditPassphrase.Text = s
                 txtEditReEnter.Text = s
