@@ -74,7 +74,6 @@ Public Class AccessLog
     FromSystem = &H1000
     ArgumentArray = &H2000
   End Enum
-  Private Declare Function GetLastError Lib "kernel32.dll" () As Integer
   ' Win32APIを呼ぶための記述
   Private Declare Function FormatMessage Lib "Kernel32.dll" Alias "FormatMessageA" (ByVal dwFlags As FormatMessageOptions, ByRef lpSource As IntPtr, ByVal dwMessageId As Integer, ByVal dwLanguageId As Integer, ByVal lpBuffer As System.Text.StringBuilder, ByVal nSize As Integer, ByRef Arguments As IntPtr) As Integer
 

@@ -140,11 +140,6 @@ Public Class RestoreOrDelete
                                               ByVal key As Byte()) As Boolean
     End Function
 
-    ''' <summary>
-    ''' Returns the thread's last Win32 error code at the moment it is called. It is used only when
-    ''' logging failed deletes.
-    ''' </summary>
-    Private Declare Function GetLastError Lib "kernel32.dll" () As Integer
 #End Region
 
     Private _RstReady As Boolean = False

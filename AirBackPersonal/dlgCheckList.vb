@@ -155,8 +155,7 @@ Public Class dlgCheckList
                             Case CommonVB.CommonFunc.enmBackupKind.Mailer, _
                                 CommonVB.CommonFunc.enmBackupKind.Browser
                                 ' Mailer and browser rows always leave the conversion cell blank.
-                                Dim fontmode As String = ""
-                                DataGridViewList.Item(6, row).Value = fontmode
+                                DataGridViewList.Item(6, row).Value = ""
                             Case Else
                                 Select Case .SecurityMode
                                     Case True

@@ -15,8 +15,7 @@ Public Class frmEasyMenu
     ''' This acts like clicking the support button, so this menu closes afterwards.
     ''' </summary>
     Friend Sub KickSupportForm()
-        Dim _e As New EventArgs
-        PanelButton_Click(PanelButton3, _e)
+        PanelButton_Click(PanelButton3, New EventArgs)
     End Sub
 
     Private Sub frmMainMenuEasy_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load

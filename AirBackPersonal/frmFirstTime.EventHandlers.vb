@@ -292,8 +292,7 @@ lblRetry:
 
     Private Sub rdbUsePass_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbUsePass2.CheckedChanged, rdbUsePass1.CheckedChanged
         Try
-            Const CHECK_FLAG As Boolean = True
-            Select Case CHECK_FLAG
+            Select Case True
                 ' Same pattern as the mode buttons: only the button that became checked acts.
                 ' Choosing no password also clears both password boxes.
                 Case sender Is rdbUsePass1 And rdbUsePass1.Checked = True

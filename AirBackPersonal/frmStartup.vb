@@ -983,7 +983,6 @@ Public Class frmStartup
     ''' </summary>
     Private Sub tmrIcon_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrIcon.Tick
 
-        Dim bln As Boolean = True
         ' Static keeps the blink phase between ticks.
         Static isBlinkIcon As Boolean
 
@@ -993,8 +992,7 @@ Public Class frmStartup
                 Select Case isBlinkIcon
                     Case False
                         Me.NotifyIconAirBack.Icon = My.Resources.AirBack_Error
-                    ' bln is always True, so this case matches when isBlinkIcon is True.
-                    Case bln
+                    Case True
                         Me.NotifyIconAirBack.Icon = My.Resources.AirBack_Spare
                 End Select
                 isBlinkIcon = Not isBlinkIcon
@@ -1481,9 +1479,9 @@ LBL_CHECKED:
                             ElseIf totalSpace < 1000 Then
                                 strMsg = "空容量:" & Info(i) & " KB"
                             ElseIf totalSpace < 1000000 Then
-                                strMsg = "空容量:" & (CDbl(Info(i)) / 1000).ToString("0.0") & " MB"
+                                strMsg = "空容量:" & (totalSpace / 1000).ToString("0.0") & " MB"
                             Else
-                                strMsg = "空容量:" & (CDbl(Info(i)) / 1000000).ToString("0.0") & " GB"
+                                strMsg = "空容量:" & (totalSpace / 1000000).ToString("0.0") & " GB"
                             End If
                         End If
                         _isErrorOccur = False

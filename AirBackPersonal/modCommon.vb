@@ -92,13 +92,11 @@ Module modCommon
                                        ByVal KeyName As String, _
                                        Optional ByVal DefaultVal As Integer = 0) As Integer
         Try
-            Dim RetVal As Integer
             ' A missing file returns 0, not DefaultVal.
             If Not System.IO.File.Exists(IniFile) Then
                 Return 0
             End If
-            RetVal = GetPrivateProfileInt(SectionName, KeyName, DefaultVal, IniFile)
-            Return CInt(RetVal)
+            Return GetPrivateProfileInt(SectionName, KeyName, DefaultVal, IniFile)
         Catch ex As Exception
             Throw New System.ApplicationException(ex.Message & vbCrLf & _
                                                   System.Reflection.MethodBase.GetCurrentMethod().Name)

@@ -101,8 +101,7 @@ Public Class CommonBackupSetting
                 Case Else
 
             End Select
-            Dim tResult As ReadWriteSettingFiles.ReadWriteSettingFiles.typSetting = _tDataSetting.CloneCopy
-            Return tResult
+            Return _tDataSetting.CloneCopy
         End Get
     End Property
     Public ReadOnly Property GetBackupPath() As String
@@ -211,11 +210,9 @@ Public Class CommonBackupSetting
     ''' <remarks></remarks>
     Private Sub btnSchedule_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSchedule.Click
         Dim i As Integer
-        Dim j As Integer
 
         Try
             _frmSchedule = New frmSchedule
-            Dim tSchdleResult As frmSchedule.typSchdule = _frmSchedule.InfoSchedule
             Dim tSchdle As New frmSchedule.typSchdule
             tSchdle.Initialize()
             tSchdle.IsEveryWeek = (_tDataSetting.SchduleMode = 31)

@@ -89,10 +89,7 @@ Public Class SetBackupFrom
 
     Public ReadOnly Property GetData() As ReadWriteSettingFiles.ReadWriteSettingFiles.typSeparateSettings
         Get
-            Dim i As Integer = 0
-            Dim ReturntSeparateSettings As New ReadWriteSettingFiles.ReadWriteSettingFiles.typSeparateSettings
-            ReturntSeparateSettings.Initialize()
-            ReturntSeparateSettings = _tSeparateSetting.CloneCopy
+            Dim ReturntSeparateSettings As ReadWriteSettingFiles.ReadWriteSettingFiles.typSeparateSettings = _tSeparateSetting.CloneCopy
 
             ReturntSeparateSettings.tSetting.Clear()
             ReturntSeparateSettings.tSetting.Add(CommonBackupSetting1.GetData)
@@ -217,7 +214,6 @@ Public Class SetBackupFrom
             WkCommonBackupSetting.Parent = PanelMain
             WkCommonBackupSetting.Left = CommonBackupSetting6.Left
 
-            WkCommonBackupSetting.Top = 200
             WkCommonBackupSetting.Top = CommonBackupSetting6.Top + CommonBackupSetting6.Height + 4 + (4 + WkCommonBackupSetting.Height) * (_tSeparateSetting.tSetting.Count - 7)
 
             If IO.Path.GetFileName(StrPath) <> "" Then
@@ -263,15 +259,10 @@ Public Class SetBackupFrom
             picCurrentIcon.Visible = False
 
 
-            Dim Nickname As String = ""
-            Dim BackUpToWithNick As String = ""
             Dim doAct As Boolean = False
             Dim i As Integer = 0
 
             For i = 0 To _tSeparateSetting.tSetting.Count - 1
-                Nickname = CommonVB.CommonFunc.PlusNickName(tSeparateFile.Nickname)
-
-                BackUpToWithNick = tSeparateFile.BackupToFolder & Nickname
                 doAct = _tSeparateSetting.tSetting(i).IsDoAct
 
                 Select Case _tSeparateSetting.tSetting(i).BackupKind

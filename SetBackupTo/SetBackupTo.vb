@@ -109,9 +109,7 @@ Public Class SetBackupTo
                 _tSeparateFileAdd.FileName = DispDriveInfoAlone.GetVolume & "_" & Now.ToString("yyyyMMddHHmmss") & ".cfg"
             End If
             ' Returns CloneCopy's result, not the field itself.
-            Dim d As ReadWriteSettingFiles.ReadWriteSettingFiles.typSeparateFile = _tSeparateFileAdd.CloneCopy()
-
-            Return d
+            Return _tSeparateFileAdd.CloneCopy()
         End Get
     End Property
     ''' <summary>
