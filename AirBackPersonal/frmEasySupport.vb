@@ -371,7 +371,7 @@ Public Class frmEasySupport
         Try
             ' Opens the shop page in the default browser. A failure is rethrown without being
             ' logged.
-            System.Diagnostics.Process.Start("http://n.shop.vector.co.jp/service/catalogue/abp/")
+            System.Diagnostics.Process.Start(VECTOR)
         Catch ex As Exception
             Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod().Name)
         End Try

@@ -214,7 +214,7 @@ lblRetry:
                 ' CheckedChanged fires on both the button being cleared and the one being set.
                 ' Testing Checked makes only the newly selected button act.
                 Case sender Is rdbEasy AndAlso Me.rdbEasy.Checked = True
-                    My.Settings.ActMode = 1
+                    My.Settings.ActMode = enmActFrm.EasyForm
                     lblProgress5.Enabled = False
                     lblProgress7.Enabled = False
                     lblProgress8.Enabled = False
@@ -225,7 +225,7 @@ lblRetry:
                     lblDisp74.Text = ""
                     txtFolder.Text = ""
                 Case sender Is rdbNormal AndAlso Me.rdbNormal.Checked = True
-                    My.Settings.ActMode = 2
+                    My.Settings.ActMode = enmActFrm.HomeForm
                     lblProgress5.Enabled = True
                     lblProgress7.Enabled = True
                     lblProgress8.Enabled = True
@@ -510,7 +510,7 @@ lblRefresh:
 
     Private Sub btnAccessVector_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAccessVector.Click
         Try
-            Dim stdHP As System.Diagnostics.Process = System.Diagnostics.Process.Start("http://n.shop.vector.co.jp/service/catalogue/abp/")
+            Dim stdHP As System.Diagnostics.Process = System.Diagnostics.Process.Start(VECTOR)
         Catch ex As Exception
             Throw New System.ApplicationException(ex.Message & vbCrLf & Reflection.MethodBase.GetCurrentMethod.Name)
         End Try

@@ -190,9 +190,9 @@ Partial Public Class frmFirstTime
             ' Closing through Close() also reports UserClosing, so both the window's close box and
             ' btnEnd end here until _IsFinalSetted is set.
             If e.CloseReason = CloseReason.UserClosing AndAlso _IsFinalSetted = False Then   'Reset schedule.
-                ' ActMode 0 is stored so the interrupted setup is not treated as a completed
+                ' ActivationForm is stored so the interrupted setup is not treated as a completed
                 ' configuration.
-                My.Settings.ActMode = 0
+                My.Settings.ActMode = enmActFrm.ActivationForm
                 My.Settings.Save()
                 ' End stops the process without normal cleanup, so the tray icon is hidden first
                 ' to keep it from lingering.

@@ -21,8 +21,8 @@ Partial Public Class frmHome
     ''' <remarks></remarks>
     Private Sub frmHome_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            ' ActMode 2 marks normal mode. The switch to the simple mode below sets it to 1.
-            My.Settings.ActMode = 2    'ユーザーモードをノーマルに更新
+            ' HomeForm marks normal mode. The switch to the simple mode below sets EasyForm.
+            My.Settings.ActMode = enmActFrm.HomeForm    'ユーザーモードをノーマルに更新
 
             '背景画像の保存
             _imgPanelHomeSave = PanelHome.BackgroundImage
@@ -355,7 +355,7 @@ DETECT_CHANGED:
                     End If
                     ' The mode change is saved before the simple form is shown, so it is kept even
                     ' if this process ends while the simple form is open.
-                    My.Settings.ActMode = 1                     'ユーザーモードをスタートアップモードに更新
+                    My.Settings.ActMode = enmActFrm.EasyForm    'ユーザーモードをスタートアップモードに更新
                     My.Settings.Save()
                     'スタートアップフォームを表示する
                     If (_frmEasyMenu Is Nothing) OrElse (_frmEasyMenu.IsDisposed = True) Then  '初回起動

@@ -334,15 +334,15 @@ Partial Public Class frmHome
                 Case CommonVB.CommonFunc.enmBackupKind.MyDocuments.ToString
                     eSourceType = CommonVB.CommonFunc.enmRX77SourceType.MD
                     strOriginalFolder = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
-                    strKindName = CommonVB.CommonFunc.BackupKind(1)
+                    strKindName = CommonVB.CommonFunc.BackupKind(CommonVB.CommonFunc.enmBackupKind.MyDocuments)
                 Case CommonVB.CommonFunc.enmBackupKind.MyMusic.ToString
                     eSourceType = CommonVB.CommonFunc.enmRX77SourceType.MM
                     strOriginalFolder = Environment.GetFolderPath(Environment.SpecialFolder.MyMusic)
-                    strKindName = CommonVB.CommonFunc.BackupKind(2)
+                    strKindName = CommonVB.CommonFunc.BackupKind(CommonVB.CommonFunc.enmBackupKind.MyMusic)
                 Case CommonVB.CommonFunc.enmBackupKind.MyPictures.ToString
                     eSourceType = CommonVB.CommonFunc.enmRX77SourceType.MP
                     strOriginalFolder = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
-                    strKindName = CommonVB.CommonFunc.BackupKind(3)
+                    strKindName = CommonVB.CommonFunc.BackupKind(CommonVB.CommonFunc.enmBackupKind.MyPictures)
                 Case CommonVB.CommonFunc.enmBackupKind.FolderAtc.ToString
                     If eRX77SourceTypeFoler = CommonVB.CommonFunc.enmRX77SourceType.None Then
                         Select Case True
@@ -507,7 +507,7 @@ Partial Public Class frmHome
                             ' lstRestore must split it in this order. The flag is "1" only
                             ' when the original file name was recovered. For example:
                             ' "Desktop|1|<backup>\a.txt|<desktop>\a.txt|0".
-                            lstRestore.Add(eSourceType.ToString & "|" & CStr(1) & "|" & strPathFrom & "|" & strPathTo & "|" & IIf(IsOriginalName, "1", "0").ToString)
+                            lstRestore.Add(eSourceType.ToString & "|" & enmRestoreType.File & "|" & strPathFrom & "|" & strPathTo & "|" & IIf(IsOriginalName, "1", "0").ToString)
                             cntF += 1
                             dlgProgress.CountUp()
                             dlgProgress.Message = "リストアリスト作成中... " & dlgProgress.Total.ToString

@@ -208,13 +208,13 @@ Partial Public Class frmHome
 
                 Select Case tSetAfter.tSetting(ii).BackupKind
                     Case enmBackupKind.Alladdin
-                        listDelete.Add(enmRX77SourceType.StartUpFolder.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.StartUpFolder, PathBackup))
+                        listDelete.Add(enmRX77SourceType.StartUpFolder.ToString() & "|" & enmRestoreType.Folder & "|" & GetTargetBase(enmRX77SourceType.StartUpFolder, PathBackup))
                     Case enmBackupKind.Bookmark
-                        listDelete.Add(enmRX77SourceType.FF.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.FF, PathBackup))
+                        listDelete.Add(enmRX77SourceType.FF.ToString() & "|" & enmRestoreType.Folder & "|" & GetTargetBase(enmRX77SourceType.FF, PathBackup))
                     Case enmBackupKind.Addressbook
-                        listDelete.Add(enmRX77SourceType.AlaadinFolder.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.AlaadinFolder, PathBackup))
+                        listDelete.Add(enmRX77SourceType.AlaadinFolder.ToString() & "|" & enmRestoreType.Folder & "|" & GetTargetBase(enmRX77SourceType.AlaadinFolder, PathBackup))
                     Case enmBackupKind.Thunderbird
-                        listDelete.Add(enmRX77SourceType.TB.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.TB, PathBackup))
+                        listDelete.Add(enmRX77SourceType.TB.ToString() & "|" & enmRestoreType.Folder & "|" & GetTargetBase(enmRX77SourceType.TB, PathBackup))
                 End Select
             Next ii
 
@@ -231,9 +231,9 @@ Partial Public Class frmHome
                     ' any other path the DeskTopFolder base. A first path shorter than two
                     ' characters makes Substring throw, which goes to the Catch.
                     If tSetAfter.tSetting(jj).BackupObject(0).Substring(0, 2) = "\\" Then
-                        listDelete.Add(enmRX77SourceType.NP.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.NP, PathBackup))
+                        listDelete.Add(enmRX77SourceType.NP.ToString() & "|" & enmRestoreType.Folder & "|" & GetTargetBase(enmRX77SourceType.NP, PathBackup))
                     Else
-                        listDelete.Add(enmRX77SourceType.LD.ToString() & "|" & CStr(0) & "|" & GetTargetBase(enmRX77SourceType.LD, PathBackup))
+                        listDelete.Add(enmRX77SourceType.LD.ToString() & "|" & enmRestoreType.Folder & "|" & GetTargetBase(enmRX77SourceType.LD, PathBackup))
                     End If
                 Next jj
             Next ii
@@ -522,7 +522,7 @@ Partial Public Class frmHome
         Try
             ' Process.Start with a URL opens it with the shell's default handler. A failure is
             ' rethrown as ApplicationException.
-            Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start("http://n.shop.vector.co.jp/service/catalogue/abp/")
+            Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start(VECTOR)
 
         Catch ex As Exception
             Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodInfo.GetCurrentMethod().Name)

@@ -103,7 +103,7 @@ Partial Public Class frmHome
                                     ' type|2|path||0. Here 2 goes with a folder count, while
                                     ' delete entries use 1 with a file count.
                                     lstRestore.Add(srcType.ToString _
-                                                    & "|" & CStr(2) _
+                                                    & "|" & enmRestoreType.Other _
                                                     & "|" & dirToCompress _
                                                     & "||0")
                                     cntD += 1
@@ -265,13 +265,13 @@ Partial Public Class frmHome
                 ElseIf System.IO.File.Exists(IO.Path.Combine(Me.lblFolderKeep.Text, Lvi.Text)) = True Then
                     ' Delete entries have three fields: kind|1|full path.
                     lstMake.Add(Sourcekind.ToString _
-                            & "|" & CStr(1) _
+                            & "|" & enmRestoreType.File _
                             & "|" & (IO.Path.Combine(Me.lblFolderKeep.Text, Lvi.Text)))
                     cntF += 1
                     Prog.CountUp()
                 ElseIf System.IO.File.Exists(IO.Path.Combine(Me.lblFolderKeep.Text, Lvi.Tag.ToString)) = True Then
                     lstMake.Add(Sourcekind.ToString _
-                            & "|" & CStr(1) _
+                            & "|" & enmRestoreType.File _
                             & "|" & (IO.Path.Combine(Me.lblFolderKeep.Text, Lvi.Tag.ToString)))
                     cntF += 1
                     Prog.CountUp()

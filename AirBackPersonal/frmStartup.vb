@@ -1775,13 +1775,13 @@ LBL_CHECKED:
             ' systems keep what was there.
             Select Case CommonFunc.GetOsVersion()
                 Case enmOsKind.Windows7
-                    CommonFunc.BackupKind(1) = "マイ ドキュメント"
-                    CommonFunc.BackupKind(2) = ""
-                    CommonFunc.BackupKind(3) = "マイ ピクチャ"
+                    CommonFunc.BackupKind(enmBackupKind.MyDocuments) = "マイ ドキュメント"
+                    CommonFunc.BackupKind(enmBackupKind.MyMusic) = ""
+                    CommonFunc.BackupKind(enmBackupKind.MyPictures) = "マイ ピクチャ"
                 Case enmOsKind.WindowsVista
-                    CommonFunc.BackupKind(1) = "マイ ドキュメント"
-                    CommonFunc.BackupKind(2) = "マイ ミュージック"
-                    CommonFunc.BackupKind(3) = "マイ ピクチャ"
+                    CommonFunc.BackupKind(enmBackupKind.MyDocuments) = "マイ ドキュメント"
+                    CommonFunc.BackupKind(enmBackupKind.MyMusic) = "マイ ミュージック"
+                    CommonFunc.BackupKind(enmBackupKind.MyPictures) = "マイ ピクチャ"
                 Case enmOsKind.WindowsXpOrOther
                 Case Else
                     'Windows Server 2003	    5.2
