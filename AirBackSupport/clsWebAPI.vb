@@ -267,7 +267,7 @@ Public Class clsWebAPI
             resStream.Close()
             ' resTable can be Nothing even though True is returned, because the converter
             ' returns Nothing on any parse failure.
-            resTable = ConvertToJaonHashTable(resString)
+            resTable = ConvertToJsonHashTable(resString)
             Return True
         Catch ex As Exception
             WriteLogForSupport(System.Reflection.MethodBase.GetCurrentMethod().Name & ":" & ex.Message)
@@ -437,7 +437,7 @@ Public Class clsWebAPI
     ''' Keys and values must be quoted, since both lose their first and last character. A piece
     ''' without a colon or a duplicate key throws, which returns Nothing.
     ''' </summary>
-    Private Function ConvertToJaonHashTable(ByVal json As String) As Hashtable
+    Private Function ConvertToJsonHashTable(ByVal json As String) As Hashtable
         Try
             Dim trimJsonString As String = RemoveTopTail1Byte(json.Trim)
             trimJsonString = trimJsonString.Replace(Constants.vbLf, "")
