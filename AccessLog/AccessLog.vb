@@ -107,38 +107,38 @@ Public Class AccessLog
                       Optional ByVal OtherDst As String = "", _
                       Optional ByVal BackupKind As String = "")
     Dim sw As StreamWriter = Nothing
-    Dim impl As String
-    Dim Filing As String
+    Dim logLine As String
+    Dim fileDate As String
     Dim RetryCount As Integer
     Try
       ' BACKUP entries are never written here.
       If LogKind = enmLogKind.BACKUP Then Exit Try
-      Filing = DateEvent.ToString("yyyyMMdd")
-      Dim fname As String = MakeFileName(LogKind, Filing, BackupKind)
-      impl = ""
+      fileDate = DateEvent.ToString("yyyyMMdd")
+      Dim fname As String = MakeFileName(LogKind, fileDate, BackupKind)
+      logLine = ""
       ' Field order must match the readers: date, numeric level, source, part, error, correspond,
       ' runtime code, backup set, then source and destination. The readers skip lines with fewer
       ' than 10 fields. A tab inside a value shifts every later column.
-      impl = impl & DateEvent.ToString("yyyy/MM/dd HH:mm:ss") & vbTab
-      impl = impl & DumpMessageLevel(MessageLevel).ToString.Trim() & vbTab
-      impl = impl & SourceProg.Trim() & vbTab
-      impl = impl & GeneratedPart.Trim() & vbTab
+      logLine = logLine & DateEvent.ToString("yyyy/MM/dd HH:mm:ss") & vbTab
+      logLine = logLine & DumpMessageLevel(MessageLevel).ToString.Trim() & vbTab
+      logLine = logLine & SourceProg.Trim() & vbTab
+      logLine = logLine & GeneratedPart.Trim() & vbTab
       ' ErrorCode 12 becomes "0012" and RunTimeErrCode 5 becomes "00005"; wider numbers are
       ' written in full.
-      impl = impl & ErrorCode.ToString("0000") & vbTab
-      impl = impl & CorrespondCode.ToString("0000") & vbTab
+      logLine = logLine & ErrorCode.ToString("0000") & vbTab
+      logLine = logLine & CorrespondCode.ToString("0000") & vbTab
       ' For an error logged with code 0, the Win32 last-error value fills the runtime column.
       If MessageLevel = enmMessageLevel.ERR AndAlso RunTimeErrCode = 0 Then
         RunTimeErrCode = System.Runtime.InteropServices.Marshal.GetLastWin32Error()
       End If
-      impl = impl & RunTimeErrCode.ToString("00000") & vbTab
-      impl = impl & BackupSet.Trim() & vbTab
+      logLine = logLine & RunTimeErrCode.ToString("00000") & vbTab
+      logLine = logLine & BackupSet.Trim() & vbTab
       Select Case LogKind
         Case enmLogKind.UPDATE
           ' Only CRLF pairs are removed from the value.
-          impl = impl & OtherSrc.Replace(ControlChars.CrLf, "").Trim()
+          logLine = logLine & OtherSrc.Replace(ControlChars.CrLf, "").Trim()
         Case enmLogKind.OPERATION, enmLogKind.BACKUP, enmLogKind.RESTORE
-          impl = impl & OtherSrc.Replace(ControlChars.CrLf, "").Trim() & vbTab & _
+          logLine = logLine & OtherSrc.Replace(ControlChars.CrLf, "").Trim() & vbTab & _
             OtherDst.Replace(ControlChars.CrLf, "").Trim()
       End Select
 
@@ -161,7 +161,7 @@ Public Class AccessLog
         End Try
       Loop
       ' Lines end in CRLF on every platform: ReadLogVarReverse looks for CR LF pairs.
-      sw.Write(impl & vbCrLf)
+      sw.Write(logLine & vbCrLf)
     Catch ex As Exception
       Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod().Name)
     Finally

@@ -330,7 +330,7 @@ Public Class RestoreOrDelete
             Dim IsReadonly As Boolean = False
             Dim IsAll As Boolean = False
             Dim key() As Byte = DoDecryptPassphrase2(PassPhrase)
-            Dim lstTmp As String = ""
+            Dim prevKind As String = ""
             Dim eDlgRet As enmDlgRet
             Me._pd = New ProgressDialog
             Me._pd.Title = "リストア進捗状況"
@@ -378,7 +378,7 @@ Public Class RestoreOrDelete
                 ' the previous kind. The counts are running totals for the whole run, not per
                 ' kind. For example, 3 DT files restored and then the first OE entry logs
                 ' "ファイル成功数:3" under DT.
-                If lstTmp <> "" AndAlso lstTmp <> split(0) Then
+                If prevKind <> "" AndAlso prevKind <> split(0) Then
                     Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Restore, _
                                              DateAndTime.Now, _
                                              AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
@@ -386,7 +386,7 @@ Public Class RestoreOrDelete
                                              System.Reflection.MethodBase.GetCurrentMethod.Name, , , , _
                                              FolderBackupTo, _
                                              EditSuccessString(cntOkF, cntNgF, cntOkD, cntNgD), _
-                                             "", lstTmp)
+                                             "", prevKind)
                 End If
 
                 If Me._pd.Canceled Then Exit For
@@ -596,11 +596,11 @@ Public Class RestoreOrDelete
                 Me._pd.CountUp()
                 ' For example, after the 3rd of 10 entries this shows "3/10件 リストア完了...".
                 Me._pd.Message = Me._pd.Value.ToString & "/" & lstRestore.Count.ToString & "件 リストア完了..."
-                lstTmp = split(0)
+                prevKind = split(0)
             Next
 
             ' A final summary with the run totals, logged under the last kind seen. For an empty
-            ' list, lstTmp is "" and every count is 0.
+            ' list, prevKind is "" and every count is 0.
             Call _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Restore, _
                                      DateAndTime.Now, _
                                      AccessLog.AccessLog.enmMessageLevel.INFORMATION, _
@@ -608,7 +608,7 @@ Public Class RestoreOrDelete
                                      System.Reflection.MethodBase.GetCurrentMethod.Name, , , , _
                                      FolderBackupTo, _
                                      EditSuccessString(cntOkF, cntNgF, cntOkD, cntNgD), _
-                                     " ", lstTmp)
+                                     " ", prevKind)
 
             Call WriteStatusFile(tRestoreCount, FolderBackupTo)
 

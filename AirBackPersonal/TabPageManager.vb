@@ -18,10 +18,10 @@ Public Class TabPageManager
     End Class
     Private _tabPageInfos As List(Of TabPageInfo)
     Private _tabControl As TabControl = Nothing
-    Public Sub New(ByVal crl As TabControl)
+    Public Sub New(ByVal tabControl As TabControl)
         Try
             _tabPageInfos = New List(Of TabPageInfo)
-            _tabControl = crl
+            _tabControl = tabControl
             ' Every page present at construction starts visible.
             For Each tp As TabPage In _tabControl.TabPages
                 _tabPageInfos.Add(New TabPageInfo(tp, True))     '全表示状態

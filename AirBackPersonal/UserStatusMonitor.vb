@@ -127,17 +127,17 @@ Public Class UserStatusMonitor
             _dtDisp = dtDisp
             Dim baT() As String
             Dim LogName As String
-            Dim successCount As Integer
-            Dim nowdate As String = dtDisp.ToString("yyyyMMdd")
-            Dim logdate As String = Now.ToString("yyyyMMdd")
+            Dim row As Integer
+            Dim dispDate As String = dtDisp.ToString("yyyyMMdd")
+            Dim today As String = Now.ToString("yyyyMMdd")
             LogName = ""
             Select Case eLogMode
                 Case enmLogMode.Backup
                     ' The file name is the mode prefix plus dtDisp as yyyyMMdd, one status file
                     ' per day.
-                    LogName = Path.Combine(_LogPath, "bk_" + nowdate + ".status")
+                    LogName = Path.Combine(_LogPath, "bk_" + dispDate + ".status")
                 Case enmLogMode.Restore
-                    LogName = Path.Combine(_LogPath, "rt_" + nowdate + ".status")
+                    LogName = Path.Combine(_LogPath, "rt_" + dispDate + ".status")
             End Select
 
             ' With no file for that day the grid is emptied rather than left showing earlier rows.
@@ -148,9 +148,8 @@ Public Class UserStatusMonitor
 
             'セクション名(Root)->キー名(Desktop, Document, Music, Picture・OE・Thunderbird)
             Dim s1 As String = ""
-            ' Despite its name, successCount is the next free grid row, not a success total.
-            ' Skipped types leave no gaps.
-            successCount = 0
+            ' row is the next free grid row. Skipped types leave no gaps.
+            row = 0
             With dgvStatusBackup
                 ' Sized to the maximum first, then trimmed to the rows actually filled.
                 .RowCount = _Backup.Length        '行数充分にとる
@@ -163,25 +162,25 @@ Public Class UserStatusMonitor
                     If s1.Trim = "" Then Continue For
                     baT = s1.Split(",")                             '成功, 失敗, 日付, 種別
                     If baT Is Nothing Then Continue For
-                    .Item(0, successCount).Value = _Name(ix)        '名前
-                    .Item(2, successCount).Value = baT(0)           '成功数
-                    .Item(3, successCount).Value = baT(1)           '失敗数
+                    .Item(0, row).Value = _Name(ix)        '名前
+                    .Item(2, row).Value = baT(0)           '成功数
+                    .Item(3, row).Value = baT(1)           '失敗数
                     ' The hidden column keeps the original type index because rows are compacted.
                     ' The click handler passes it on as fType.
-                    .Item(5, successCount).Value = ix.ToString      '種別(数値)
+                    .Item(5, row).Value = ix.ToString      '種別(数値)
                     If baT.Length > 2 Then
                         ' The next run time is shown only when the displayed day is today.
-                        If nowdate = logdate AndAlso baT(2).Trim <> "" Then
-                            .Item(1, successCount).Value = baT(2)       '次回日付(今日の時のみ表示)
+                        If dispDate = today AndAlso baT(2).Trim <> "" Then
+                            .Item(1, row).Value = baT(2)       '次回日付(今日の時のみ表示)
                         Else
-                            .Item(1, successCount).Value = "-----"     '次回日付(表示しない)
+                            .Item(1, row).Value = "-----"     '次回日付(表示しない)
                         End If
                     Else
-                        .Item(1, successCount).Value = "-----"          '次回日付(表示しない)
+                        .Item(1, row).Value = "-----"          '次回日付(表示しない)
                     End If
-                    successCount += 1
+                    row += 1
                 Next
-                .RowCount = successCount
+                .RowCount = row
                 .Height = .ColumnHeadersHeight + (.RowTemplate.Height * MAX_ROWS) + 3         '='.Location.Y' (=枠)
                 .CurrentCell = Nothing
             End With

@@ -29,7 +29,7 @@ Public Class clsUpdateIni
         Dim srcIniVer As String
         Dim dstIniVer As String
 
-        Dim wkVer As String
+        Dim srcValue As String
 
         Try
             '存在チェック
@@ -67,10 +67,10 @@ Public Class clsUpdateIni
                 Return True
             ElseIf dstIniVer <= "1.0.0" Then
                 'verup1.0.1
-                wkVer = ReadStringFromIni(srcIniFile, "Download", "manual", "")
+                srcValue = ReadStringFromIni(srcIniFile, "Download", "manual", "")
                 ' The value is wrapped in double quotes. GetPrivateProfileString strips
                 ' surrounding quotes on reading, so readers get the bare text.
-                If WriteToIni(targetIniFile, "Download", "manual", """" & wkVer & """") = False Then
+                If WriteToIni(targetIniFile, "Download", "manual", """" & srcValue & """") = False Then
                     Return False
                 End If
                 'バージョンの更新
@@ -113,12 +113,12 @@ Public Class clsUpdateIni
 
             'verup1.0.5 内容は常に更新
             If dstIniVer < "1.0.4" Then
-                wkVer = ReadStringFromIni(srcIniFile, "Download", "inquiry", "")
-                If WriteToIni(targetIniFile, "Download", "inquiry", """" & wkVer & """") = False Then
+                srcValue = ReadStringFromIni(srcIniFile, "Download", "inquiry", "")
+                If WriteToIni(targetIniFile, "Download", "inquiry", """" & srcValue & """") = False Then
                     Return False
                 End If
-                wkVer = ReadStringFromIni(srcIniFile, "Download", "manual", "")
-                If WriteToIni(targetIniFile, "Download", "manual", """" & wkVer & """") = False Then
+                srcValue = ReadStringFromIni(srcIniFile, "Download", "manual", "")
+                If WriteToIni(targetIniFile, "Download", "manual", """" & srcValue & """") = False Then
                     Return False
                 End If
 
@@ -129,8 +129,8 @@ Public Class clsUpdateIni
 
             'verup1.0.6 内容は常に更新
             If dstIniVer < "1.0.5" Then
-                wkVer = ReadStringFromIni(srcIniFile, "Network", "Timeout", "5000")
-                If WriteToIni(targetIniFile, "Network", "Timeout", wkVer) = False Then
+                srcValue = ReadStringFromIni(srcIniFile, "Network", "Timeout", "5000")
+                If WriteToIni(targetIniFile, "Network", "Timeout", srcValue) = False Then
                     Return False
                 End If
 

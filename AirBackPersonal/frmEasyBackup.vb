@@ -443,18 +443,17 @@ Public Class frmEasyBackup
     End Sub
 
     ''' <summary>
-    ''' Here txtFolderPath is the string parameter, not the text box. Each folder node is keyed by
-    ''' its own path, so the Find below skips a path that is already listed. A path that does not
-    ''' exist on disk is never added.
+    ''' Each folder node is keyed by its own path, so the Find below skips a path that is already
+    ''' listed. A path that does not exist on disk is never added.
     ''' </summary>
     Private Sub AddFolderNode( _
                         ByVal TreeViewTmp As TreeView, _
-                        ByVal txtFolderPath As String, _
+                        ByVal folderPath As String, _
                         ByVal IsChecked As Boolean _
     )
         Try
             'ディレクトリの存在をチェック・無ければそのノードは追加されない
-            If Not Directory.Exists(txtFolderPath) Then Exit Sub
+            If Not Directory.Exists(folderPath) Then Exit Sub
 
             Dim tnFound() As TreeNode = TreeViewTmp.Nodes(0).Nodes.Find(enmBackupKind.FolderAtc.ToString, False)
 
@@ -468,12 +467,12 @@ Public Class frmEasyBackup
                 End With
             End If
             'フォルダノード下へフォルダノードを追加する
-            tnFound = TreeViewTmp.Nodes(0).Nodes(TreeViewTmp.Nodes(0).Nodes.Count - 1).Nodes.Find(txtFolderPath, False)
+            tnFound = TreeViewTmp.Nodes(0).Nodes(TreeViewTmp.Nodes(0).Nodes.Count - 1).Nodes.Find(folderPath, False)
 
             If tnFound.Length = 0 Then
                 'フォルダノードを下へフォルダノードを追加する
                 With TreeViewTmp.Nodes(0)
-                    .Nodes(.Nodes.Count - 1).Nodes.Add(txtFolderPath, txtFolderPath)
+                    .Nodes(.Nodes.Count - 1).Nodes.Add(folderPath, folderPath)
                     .Nodes(.Nodes.Count - 1).Nodes(.Nodes(.Nodes.Count - 1).Nodes.Count - 1).Checked = IsChecked
                     .Nodes(.Nodes.Count - 1).Nodes(.Nodes(.Nodes.Count - 1).Nodes.Count - 1).ImageIndex = 8
                     .Nodes(.Nodes.Count - 1).Nodes(.Nodes(.Nodes.Count - 1).Nodes.Count - 1).SelectedImageIndex = 8

@@ -19,8 +19,8 @@ Public Class frmEasyMenu
     End Sub
 
     Private Sub frmMainMenuEasy_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        Dim _VersionNo As String
-        Dim _VersionStr As String
+        Dim versionMain As String
+        Dim versionAgent As String
 
         Try
             ' Showing this menu records simple mode as the active mode.
@@ -37,11 +37,11 @@ Public Class frmEasyMenu
             ' This handler is added each time Load runs, and it only affects LocationFrmEasyMenu.
             AddHandler My.Settings.SettingChanging, AddressOf Settings_SettingChanging
 
-            _VersionNo = ""
-            _VersionStr = ""
-            GetMeVersionWithAgent(_VersionNo, _VersionStr, False)
+            versionMain = ""
+            versionAgent = ""
+            GetMeVersionWithAgent(versionMain, versionAgent, False)
 
-            Me.Text = Me.Text & "Version " & _VersionNo
+            Me.Text = Me.Text & "Version " & versionMain
 
             'メインメニューの表示位置
             If My.Settings.LocationFrmEasyMenu = _FirstPoint Then

@@ -344,13 +344,13 @@ Public Class frmEasyRestore
                                 ' The leaf text "D:\" becomes "D\" so it is a relative folder
                                 ' under Top_bak. Path.Combine would return a rooted second
                                 ' argument unchanged.
-                                Dim strDriveLetter As String = leaf.Text : strDriveLetter = Replace(strDriveLetter, ":\", "\").TrimStart("/"c) ' "/home/u" is stored as home/u
-                                ' Network drives are restored directly into the destination
-                                ' folder. The drive name is applied on the backup side instead.
+                                Dim relativePath As String = Replace(leaf.Text, ":\", "\").TrimStart("/"c) ' "/home/u" is stored as home/u
+                                ' Folders are restored directly into the destination folder. The
+                                ' drive name is applied on the backup side instead.
                                 Top_org = txtFolderPath.Text
                                 ' All three branches append the same "00" to the target base.
                                 Top_bak = GetTargetBase(iDriveKind, _SettingM.tSeparateFile(_lstBackupSet(cmbSelectSet.SelectedIndex).Index).BackupToFolder) & "00"
-                                If AddRestoreList(iDriveKind, Top_bak, IsTemporaryFolder, Top_bak, IO.Path.Combine(Top_bak, strDriveLetter), Top_org, lstMake, Pd, cntF, cntD, False) = enmRetMakeList.CANCEL Then Return enmRetMakeList.CANCEL
+                                If AddRestoreList(iDriveKind, Top_bak, IsTemporaryFolder, Top_bak, IO.Path.Combine(Top_bak, relativePath), Top_org, lstMake, Pd, cntF, cntD, False) = enmRetMakeList.CANCEL Then Return enmRetMakeList.CANCEL
                             End If
                             ' This counts every leaf, checked or not, so the slot offset for later
                             ' leaves stays aligned.

@@ -499,7 +499,7 @@ Partial Public Class frmFirstTime
     ''' easy mode goes on to block the system drive.
     ''' </summary>
     Private Sub DisabledDriveInfoForSystemDrive(ByVal IsEasyMode As Boolean)
-        Dim IsSelDrive As Integer
+        Dim ixSystemDrive As Integer
         Dim ixPanel2 As Integer
         Dim ixPanel3 As Integer
         Dim ixPanel4 As Integer
@@ -515,27 +515,27 @@ Partial Public Class frmFirstTime
 
             'システムドライブが意図的に選ばれているか
             'かんたんモード時はシステムドライブは選べないようにする
-            IsSelDrive = -1
+            ixSystemDrive = -1
 
             For ixPanel3 = 0 To _DispDriveInfo.Count - 1
                 ' SystemDrive has no trailing backslash, so "C:" becomes "C:\" before the
                 ' case-insensitive match. Only the first matching row is disabled.
                 If _DispDriveInfo(ixPanel3).GetLogicalDrive.ToUpper = (Environment.GetEnvironmentVariable("SystemDrive") & "").ToUpper & "\" Then
                     _DispDriveInfo(ixPanel3).Enabled = False
-                    IsSelDrive = ixPanel3
+                    ixSystemDrive = ixPanel3
                     Exit For
                 End If
 
             Next
 
-            ' IsSelDrive holds the row index of the system drive, or -1 if it is not listed.
-            If IsSelDrive < 0 Then
+            ' ixSystemDrive holds the row index of the system drive, or -1 if it is not listed.
+            If ixSystemDrive < 0 Then
                 Exit Sub
             End If
 
             'システムドライブ以外の先頭を選択できるようにする
             For ixPanel2 = 0 To _DispDriveInfo.Count - 1
-                If ixPanel2 <> IsSelDrive Then
+                If ixPanel2 <> ixSystemDrive Then
                     _DispDriveInfo(ixPanel2).Checked = True
                     Exit For
                 End If

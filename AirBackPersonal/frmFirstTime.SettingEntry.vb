@@ -162,11 +162,11 @@ Partial Public Class frmFirstTime
     ''' <summary>
     ''' ノードの追加
     ''' </summary>
-    Private Sub AddFolderNode(ByVal TreeViewTmp As TreeView, ByVal txtFolderPath As String, ByVal IsChecked As Boolean)
+    Private Sub AddFolderNode(ByVal TreeViewTmp As TreeView, ByVal folderPath As String, ByVal IsChecked As Boolean)
         Dim pNodes() As TreeNode
         Dim pChildNodes() As TreeNode
         Try
-            If Not System.IO.Directory.Exists(txtFolderPath) Then Exit Sub
+            If Not System.IO.Directory.Exists(folderPath) Then Exit Sub
 
             'ノードの追加
             pNodes = TreeViewTmp.Nodes(0).Nodes.Find(enmBackupKind.FolderAtc.ToString, False)
@@ -178,10 +178,10 @@ Partial Public Class frmFirstTime
                     .Nodes(.Nodes.Count - 1).SelectedImageIndex = 7
                 End With
             End If
-            pChildNodes = TreeViewTmp.Nodes(0).Nodes(TreeViewTmp.Nodes(0).Nodes.Count - 1).Nodes.Find(txtFolderPath, False)
+            pChildNodes = TreeViewTmp.Nodes(0).Nodes(TreeViewTmp.Nodes(0).Nodes.Count - 1).Nodes.Find(folderPath, False)
             If pChildNodes.Length = 0 Then
                 With TreeViewTmp.Nodes(0)
-                    .Nodes(.Nodes.Count - 1).Nodes.Add(txtFolderPath, txtFolderPath)
+                    .Nodes(.Nodes.Count - 1).Nodes.Add(folderPath, folderPath)
                     .Nodes(.Nodes.Count - 1).Nodes(.Nodes(.Nodes.Count - 1).Nodes.Count - 1).Checked = IsChecked
                     .Nodes(.Nodes.Count - 1).Nodes(.Nodes(.Nodes.Count - 1).Nodes.Count - 1).ImageIndex = 8
                     .Nodes(.Nodes.Count - 1).Nodes(.Nodes(.Nodes.Count - 1).Nodes.Count - 1).SelectedImageIndex = 8

@@ -197,7 +197,7 @@ DETECT_CHANGED:
     ''' <remarks></remarks>
     Private Sub ListViewPanelLog_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListViewPanel9.ColumnClick
         ' Chosen per column below and passed to the comparer so the date column sorts as a date.
-        Dim sysDate As ListViewItemComparer.enmSortItem
+        Dim sortItem As ListViewItemComparer.enmSortItem
         Try
             'Set the ListViewItemSorter property to a new ListViewItemComparer
             'object. Setting this property immediately sorts the ListView using
@@ -215,12 +215,12 @@ DETECT_CHANGED:
             Select Case (e.Column)
                 ' Column 1 holds the date. Every other column is compared as ordinary text.
                 Case 1      '日付
-                    sysDate = ListViewItemComparer.enmSortItem.FullDate
+                    sortItem = ListViewItemComparer.enmSortItem.FullDate
                 Case Else
-                    sysDate = ListViewItemComparer.enmSortItem.strText    'その他の項目
+                    sortItem = ListViewItemComparer.enmSortItem.strText    'その他の項目
             End Select
             ' Assigning the sorter sorts the list at once.
-            CType(sender, ListView).ListViewItemSorter = New ListViewItemComparer(e.Column, _ListViewSortOrder, sysDate)
+            CType(sender, ListView).ListViewItemSorter = New ListViewItemComparer(e.Column, _ListViewSortOrder, sortItem)
             'ソートが完了したとき、ListViewItemSorterをnullに戻しておくとよい
             CType(sender, ListView).ListViewItemSorter = Nothing
         Catch ex As System.Exception

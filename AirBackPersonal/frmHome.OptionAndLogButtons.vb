@@ -132,14 +132,14 @@ Partial Public Class frmHome
                 Case sender Is btnPanel5Cancel
                     SetCommon1Data()
                 Case sender Is btnSetProxy
-                    Dim strAddr As String = ""
-                    Dim strPort As String = ""
-                    Dim strUser As String = ""
-                    Dim blnPass As Boolean = False
-                    GetSettingProxy(My.Settings, strAddr, strPort, strUser, blnPass)
+                    Dim proxyUser As String = ""
+                    Dim proxyPass As String = ""
+                    Dim proxyHost As String = ""
+                    Dim isUseIESetting As Boolean = False
+                    GetSettingProxy(My.Settings, proxyUser, proxyPass, proxyHost, isUseIESetting)
 
-                    If UserControlSupport.SetProxy(Me, strAddr, strPort, strUser, blnPass) = True Then
-                        SaveSettingProxy(strAddr, strPort, strUser, blnPass, My.Settings) '中でコピーを行っている
+                    If UserControlSupport.SetProxy(Me, proxyUser, proxyPass, proxyHost, isUseIESetting) = True Then
+                        SaveSettingProxy(proxyUser, proxyPass, proxyHost, isUseIESetting, My.Settings) '中でコピーを行っている
                     End If
 
             End Select

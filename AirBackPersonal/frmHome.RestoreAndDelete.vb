@@ -308,8 +308,8 @@ Partial Public Class frmHome
                     ' neither list is visible.
                     Dim enmRet As enmRetMakeList = enmRetMakeList.NG
                     Dim bMailExist As Boolean = False
-                    Dim lngOriginalSizeBefore As Long = 0
-                    Dim lngInZipSizeBefore As Long = 0
+                    Dim cntF As Long = 0
+                    Dim cntD As Long = 0
 
                     ' ListViewRestore2 is tested first, matching the choice made for wLv above
                     ' when both lists are visible.
@@ -323,8 +323,8 @@ Partial Public Class frmHome
                                                         txtRestoreFolderPath.Text, _
                                                         ListViewRestore2, _
                                                         listUp.list, _
-                                                        lngOriginalSizeBefore, _
-                                                        lngInZipSizeBefore, _
+                                                        cntF, _
+                                                        cntD, _
                                                         bMailExist)
                         Case ListViewRestore1.Visible
                             'リストア1
@@ -335,8 +335,8 @@ Partial Public Class frmHome
                                                         lblHit.Text, _
                                                         ListViewRestore1, _
                                                         listUp.list, _
-                                                        lngOriginalSizeBefore, _
-                                                        lngInZipSizeBefore, _
+                                                        cntF, _
+                                                        cntD, _
                                                         enmRX77SourceType.None)
                     End Select
 
@@ -384,8 +384,8 @@ Partial Public Class frmHome
                                               _SettingMain.tSeparateFile(cmbSetHide.Items(cmbSelBackupSet.SelectedIndex)), _
                                               rdbRestoreSelect1.Checked, _
                                               False, _
-                                              lngOriginalSizeBefore, _
-                                              lngInZipSizeBefore, _
+                                              cntF, _
+                                              cntD, _
                                               False, _
                                               False, _
                                               False, _
@@ -422,23 +422,23 @@ Partial Public Class frmHome
 
                     Dim listUp As New clsListForRestoreOrDelete
                     Dim enmRet As enmRetMakeList = enmRetMakeList.NG
-                    Dim lngOriginaSizeBefore As Long = 0
-                    Dim lngInZipSizeBefore As Long = 0
+                    Dim cntF As Long = 0
+                    Dim cntD As Long = 0
                     Select Case True
                         Case ListViewRestore2.Visible
                             ''削除2
                             enmRet = MakeListOfDelete2(TreeViewRestore.SelectedNode, _
                                                        ListViewRestore2, _
                                                        listUp.list, _
-                                                       lngOriginaSizeBefore, _
-                                                       lngInZipSizeBefore)
+                                                       cntF, _
+                                                       cntD)
                         Case ListViewRestore1.Visible
                             ''削除1
                             enmRet = MakeListOfDelete1(TreeViewRestore.SelectedNode, _
                                                        ListViewRestore1, _
                                                        listUp.list, _
-                                                       lngOriginaSizeBefore, _
-                                                       lngInZipSizeBefore)
+                                                       cntF, _
+                                                       cntD)
                     End Select
 
                     If enmRet = enmRetMakeList.CANCEL Or enmRet = enmRetMakeList.NG Then
@@ -470,8 +470,8 @@ Partial Public Class frmHome
                                               _SettingMain.tSeparateFile(cmbSetHide.Items(cmbSelBackupSet.SelectedIndex)), _
                                               rdbRestoreSelect1.Checked, _
                                               False, _
-                                              lngOriginaSizeBefore, _
-                                              lngInZipSizeBefore, _
+                                              cntF, _
+                                              cntD, _
                                               bDeleteReadonly, _
                                               False, _
                                               False, _

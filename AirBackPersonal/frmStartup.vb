@@ -823,11 +823,11 @@ Public Class frmStartup
                     ' shows up not ready is therefore compared again on the next pass.
                     If Not lstInsert Is Nothing Or Not lstRemove Is Nothing Then
 
-                        Dim isSupportRunning As Integer
+                        Dim isFirstTimeRunning As Integer
                         If _frmFirstTime Is Nothing OrElse _frmFirstTime.IsDisposed Then
-                            isSupportRunning = 0
+                            isFirstTimeRunning = 0
                         Else
-                            isSupportRunning = 1
+                            isFirstTimeRunning = 1
                         End If
                         Dim isHomeRunning As Integer
                         If modAirBack._frmHome Is Nothing OrElse modAirBack._frmHome.IsDisposed Then
@@ -838,7 +838,7 @@ Public Class frmStartup
                         ' These are Integer flags in a Boolean test, so any nonzero value counts
                         ' as True. The changed list is published only while the first-time form or
                         ' the home form is open.
-                        If (isSupportRunning Or isHomeRunning) Then
+                        If (isFirstTimeRunning Or isHomeRunning) Then
                             '変化が起こった状態をセーブ ドライブレター表示情報をアップデート
                             modAirBack._lstChgDrives = Nothing
                             modAirBack._lstChgDrives = _lstDrivesNow.Clone

@@ -69,7 +69,7 @@ Public Class clsWebAPI
             ' The leading CRLF belongs to the closing delimiter "--boundary--", not to the
             ' file content.
             resHeader = Constants.vbCrLf + "--" + bfString + "--" + Constants.vbCrLf
-            Dim foolBytes() As Byte = enc.GetBytes(resHeader)
+            Dim footerBytes() As Byte = enc.GetBytes(resHeader)
 
             Dim fs As New FileStream(sndFile, FileMode.Open, FileAccess.Read)
             Dim reqStream As Stream = Nothing
@@ -77,7 +77,7 @@ Public Class clsWebAPI
                 ' This must equal the exact bytes written, measured after UTF-8 encoding, and it
                 ' must be set before GetRequestStream. Example: 200-byte header + 10000-byte file
                 ' + 30-byte footer = 10230.
-                req.ContentLength = headBytes.Length + foolBytes.Length + fs.Length
+                req.ContentLength = headBytes.Length + footerBytes.Length + fs.Length
                 reqStream = req.GetRequestStream()
 
                 ' バウンドリーヘッダー書き込み
@@ -103,7 +103,7 @@ Public Class clsWebAPI
             End Try
 
             ' フッター書き込み
-            reqStream.Write(foolBytes, 0, foolBytes.Length)
+            reqStream.Write(footerBytes, 0, footerBytes.Length)
             ' Closing the stream completes the body; GetResponse must come after it.
             reqStream.Close()
 
@@ -479,7 +479,7 @@ Public Class clsWebAPI
         Try
             Dim strResult As String = ""
             Dim iloop As Integer
-            Dim notDelete As Integer = 4
+            Dim hexDigits As Integer = 4
             Dim nowUnicode As Boolean = False
             For iloop = 0 To strTemp.Length - 1
                 If nowUnicode = False And strTemp.Substring(iloop, 1) = "\" Then
@@ -496,9 +496,9 @@ Public Class clsWebAPI
                 End If
 
                 If nowUnicode = True Then
-                    strResult = strResult & ChrW(CInt("&H" & strTemp.Substring(iloop, notDelete)))
+                    strResult = strResult & ChrW(CInt("&H" & strTemp.Substring(iloop, hexDigits)))
                     ' Skips the remaining three digits; Next adds the fourth step.
-                    iloop = iloop + (notDelete - 1)
+                    iloop = iloop + (hexDigits - 1)
                     nowUnicode = False
                 Else
                     strResult = strResult & strTemp.Substring(iloop, 1)

@@ -80,18 +80,18 @@ Public Class frmSelectFolderAndFile
     End Sub
 
     Private Sub btnAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAllCheck.Click, btnAllCancel.Click
-        Dim blnWhat As Boolean
+        Dim blnValue As Boolean
         Try
-            ' Any other sender leaves blnWhat False, which unticks every item.
+            ' Any other sender leaves blnValue False, which unticks every item.
             Select Case True
                 Case (sender Is btnAllCheck)
-                    blnWhat = True
+                    blnValue = True
                 Case (sender Is btnAllCancel)
-                    blnWhat = False
+                    blnValue = False
             End Select
 
             For Each lvw As ListViewItem In ListViewExclude.Items
-                lvw.Checked = blnWhat
+                lvw.Checked = blnValue
             Next
         Catch ex As Exception
             MessageBox.Show(Me, ex.Message, "Air Back エラー [S3103]", MessageBoxButtons.OK, MessageBoxIcon.Error)

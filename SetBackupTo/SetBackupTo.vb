@@ -255,10 +255,10 @@ Public Class SetBackupTo
             ' Static local: per instance, it survives between calls and holds the page last shown.
             ' It starts at Confirm, the first enmPage value, so the first call is treated as
             ' coming from Confirm.
-            Static ccPage As enmPage
+            Static PrevPage As enmPage
             ' Add4 to Confirm redraws the summary from the record, including drive sizes for the
             ' root of BackupToFolder.
-            If ccPage = enmPage.Add4 And ePage = enmPage.Confirm Then
+            If PrevPage = enmPage.Add4 And ePage = enmPage.Confirm Then
                 lblVarConfirm2.Text = _tSeparateFileAdd.BackupToFolder
                 lblVarConfirm3.Text = _tSeparateFileAdd.Nickname
                 lblVarConfirm4.Text = _tSeparateFileAdd.Comment
@@ -276,7 +276,7 @@ Public Class SetBackupTo
             ' Add1 to Add2 takes the first checked drive card. If the folder is blank or lies on
             ' another root, folder and nickname are reset. For example, D:\MyBackup has root D:\
             ' and is kept only while D:\ is the selected drive.
-            If ccPage = enmPage.Add1 And ePage = enmPage.Add2 Then
+            If PrevPage = enmPage.Add1 And ePage = enmPage.Add2 Then
                 For Each drv As DispDriveInfo.DispDriveInfo In _DispDriveInfoSav
                     If drv.Checked = True Then
                         DispDriveInfoAlone.SetDriveName(True) = drv.GetLogicalDrive
@@ -291,7 +291,7 @@ Public Class SetBackupTo
             End If
             ' Add2 to Add3 copies folder, nickname and comment into the record. NoCheck skips only
             ' the blank-folder check, not the copy.
-            If ccPage = enmPage.Add2 And ePage = enmPage.Add3 Then
+            If PrevPage = enmPage.Add2 And ePage = enmPage.Add3 Then
                 If NoCheck = False AndAlso txtAdd2Folder.Text.Trim = "" Then
                     MessageBox.Show(Me, "バックアップ先を設定してください。", "AirBack 注意", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Return False
@@ -305,7 +305,7 @@ Public Class SetBackupTo
             ' The passphrase is checked only when encryption is chosen and NoCheck is False. It is
             ' stored in every case. With encryption off the box was cleared, so an encrypted empty
             ' string is stored.
-            If ccPage = enmPage.Add3 And ePage = enmPage.Add4 Then
+            If PrevPage = enmPage.Add3 And ePage = enmPage.Add4 Then
                 If NoCheck = False AndAlso rdbAdd3Encryption2.Checked = True Then
                     If txtAdd3Passphrase.Text = "" Then
                         MessageBox.Show(Me, "暗号パスワードを入力してください。", "AirBack 注意", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -334,7 +334,7 @@ Public Class SetBackupTo
             End If
             ' Edit to Confirm: same passphrase rules as Add3 to Add4, then the summary is rebuilt
             ' from the record.
-            If ccPage = enmPage.Edit And ePage = enmPage.Confirm Then
+            If PrevPage = enmPage.Edit And ePage = enmPage.Confirm Then
                 If NoCheck = False AndAlso chkBoxEditEncryption.Checked = True Then
                     If txtEditPassphrase.Text = "" Then
                         MessageBox.Show(Me, "暗号パスワードを入力してください。", "AirBack 注意", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -396,11 +396,11 @@ Public Class SetBackupTo
                 btnConfirmPassphrase2.Enabled = True
             End If
 
-            ' ccPage is updated only after the panel switch succeeds. Every Return False above
-            ' leaves ccPage on the old page, so a retry runs the same transition checks again.
+            ' PrevPage is updated only after the panel switch succeeds. Every Return False above
+            ' leaves PrevPage on the old page, so a retry runs the same transition checks again.
             PanelManagerBackupTo.SelectedPanel = ChangePanel(ePage)
 
-            ccPage = ePage
+            PrevPage = ePage
             Return True
         Catch ex As Exception
             Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodInfo.GetCurrentMethod.Name)
