@@ -92,7 +92,7 @@ Partial Public Class frmHome
                     ProgressStep1.Visible = True
                     ProgressStep1.StepUp()
                     ' The timer runs only while the wizard is on the request page. Moving forward
-                    ' at 293 stops it, and stepping back at 127 starts it again.
+                    ' from Add1 (btnComm22) stops it, and stepping back to Add1 starts it again.
                     tmrWatch.Enabled = True
 
                 Case enmPageTo.Edit, enmPageTo.Delete, enmPageTo.Add1
@@ -134,10 +134,10 @@ Partial Public Class frmHome
         End Try
     End Sub
     Private Sub btnComm22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnComm22.Click
-        Dim bls As Boolean              'チェックボックス値格納 
-        Dim bls2 As Boolean
-        Dim str As String
-        Dim str2 As String
+        Dim isDestroy As Boolean              'チェックボックス値格納 
+        Dim isExport As Boolean
+        Dim backupToFolder As String
+        Dim folder As String
         Try
             Select Case eButtonSet2
                 Case enmPageTo.Confirm    'メイン画面
@@ -159,30 +159,30 @@ Partial Public Class frmHome
                     Me.Cursor = Cursors.WaitCursor
 
                     'バックアップ設定削除
-                    bls2 = _SetBackupTo(_IndexTabOfBackupTo).IsExport          'True:設定をエクスポート／False:しない
-                    str2 = _SetBackupTo(_IndexTabOfBackupTo).PathExport        'パス
-                    bls = _SetBackupTo(_IndexTabOfBackupTo).GetDestroy         'True:バックアップデータも削除する／False:しない
-                    str = _SettingMain.tSeparateFile(_IndexTabOfBackupTo).BackupToFolder
+                    isExport = _SetBackupTo(_IndexTabOfBackupTo).IsExport          'True:設定をエクスポート／False:しない
+                    folder = _SetBackupTo(_IndexTabOfBackupTo).PathExport        'パス
+                    isDestroy = _SetBackupTo(_IndexTabOfBackupTo).GetDestroy         'True:バックアップデータも削除する／False:しない
+                    backupToFolder = _SettingMain.tSeparateFile(_IndexTabOfBackupTo).BackupToFolder
 
                     '設定のエクスポートが選択されている場合
-                    If bls2 Then
+                    If isExport Then
                         ' Both export checks run before any file is touched, so a bad export path
                         ' leaves the destination unchanged.
-                        If str2 = "" Then
+                        If folder = "" Then
                             Me.Cursor = Cursors.Default
                             MessageBox.Show(Me, "バックアップ先フォルダの指定がありません。", "AirBack 注意", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             Exit Sub
                         End If
-                        If System.IO.Directory.Exists(CommonFunc.AddFolderSlash(str2)) = False Then
+                        If System.IO.Directory.Exists(CommonFunc.AddFolderSlash(folder)) = False Then
                             Me.Cursor = Cursors.Default
                             MessageBox.Show(Me, "エクスポート先フォルダの存在しません。", "AirBack 注意", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             Exit Sub
                         End If
                         If System.IO.File.Exists(System.IO.Path.Combine(_SetPath, _SettingMain.tSeparateFile(_IndexTabOfBackupTo).FileName)) Then
-                            If str2.EndsWith("\") Then
-                                str2 = str2.Remove(str2.Length - 1, 1)
+                            If folder.EndsWith("\") Then
+                                folder = folder.Remove(folder.Length - 1, 1)
                             End If
-                            System.IO.File.Copy(System.IO.Path.Combine(_SetPath, _SettingMain.tSeparateFile(_IndexTabOfBackupTo).FileName), System.IO.Path.Combine(str2, _SettingMain.tSeparateFile(_IndexTabOfBackupTo).FileName))
+                            System.IO.File.Copy(System.IO.Path.Combine(_SetPath, _SettingMain.tSeparateFile(_IndexTabOfBackupTo).FileName), System.IO.Path.Combine(folder, _SettingMain.tSeparateFile(_IndexTabOfBackupTo).FileName))
                         End If
                     End If
                     _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Me.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, _SettingMain.tSeparateFile(_IndexTabOfBackupTo).BackupToFolder, "バックアップ先情報削除", "", "")
@@ -190,15 +190,15 @@ Partial Public Class frmHome
                     ' Old data lives under BackupToFolder\RI\<user name>. If DeleteOldBackup
                     ' fails, the handler stops before the settings file, list entry and tab are
                     ' removed, so the destination is kept.
-                    If bls Then
+                    If isDestroy Then
                         '----------------------------------------------------------------
                         'バックアップ先既存データを削除
                         '既存データのフォルダ
-                        str2 = System.IO.Path.Combine(str, "RI")
-                        str2 = System.IO.Path.Combine(str2, Environment.UserName)
-                        If System.IO.Directory.Exists(str2) Then
+                        folder = System.IO.Path.Combine(backupToFolder, "RI")
+                        folder = System.IO.Path.Combine(folder, Environment.UserName)
+                        If System.IO.Directory.Exists(folder) Then
                             _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now, AccessLog.AccessLog.enmMessageLevel.INFORMATION, Reflection.MethodInfo.GetCurrentMethod.Name, Reflection.MethodInfo.GetCurrentMethod.Name, 0, 0, 0, "", "初回ウィザード既存バックアップ削除実行", "", "")
-                            If Not DeleteOldBackup(str2, Me, False, False) Then
+                            If Not DeleteOldBackup(folder, Me, False, False) Then
                                 Me.Cursor = Cursors.Default
                                 Exit Sub
                             End If
@@ -221,8 +221,8 @@ Partial Public Class frmHome
                     'バックアップ先のsettingファイルを削除
                     For i = 0 To _SettingsSeparate.Length - 1
                         ' The filter reads the deleted entry's file name from
-                        ' _SettingMain.tSeparateFile, so DelSeparateFile at 242 must run after
-                        ' this loop. Every entry with that file name is dropped, duplicates
+                        ' _SettingMain.tSeparateFile, so the DelSeparateFile call below must run
+                        ' after this loop. Every entry with that file name is dropped, duplicates
                         ' included. The array grows by one per kept entry, for example 3 entries
                         ' with the middle one removed become 2. If nothing is kept, the array
                         ' stays Nothing.
