@@ -285,7 +285,7 @@ Public Class frmEasyBackup
                 tn(0).Checked = False
                 btnDelFolder.Enabled = False
             End If
-            ' The search starts at the index equal to BKUPFolder's enum value. Only the first
+            ' The search starts at the index equal to FolderAtc's enum value. Only the first
             ' entry that matches is removed.
             For i As Integer = (CInt(enmBackupKind.FolderAtc)) To _SettingS(cmbSelectSet.SelectedIndex).tSetting.Count - 1
                 If _SettingS(cmbSelectSet.SelectedIndex).tSetting(i).BackupObject(0) = stFolderPath Then

@@ -275,8 +275,8 @@ Public Class frmEasyRestore
                     Me.Enabled = True
 
                 Case sender Is btnGoback
-                    ' Saves SELECT_MODE to settings before closing. The closing handler then shows
-                    ' the menu.
+                    ' Saves enmActFrm.EasyForm to settings before closing. The closing handler then
+                    ' shows the menu.
                     My.Settings.ActMode = enmActFrm.EasyForm
                     Me.Close()
 
@@ -370,7 +370,7 @@ Public Class frmEasyRestore
                         ' Other roots have no leaves to inspect. Only the root check decides
                         ' whether they are included.
                         If Not root.Checked Then Continue For
-                        ' NETWORK is used when the root name matches none of the four known
+                        ' NP is used when the root name matches none of the four known
                         ' folders.
                         Dim driveKind As CommonFunc.enmRX77SourceType = CommonFunc.enmRX77SourceType.NP
                         Select Case root.Name

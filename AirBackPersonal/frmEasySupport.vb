@@ -142,7 +142,7 @@ Public Class frmEasySupport
                                     AccessLog.AccessLog.enmMessageLevel.ERR, _
                                     Name, System.Reflection.MethodBase.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, _
                                     "", "")
-            ' Logged as FATAL, then rethrown with the method name appended to the message.
+            ' Logged as ERR, then rethrown with the method name appended to the message.
             Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod().Name)
 
         Finally

@@ -196,7 +196,7 @@ Partial Public Class frmHome
             ' Slots 0–5 are the fixed kinds. Mail kinds are never queued. Inactive slots and slots
             ' whose SecurityMode didn't change are skipped.
             For ii As Integer = 0 To 5
-                If tSetAfter.tSetting(ii).BackupKind = enmBackupKind.Mailer Or tSetAfter.tSetting(ii).BackupKind = enmBackupKind.Mailer Then
+                If tSetAfter.tSetting(ii).BackupKind = enmBackupKind.Mailer Then
                     Continue For
                 End If
                 If tSetAfter.tSetting(ii).IsDoAct = False Then
@@ -227,8 +227,8 @@ Partial Public Class frmHome
                     If tSetBefore.tSetting(ii).BackupObject(0) <> tSetAfter.tSetting(jj).BackupObject(0) Then Continue For
 
                     If tSetBefore.tSetting(ii).SecurityMode = tSetAfter.tSetting(jj).SecurityMode Then Continue For
-                    ' A path starting with two backslashes selects the MyDocumentsFolder base, and
-                    ' any other path the DeskTopFolder base. A first path shorter than two
+                    ' A path starting with two backslashes selects the NP (network) base, and any
+                    ' other path the LD (local folder) base. A first path shorter than two
                     ' characters makes Substring throw, which goes to the Catch.
                     If tSetAfter.tSetting(jj).BackupObject(0).Substring(0, 2) = "\\" Then
                         listDelete.Add(enmRX77SourceType.NP.ToString() & "|" & enmRestoreType.Folder & "|" & GetTargetBase(enmRX77SourceType.NP, PathBackup))
@@ -318,7 +318,7 @@ Partial Public Class frmHome
             Dim nKindWork As CommonVB.CommonFunc.enmRX77SourceType
 
             Select Case selectedKind
-                Case CInt(enmBackupKind.Mailer), CInt(enmBackupKind.Mailer)
+                Case CInt(enmBackupKind.Mailer)
                     '受信、送信メールの項目選択された場合、世代は
                     '最上位のフォルダの世代を調べればOKとする
                     nYearMin = -1 : nYearMax = -1

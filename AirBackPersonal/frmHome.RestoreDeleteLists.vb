@@ -83,7 +83,7 @@ Partial Public Class frmHome
                                     MailCompress = IO.Path.GetDirectoryName(System.Environment.GetFolderPath(Environment.SpecialFolder.Favorites))
                                 End If
                                 Dim ret As enmRetMakeList
-                                ret = modCommon.AddRestoreList(srcType, Mail, IsTemporaryFolder, Mail, Mail, MailCompress, lstRestore, Prog, cntF, cntD, True) '#6
+                                ret = modCommon.AddRestoreList(srcType, Mail, IsTemporaryFolder, Mail, Mail, MailCompress, lstRestore, Prog, cntF, cntD, True)
                                 If ret = enmRetMakeList.CANCEL Then
                                     Return enmRetMakeList.CANCEL
                                 End If
@@ -91,7 +91,7 @@ Partial Public Class frmHome
 
                                 If IsTemporaryFolder = True Then
                                     Dim ret As enmRetMakeList
-                                    ret = modCommon.AddRestoreList(srcType, Mail, IsTemporaryFolder, Mail, Mail, MailCompress, lstRestore, Prog, cntF, cntD, True) '#6
+                                    ret = modCommon.AddRestoreList(srcType, Mail, IsTemporaryFolder, Mail, Mail, MailCompress, lstRestore, Prog, cntF, cntD, True)
                                     If ret = enmRetMakeList.CANCEL Then
                                         Return enmRetMakeList.CANCEL
                                     End If
@@ -144,7 +144,7 @@ Partial Public Class frmHome
                                     objectname = objectname.Replace("\\", "\")
                                 End If
                         End Select
-                        If modCommon.AddRestoreList(driveLetter, dirToCompress, IsTemporaryFolder, dirToCompress & objectname, dirToCompress & objectname, FolderTo, lstRestore, Prog, cntF, cntD, True) = enmRetMakeList.CANCEL Then '#7
+                        If modCommon.AddRestoreList(driveLetter, dirToCompress, IsTemporaryFolder, dirToCompress & objectname, dirToCompress & objectname, FolderTo, lstRestore, Prog, cntF, cntD, True) = enmRetMakeList.CANCEL Then
                             Return enmRetMakeList.CANCEL
                         End If
                 End Select

@@ -7,7 +7,7 @@ Imports ReadWriteSettingFiles.ReadWriteSettingFiles
 Imports AirBackPersonal
 
 ''' <summary>
-''' Jobs of the program (002) through its own code: start-up, ini files, media check, restore.
+''' Jobs of the program through its own code: start-up, ini files, media check, restore.
 ''' Each test gets its own profile: ApplicationData and the temp folder point into a temp folder.
 ''' </summary>
 Public Class ProgramTests
