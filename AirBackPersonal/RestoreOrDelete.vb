@@ -257,7 +257,7 @@ Public Class RestoreOrDelete
             Dim dir As String
             dir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "RI\" + Path.GetFileNameWithoutExtension(Application.ExecutablePath) + "\STATUS")
             Dim FullFilePath As String
-            FullFilePath = Path.Combine(dir, Now.ToString("yyyyMMddHHmmss") & ".restore")
+            FullFilePath = Path.Combine(dir, Now.ToString("yyyyMMddHHmmss") & AccessLog.AccessLog.EXT_RESTORE)
 
             fs = New StreamWriter(FullFilePath, False, System.Text.Encoding.UTF8)
             ' One space is written so the file is not empty. Only its existence and name are used
@@ -281,7 +281,7 @@ Public Class RestoreOrDelete
             Dim di As New IO.DirectoryInfo(AddFolderSlash(dir))
             Dim fInfo As IO.FileInfo
             For Each fInfo In di.GetFiles
-                If Path.GetExtension(fInfo.Name.ToLower) = ".restore" Then
+                If Path.GetExtension(fInfo.Name.ToLower) = AccessLog.AccessLog.EXT_RESTORE Then
                     File.Delete(fInfo.FullName)
                 End If
             Next
@@ -730,7 +730,7 @@ Public Class RestoreOrDelete
     ''' </summary>
     Private Sub WriteStatusFile(ByVal tRestoreCount As typRestoreCount, ByVal FolderBackupTo As String)
         Try
-            Dim FilePath As String = Path.Combine(_LogPath, "rt_" & Now.ToString("yyyyMMdd") & ".status")
+            Dim FilePath As String = Path.Combine(_LogPath, AccessLog.AccessLog.LOG_RT & Now.ToString("yyyyMMdd") & AccessLog.AccessLog.EXT_STATUS)
             Dim blnExists(12) As Boolean
 
             If File.Exists(FilePath) Then

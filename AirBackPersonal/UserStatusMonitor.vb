@@ -135,9 +135,9 @@ Public Class UserStatusMonitor
                 Case enmLogMode.Backup
                     ' The file name is the mode prefix plus dtDisp as yyyyMMdd, one status file
                     ' per day.
-                    LogName = Path.Combine(_LogPath, "bk_" + dispDate + ".status")
+                    LogName = Path.Combine(_LogPath, AccessLog.AccessLog.LOG_BK + dispDate + AccessLog.AccessLog.EXT_STATUS)
                 Case enmLogMode.Restore
-                    LogName = Path.Combine(_LogPath, "rt_" + dispDate + ".status")
+                    LogName = Path.Combine(_LogPath, AccessLog.AccessLog.LOG_RT + dispDate + AccessLog.AccessLog.EXT_STATUS)
             End Select
 
             ' With no file for that day the grid is emptied rather than left showing earlier rows.

@@ -2080,7 +2080,7 @@ LBL_NEXT_BAK:
             'ファイル一覧の取得
             For Each f As IO.FileInfo In di.GetFiles()
                 Select Case IO.Path.GetExtension(f.Name.ToLower)
-                    Case ".restore"
+                    Case EXT_RESTORE
                         Return enmActStatus.RESTORE
                 End Select
 
@@ -2088,7 +2088,7 @@ LBL_NEXT_BAK:
 
             For Each f As IO.FileInfo In di.GetFiles()
                 Select Case IO.Path.GetExtension(f.Name.ToLower)
-                    Case ".status"
+                    Case EXT_STATUS
                         Return enmActStatus.BACKUP
                 End Select
 
