@@ -338,8 +338,9 @@ Public Class frmEasyRestore
                         For Each leaf As TreeNode In root.Nodes
                             If leaf.Checked Then
                                 ' Each folder leaf reads setting slot FolderAtc (6) + its position
-                                ' among the folder leaves. For example, the third leaf reads tSetting(8).
-                                ' The tree order must therefore match the order of those slots.
+                                ' among the folder leaves. For example, the third leaf reads
+                                ' tSetting(8). The tree order must therefore match the order of
+                                ' those slots.
                                 Dim iDriveKind As CommonFunc.enmRX77SourceType = GetDriveKind(_SettingS(_lstBackupSet(cmbSelectSet.SelectedIndex).Index).tSetting(CInt(CommonFunc.enmBackupKind.FolderAtc) + cntDrives).BackupObject(0))
                                 ' The leaf text "D:\" becomes "D\" so it is a relative folder
                                 ' under Top_bak. Path.Combine would return a rooted second

@@ -167,8 +167,8 @@ lblRetry:
                         If txtNick.Text = "" Then
                             txtNick.Text = .SelectedPath
                         End If
-                        ' The drive info display is updated only when the new folder is on a different
-                        ' root.
+                        ' The drive info display is updated only when the new folder is on a
+                        ' different root.
                         If DispDriveInfoOne.GetLogicalDrive() <> System.IO.Path.GetPathRoot(.SelectedPath) Then
                             DispDriveInfoOne.SetDriveName(True) = System.IO.Path.GetPathRoot(.SelectedPath)
                         End If
