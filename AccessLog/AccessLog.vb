@@ -8,6 +8,7 @@ Public Class AccessLog
   Public Const LOG_OP As String = "op_"            '操作履歴ログファイル先頭文字
   Public Const LOG_BK As String = "bk_"            'バックアップログファイル先頭文字
   Public Const LOG_RT As String = "rt_"            '戻しログファイル先頭文字
+  Public Const LOG_UP As String = "up_"            '更新ログファイル先頭文字
   Public Const EXT_STATUS As String = ".status"
   Public Const EXT_RESTORE As String = ".restore"
   Private Const MAX_RETRY As Integer = 10  '05.12.02 ファイルオープンリトライ他
@@ -554,8 +555,8 @@ Public Class AccessLog
   End Function
 
   ''' <summary>
-  ''' Names are op_&lt;yyyyMMdd&gt;.log, bk_&lt;extract&gt;_&lt;yyyyMMdd&gt;.log and
-  ''' rt_&lt;extract&gt;_&lt;yyyyMMdd&gt;.log in LogFolderPath. UPDATE gives "".
+  ''' Names are op_&lt;yyyyMMdd&gt;.log, bk_&lt;extract&gt;_&lt;yyyyMMdd&gt;.log,
+  ''' rt_&lt;extract&gt;_&lt;yyyyMMdd&gt;.log and up_&lt;yyyyMMdd&gt;.log in LogFolderPath.
   ''' </summary>
   Private Function MakeFileName(ByVal LogKind As enmLogKind, _
                                 ByVal ReadDate As String, _
@@ -575,6 +576,8 @@ Public Class AccessLog
             StrExtract = StrExtract.Replace("ST_", "")
           End If
           Return Path.Combine(LogFolderPath, LOG_RT & StrExtract & "_" & ReadDate & LOG_EXT)
+        Case enmLogKind.UPDATE
+          Return Path.Combine(LogFolderPath, LOG_UP & ReadDate & LOG_EXT)
         Case Else
           Return ""
       End Select

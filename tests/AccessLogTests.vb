@@ -42,6 +42,10 @@ Public Class AccessLogTests
         log.WriteLog(enmLogKind.OPERATION, _day.AddSeconds(2), enmMessageLevel.ERR, "frmHome", "Load", 0, 0, 1, "", "third" & vbLf & "line", "")
         log.ReadLogVar(enmLogKind.OPERATION, 0, buf, last, , "20261215")
         Assert.Equal({"first", "second"}, buf.Select(Function(r) r.SrcFileName).ToArray)
+
+        ' An update entry goes to a file of its own, its message in the last column.
+        log.WriteLog(enmLogKind.UPDATE, _day, enmMessageLevel.INFORMATION, "frmHome", "Update", 0, 0, 0, "", "1.0.1")
+        Assert.EndsWith(vbTab & "1.0.1" & vbCrLf, File.ReadAllText(Path.Combine(_dir, "up_20261215.log")))
     End Sub
 
     <Fact>
