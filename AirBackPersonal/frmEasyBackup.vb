@@ -287,9 +287,9 @@ Public Class frmEasyBackup
             End If
             ' The search starts at the index equal to FolderAtc's enum value. Only the first
             ' entry that matches is removed.
-            For i As Integer = (CInt(enmBackupKind.FolderAtc)) To _SettingS(cmbSelectSet.SelectedIndex).tSetting.Count - 1
-                If _SettingS(cmbSelectSet.SelectedIndex).tSetting(i).BackupObject(0) = stFolderPath Then
-                    _SettingS(cmbSelectSet.SelectedIndex).tSetting.RemoveAt(i)
+            For i As Integer = (CInt(enmBackupKind.FolderAtc)) To _SettingS(_IndexSelect).tSetting.Count - 1
+                If _SettingS(_IndexSelect).tSetting(i).BackupObject(0) = stFolderPath Then
+                    _SettingS(_IndexSelect).tSetting.RemoveAt(i)
                     Exit Sub
                 End If
             Next i
