@@ -292,7 +292,7 @@ Partial Public Class frmHome
                         _TabPageManagerTo.SelectedIndex = _IndexTabOfBackupTo
 
                         If _SettingsSeparate(_IndexTabOfBackupTo).FileName <> "" Then
-                            frmStartup.SendWRF(_IndexTabOfBackupFrom, False, False)
+                            frmStartup.SendWRF(_IndexTabOfBackupTo, False, False)
                         End If
                     End If
 
