@@ -275,6 +275,7 @@ Partial Public Class frmHome
 
         Catch ex As Exception
             modAirBack._AccessLog.WriteLog(enmLogKind.Operation, Now, enmMessageLevel.ERR, Me.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, 0, 0, 0, "", ex.Message, "", "")
+            Me.Enabled = True
             Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodInfo.GetCurrentMethod().Name)
         End Try
     End Sub
