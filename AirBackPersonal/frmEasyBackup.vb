@@ -347,6 +347,8 @@ Public Class frmEasyBackup
                     Application.DoEvents()
 
                     'ディープコピー
+                    Dim oldSeparate As typSeparateSettings = _SettingsSeparate(_IndexSelect)
+                    Dim oldMain As typSettingMain = _SettingMain
                     _SettingsSeparate(_IndexSelect) = _SettingS(_IndexSelect).CloneCopy
                     'バージョンアップ(1)
                     _SettingsSeparate(_IndexSelect).SepareteUpdate += 1
@@ -357,13 +359,16 @@ Public Class frmEasyBackup
 
                     'レジストリへ書込( _SettingMain, _SettingsSeparate の値で書込)
                     Dim stMessageTmp As String = ""
-                    ' If this write fails, the in-memory settings above have already been
-                    ' replaced. The error is only logged, and the restore copy, settings file
-                    ' write and notification are skipped.
+                    ' If this write fails, the in-memory settings above are put back and the error
+                    ' is shown. The restore copy, settings file write and notification are skipped.
                     If _RdWrSettingFiles.WriteMediaSettings _
                         (_IndexSelect, _SettingMain, _SettingsSeparate, "RI", System.Environment.UserName, False, stMessageTmp) = False _
                     Then
+                        _SettingsSeparate(_IndexSelect) = oldSeparate
+                        _SettingMain = oldMain
                         _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.OPERATION, Now(), AccessLog.AccessLog.enmMessageLevel.ERR, Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", stMessageTmp, "", "")
+                        Me.Cursor = Cursors.Default
+                        MessageBox.Show(Me, stMessageTmp, "AirBack エラー [M1005]", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End If
 

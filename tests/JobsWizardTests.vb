@@ -283,6 +283,31 @@ Public Class JobsWizardTests
         Assert.Equal({"設定を登録しますか？", "標準モードに切り替えます。よろしいですか？", "かんたんモードに切り替えます。よろしいですか？"}, _messages)
     End Sub
 
+    <Fact>
+    Public Sub EasyBackupThatCannotWriteTheMediumSaysSoAndKeepsTheSettings()
+        Dim source As String = SourceTree("src")
+        WriteSettings(source, Path.Combine(_dir, "destA"))
+        ' A folder stands where the medium's common.cfg is written.
+        Dim common As String = Path.Combine(_dir, "destA", "RI", Environment.UserName, "common.cfg")
+        File.Delete(common)
+        Directory.CreateDirectory(common)
+        StartProgram()
+        AirBackPersonal.My.MySettings.Default.ActMode = enmActFrm.EasyForm
+        _tray.ToolStripMenuItemOpen.PerformClick()
+        ClickPanel(_frmEasyMenu.PanelButton1)
+        Dim easy As frmEasyBackup = _frmEasyBackup
+        Using Answer(Folder(Path.Combine(source, "docs")))
+            easy.btnBrawseFolder.PerformClick()
+        End Using
+        Using Answer(Message(DialogResult.OK), Message(DialogResult.OK))
+            easy.btnApply.PerformClick()
+        End Using
+        Assert.Equal(2, _messages.Count)                ' 設定を登録しますか？, then the failure
+        Assert.Equal(Cursors.Default, easy.Cursor)
+        Assert.Equal({source}, FolderSources(_SettingsSeparate(0)))
+        Assert.Equal(1, _SettingsSeparate(0).SepareteUpdate)
+    End Sub
+
     ''' <summary>
     ''' The agent reports a destination that moved from F: to E: (KickExecuteMedia, then KickFindMedia).
     ''' The program takes both and its drive-letter timer checks the letters; there are no drive letters
