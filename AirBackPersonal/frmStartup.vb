@@ -438,11 +438,13 @@ Public Class frmStartup
 
         Catch ex As Exception
 
-            ' Any startup failure is logged and ends the process with End, which skips FormClosed
-            ' and so sends no FIN.
-            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
-                         Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
-                         "", ex.Message, "", "")
+            ' Any startup failure is logged, once the log exists, and ends the process with End,
+            ' which skips FormClosed and so sends no FIN.
+            If modAirBack._AccessLog IsNot Nothing Then
+                modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
+                             Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
+                             "", ex.Message, "", "")
+            End If
             MessageBox.Show(Me, "起動できません。" & vbCrLf & ex.Message, "AirBack 警告", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End
         End Try
@@ -1967,9 +1969,11 @@ LBL_CHECKED:
             End If
 
         Catch ex As Exception
-            modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
-                         Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
-                         "", ex.Message, "", "")
+            If modAirBack._AccessLog IsNot Nothing Then
+                modAirBack._AccessLog.WriteLog(enmLogKind.OPERATION, Now(), enmMessageLevel.ERR, _
+                             Me.Name, MethodBase.GetCurrentMethod.Name, 0, 0, 0,
+                             "", ex.Message, "", "")
+            End If
             Throw New ApplicationException(ex.Message & vbCrLf & MethodBase.GetCurrentMethod.Name)
         End Try
 

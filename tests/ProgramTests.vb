@@ -72,6 +72,27 @@ Public Class ProgramTests
         Assert.Equal(60001, modCommon.ReadIntegerFromIni(ini, "TCP/IP", "PortUiToAgent"))
         ' No settings: the first-time wizard opened (it logs its start).
         Assert.Contains("初回", File.ReadAllText(opLog))
+
+        ' Without the ini in the program folder the start fails before its log exists, and says so.
+        Dim bin As String = Path.Combine(_dir, "bin")
+        Directory.CreateDirectory(bin)
+        For Each f As String In Directory.GetFiles(Path.GetDirectoryName(exe))
+            If Path.GetFileName(f) <> "AirBackPersonal.ini" Then File.Copy(f, Path.Combine(bin, Path.GetFileName(f)))
+        Next
+        info.Arguments = """" & Path.Combine(bin, "AirBackPersonal.exe") & """"
+        info.EnvironmentVariables("XDG_CONFIG_HOME") = Path.Combine(_dir, "config2")
+        info.RedirectStandardOutput = True
+        Dim status As String = Path.Combine(_dir, "config2", "RI", "AirBackPersonal", "STATUS")
+        Using p As Process = Process.Start(info)
+            Dim deadline As Date = Now.AddSeconds(40)
+            Do Until Directory.Exists(status) OrElse Now > deadline
+                Threading.Thread.Sleep(200)
+            Loop
+            Threading.Thread.Sleep(3000)
+            p.Kill()
+            Assert.True(Directory.Exists(status))
+            Assert.DoesNotContain("NullReferenceException", p.StandardOutput.ReadToEnd())
+        End Using
     End Sub
 
     <Fact>
